@@ -276,10 +276,10 @@ Partial Public Class UCnCalendar
                 ' day.
                 d1 = mvarDate
                 d2 = mvarDate.AddDays(1)
-                SolarInitDate(Year(d2), Month(d2), Day(d2))
+                SolarInitDate(Year(d2), Month(d2), DateAndTime.Day(d2))
                 If ny = mvarLunarYear - 1 Then
                     LunarHoliday = "除夕"
-                    SolarInitDate(Year(d1), Month(d1), Day(d1))
+                    SolarInitDate(Year(d1), Month(d1), DateAndTime.Day(d1))
                 End If
             Else
                 ' The lookup ignores IsLeap, so a leap month matches the same entries as its
@@ -389,7 +389,7 @@ Partial Public Class UCnCalendar
     ''' </summary>
     Public Function IsToday(ByVal y As Integer, ByVal m As Integer, ByVal d As Integer) As Boolean
         If Year(Today) = y And Month(Today) = m And _
-            Day(Today) = d Then
+            DateAndTime.Day(Today) = d Then
             IsToday = True
         Else
             IsToday = False
@@ -836,7 +836,7 @@ Partial Public Class UCnCalendar
 
         mvarSolarYear = Year(mvarDate)
         mvarSolarMonth = Month(mvarDate)
-        mvarSolarDay = Day(mvarDate)
+        mvarSolarDay = DateAndTime.Day(mvarDate)
 
     End Sub
 

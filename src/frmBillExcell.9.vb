@@ -125,7 +125,7 @@ Partial Public Class frmBillExcell
                         Dim rs As IRange = wss(mNewDataSheetName).Cells(Letter(ii - 1) & "1:" & Letter(ii - 1) & (ds.Tables(0).Rows.Count + 1).ToString)
                         Dim j As Integer = 1
                         rs(0, 0).Formula = sSel & "●" & TextBoxSel.Text & "■" & (ds.Tables(0).Rows.Count + 1).ToString
-                        For Each r As Data.DataRow In ds.Tables(0).Rows
+                        For Each r As System.Data.DataRow In ds.Tables(0).Rows
                             rs(j, 0).Formula = r(sCols(1).Replace("[", "")).ToString
                             j += 1
                         Next

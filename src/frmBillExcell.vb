@@ -317,7 +317,7 @@ Partial Public Class frmBillExcell
     End Sub
 
     'Replaces cell text
-    Private Sub Replace(ByRef WorkbookView As WorkbookView)
+    Private Sub ReplaceSample(ByRef WorkbookView As WorkbookView)
         WorkbookView.GetLock()
         Try
             Dim range As IRange = WorkbookView.ActiveWorksheet.Cells

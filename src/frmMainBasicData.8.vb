@@ -56,7 +56,7 @@ Partial Public Class frmMainBasicData
     ''' </summary>
     Private Function Add_Modify_Data(ByVal TP As TableLayoutPanel, ByVal iRow As Integer) As Boolean
         Add_Modify_Data = False
-        Dim mTableDataSet As Data.DataSet
+        Dim mTableDataSet As System.Data.DataSet
         Dim IntStructure As Integer = 0
         Dim IntControlNum As Integer = 0
         Dim mInsertData() As String = Nothing
@@ -230,7 +230,7 @@ Partial Public Class frmMainBasicData
                 End If
             Next
             Dim mDs As DataSet = Nothing
-            Dim mRow As Data.DataRow = Nothing
+            Dim mRow As System.Data.DataRow = Nothing
             If mUIID = "1.2.1.10" Then
                 ' The database filter uses raw column names with quotes doubled. The DataSet
                 ' filter below uses getNowLangValue names, since the DataSet columns are addressed
@@ -395,7 +395,7 @@ Partial Public Class frmMainBasicData
     ''' </summary>
     Private Function getFieldValueBoo(ByVal Table As String, ByVal Key As String, ByVal KeyValue As String, ByVal Field As String, _
                                       ByVal FieldValue As String, ByVal s As Control, ByVal YN As String) As Boolean
-        Dim mDs As Data.DataSet
+        Dim mDs As System.Data.DataSet
         Dim mStrSql As String
         getFieldValueBoo = True
         Try

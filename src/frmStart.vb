@@ -69,7 +69,7 @@ Public Class frmStart
 
     Public Sub getTodayCal()
 
-        Dim mdb As New DBBase.DatabaseBackDo
+        Dim mdb As New DatabaseBackDo
         mdb.mType = "getTodayCal"
         mdb.mForm = Me
         mdb.startRunBGSearch()
