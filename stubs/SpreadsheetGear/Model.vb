@@ -170,14 +170,19 @@ Friend Class Workbook
         Return New DefinedName(Me, n)
     End Function
 
-    ' A range from a reference such as Sheet1!$A$1:$B$2 (the sheet part may be quoted).
+    ' A range from a reference such as Sheet1!$A$1:$B$2 (the sheet part may be quoted); Nothing when it is no range.
     Friend Function RangeOf(reference As String) As Range
         Dim f = reference.TrimStart("="c)
         Dim bang = f.LastIndexOf("!"c)
-        Dim sheetName = f.Substring(0, bang).Trim("'"c).Replace("''", "'")
-        Dim ws = SheetOf(Book.GetSheet(sheetName))
-        Dim a = Addresses.Parse(f.Substring(bang + 1))
-        Return New Range(ws, a(0), a(1), a(2), a(3))
+        If bang < 0 Then Return Nothing
+        Dim sheet = Book.GetSheet(f.Substring(0, bang).Trim("'"c).Replace("''", "'"))
+        If sheet Is Nothing Then Return Nothing
+        Try
+            Dim a = Addresses.Parse(f.Substring(bang + 1))
+            Return New Range(SheetOf(sheet), a(0), a(1), a(2), a(3))
+        Catch ex As ArgumentException
+            Return Nothing
+        End Try
     End Function
 
     ' ---- cell contents ----

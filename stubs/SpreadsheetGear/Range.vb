@@ -218,7 +218,7 @@ Friend Class Range
         Dim cell = Ws.CellAt(R1, C1, True)
         If cell.CellComment IsNot Nothing Then cell.RemoveCellComment()
         Dim drawing = If(Ws.Sheet.DrawingPatriarch, Ws.Sheet.CreateDrawingPatriarch())
-        Dim c = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, C1 + 1, R1, C1 + 4, R1 + 4))
+        Dim c = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(C1 + 1, 252), R1, Math.Min(C1 + 4, 255), Math.Min(R1 + 4, Addresses.MaxRow)))
         c.String = New HSSFRichTextString(text)
         cell.CellComment = c
         Return New Comment(Book, c)
@@ -245,15 +245,19 @@ Friend Class Range
     End Sub
 
     ' Removes validation from the cells of this range; validations covering other cells too keep those.
+    ' NPOI's RemoveDataValidation matches records loosely (not by cells or list), so all of the sheet's
+    ' validations are removed and the ones to keep are added again.
     Public Sub Delete() Implements IValidation.Delete
-        Dim helper = Ws.Sheet.GetDataValidationHelper()
         Dim mine As New CellRangeAddress(R1, R2, C1, C2)
-        For Each dv In Ws.Sheet.GetDataValidations()
-            Dim regions = dv.Regions.CellRangeAddresses
-            If Not regions.Any(Function(a) a.Intersects(mine)) Then Continue For
+        Dim all = Ws.Sheet.GetDataValidations()
+        If Not all.Any(Function(dv) dv.Regions.CellRangeAddresses.Any(Function(a) a.Intersects(mine))) Then Return
+        For Each dv In all
             Ws.Sheet.RemoveDataValidation(dv)
+        Next
+        Dim helper = Ws.Sheet.GetDataValidationHelper()
+        For Each dv In all
             Dim rest As New CellRangeAddressList()
-            For Each a In regions
+            For Each a In dv.Regions.CellRangeAddresses
                 If Not a.Intersects(mine) Then
                     rest.AddCellRangeAddress(a)
                     Continue For
@@ -270,6 +274,9 @@ Friend Class Range
             kept.ShowErrorBox = dv.ShowErrorBox
             kept.EmptyCellAllowed = dv.EmptyCellAllowed
             kept.SuppressDropDownArrow = dv.SuppressDropDownArrow
+            kept.ShowPromptBox = dv.ShowPromptBox
+            If dv.ErrorBoxTitle IsNot Nothing OrElse dv.ErrorBoxText IsNot Nothing Then kept.CreateErrorBox(dv.ErrorBoxTitle, dv.ErrorBoxText)
+            If dv.PromptBoxTitle IsNot Nothing OrElse dv.PromptBoxText IsNot Nothing Then kept.CreatePromptBox(dv.PromptBoxTitle, dv.PromptBoxText)
             Ws.Sheet.AddValidationData(kept)
         Next
     End Sub

@@ -50,6 +50,9 @@ Namespace Windows.Forms
         Private _tabsKey As String
         Private _merged As New List(Of CellRangeAddress)
         Private _editing As New Point(-1, -1)
+        Private _dragFrom As New Point(-1, -1)
+        Private _dragRect As Rectangle
+        Private _selectionPending As Boolean
 
         Public Sub New()
             _set = New WorkbookSet(CultureInfo.CurrentCulture)
@@ -75,10 +78,11 @@ Namespace Windows.Forms
             AddHandler _grid.CellValuePushed, AddressOf GridValuePushed
             AddHandler _grid.CellBeginEdit, AddressOf GridBeginEdit
             AddHandler _grid.CellEndEdit, AddressOf GridEndEdit
-            AddHandler _grid.CellFormatting, AddressOf GridFormatting
             AddHandler _grid.CellPainting, AddressOf GridPainting
             AddHandler _grid.SelectionChanged, AddressOf GridSelectionChanged
             AddHandler _grid.CellMouseDown, AddressOf GridMouseDown
+            AddHandler _grid.CellMouseMove, AddressOf GridMouseMove
+            AddHandler _grid.MouseUp, AddressOf GridMouseUp
             AddHandler _grid.ColumnWidthChanged, AddressOf GridColumnWidthChanged
             RefreshView()
         End Sub
@@ -318,9 +322,17 @@ Namespace Windows.Forms
             RaiseEvent ActiveTabChanged(Me, New ActiveTabChangedEventArgs())
         End Sub
 
+        ' The grid reports a change for each cell it selects or clears; the selection is taken once they are done.
         Private Sub GridSelectionChanged(sender As Object, e As EventArgs)
+            If _syncing OrElse _dragFrom.X >= 0 OrElse _selectionPending Then Return
+            _selectionPending = True
+            BeginInvoke(New MethodInvoker(AddressOf TakeGridSelection))
+        End Sub
+
+        Private Sub TakeGridSelection()
+            _selectionPending = False
             Dim ws = Sheet
-            If _syncing OrElse ws Is Nothing OrElse _grid.CurrentCell Is Nothing Then Return
+            If _syncing OrElse _dragFrom.X >= 0 OrElse ws Is Nothing OrElse _grid.CurrentCell Is Nothing Then Return
             Dim s = GridSelection()
             ws.SelR1 = s.Top : ws.SelC1 = s.Left : ws.SelR2 = s.Bottom - 1 : ws.SelC2 = s.Right - 1
             ws.ActRow = _grid.CurrentCell.RowIndex : ws.ActCol = _grid.CurrentCell.ColumnIndex
@@ -332,6 +344,40 @@ Namespace Windows.Forms
             If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso Not _grid(e.ColumnIndex, e.RowIndex).Selected Then
                 _grid.CurrentCell = _grid(e.ColumnIndex, e.RowIndex)
             End If
+        End Sub
+
+        ' Dragging with the left button selects from the cell where it began to the cell under the mouse
+        ' (Mono's grid does not do this itself, and goes back to one cell when the button is released).
+        Private Sub GridMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs)
+            If e.Button <> MouseButtons.Left OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _grid.CurrentCell Is Nothing OrElse _grid.IsCurrentCellInEditMode Then Return
+            If _dragFrom.X < 0 Then _dragFrom = New Point(_grid.CurrentCell.ColumnIndex, _grid.CurrentCell.RowIndex)
+            Dim target = Rectangle.FromLTRB(Math.Min(_dragFrom.X, e.ColumnIndex), Math.Min(_dragFrom.Y, e.RowIndex), Math.Max(_dragFrom.X, e.ColumnIndex) + 1, Math.Max(_dragFrom.Y, e.RowIndex) + 1)
+            If target <> _dragRect Then
+                _dragRect = target
+                ShowDrag()
+            End If
+        End Sub
+
+        Private Sub GridMouseUp(sender As Object, e As MouseEventArgs)
+            If _dragFrom.X < 0 Then Return
+            BeginInvoke(New MethodInvoker(Sub()
+                                              ShowDrag()
+                                              _dragFrom = New Point(-1, -1)
+                                              _dragRect = Rectangle.Empty
+                                          End Sub))
+        End Sub
+
+        Private Sub ShowDrag()
+            Dim ws = Sheet
+            ws.SelR1 = _dragRect.Top : ws.SelC1 = _dragRect.Left : ws.SelR2 = _dragRect.Bottom - 1 : ws.SelC2 = _dragRect.Right - 1
+            ws.ActRow = _dragFrom.Y : ws.ActCol = _dragFrom.X
+            _syncing = True
+            Try
+                ShowSelection(ws)
+            Finally
+                _syncing = False
+            End Try
+            SelectionMayHaveChanged(ws)
         End Sub
 
         Private Sub GridValueNeeded(sender As Object, e As DataGridViewCellValueEventArgs)
@@ -373,11 +419,7 @@ Namespace Windows.Forms
             Sheet.Sheet.SetColumnWidth(e.Column.Index, Math.Min(255 * 256, e.Column.Width * 256 \ 7))
         End Sub
 
-        Private Sub GridFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
-            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then ApplyStyle(e.RowIndex, e.ColumnIndex, e.CellStyle)
-        End Sub
-
-        ' Font, colours, alignment and wrapping of a cell of the active sheet.
+        ' Font and colours of a cell of the active sheet.
         Private Sub ApplyStyle(r As Integer, c As Integer, style As DataGridViewCellStyle)
             Dim ws = Sheet
             Dim cell = ws.CellAt(r, c, False)
@@ -390,8 +432,6 @@ Namespace Windows.Forms
                 Dim back = b.ToColor(st.FillForegroundColor)
                 If Not back.IsEmpty Then style.BackColor = back
             End If
-            style.Alignment = Alignment(cell)
-            style.WrapMode = If(st.WrapText, DataGridViewTriState.True, DataGridViewTriState.False)
         End Sub
 
         Private Shared Function Alignment(cell As NP.ICell) As DataGridViewContentAlignment
@@ -408,17 +448,17 @@ Namespace Windows.Forms
             Return CType(1 << (v * 4 + h), DataGridViewContentAlignment)
         End Function
 
-        ' Draws merged cells as one (the top-left cell's text over the whole area) and the cells' own borders.
+        ' Cells are drawn here (Mono's grid leaves out the text of rows lower than its default): background,
+        ' grid lines, the text formatted and aligned (a merged area's text over the whole area) and the cell's borders.
         Private Sub GridPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
-            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim ws = Sheet
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse ws Is Nothing Then Return
+            Dim g = e.Graphics, cb = e.CellBounds
             Dim m = _merged.FirstOrDefault(Function(a) a.IsInRange(e.RowIndex, e.ColumnIndex))
-            Dim cell = ws.CellAt(e.RowIndex, e.ColumnIndex, False)
+            Dim area = cb
             If m Is Nothing Then
-                If cell Is Nothing OrElse Not HasBorders(cell.CellStyle) Then Return
-                e.Paint(e.ClipBounds, DataGridViewPaintParts.All)
+                m = New CellRangeAddress(e.RowIndex, e.RowIndex, e.ColumnIndex, e.ColumnIndex)
             Else
-                Dim area = e.CellBounds
                 For c = m.FirstColumn To m.LastColumn
                     If c >= _grid.ColumnCount OrElse Not _grid.Columns(c).Visible Then Continue For
                     If c < e.ColumnIndex Then area.X -= _grid.Columns(c).Width
@@ -429,37 +469,33 @@ Namespace Windows.Forms
                     If r < e.RowIndex Then area.Y -= _grid.Rows(r).Height
                     If r <> e.RowIndex Then area.Height += _grid.Rows(r).Height
                 Next
-                Dim style As New DataGridViewCellStyle(e.CellStyle)
-                ApplyStyle(m.FirstRow, m.FirstColumn, style)
-                Dim selected = (e.State And DataGridViewElementStates.Selected) <> 0
-                Using back As New SolidBrush(If(selected, style.SelectionBackColor, style.BackColor))
-                    e.Graphics.FillRectangle(back, e.CellBounds)
-                End Using
-                If _grid.CellBorderStyle <> DataGridViewCellBorderStyle.None Then
-                    Using p As New Pen(_grid.GridColor)
-                        Dim cb = e.CellBounds
-                        If e.ColumnIndex = m.LastColumn Then e.Graphics.DrawLine(p, cb.Right - 1, cb.Top, cb.Right - 1, cb.Bottom - 1)
-                        If e.RowIndex = m.LastRow Then e.Graphics.DrawLine(p, cb.Left, cb.Bottom - 1, cb.Right - 1, cb.Bottom - 1)
-                    End Using
-                End If
-                Dim top = ws.CellAt(m.FirstRow, m.FirstColumn, False)
-                If top IsNot Nothing Then
-                    Dim clip = e.Graphics.Clip
-                    e.Graphics.SetClip(e.CellBounds)
-                    DrawText(e.Graphics, ws.Owner.Text(top), style.Font, If(selected, style.SelectionForeColor, style.ForeColor), area, Alignment(top), top.CellStyle.WrapText)
-                    e.Graphics.Clip = clip
-                End If
             End If
-            If cell IsNot Nothing Then DrawBorders(e.Graphics, e.CellBounds, cell.CellStyle, ws.Owner)
+            Dim style As New DataGridViewCellStyle(e.CellStyle)
+            ApplyStyle(m.FirstRow, m.FirstColumn, style)
+            Dim selected = (e.State And DataGridViewElementStates.Selected) <> 0
+            Using back As New SolidBrush(If(selected, style.SelectionBackColor, style.BackColor))
+                g.FillRectangle(back, cb)
+            End Using
+            If _grid.CellBorderStyle <> DataGridViewCellBorderStyle.None Then
+                Using p As New Pen(_grid.GridColor)
+                    If e.ColumnIndex = m.LastColumn Then g.DrawLine(p, cb.Right - 1, cb.Top, cb.Right - 1, cb.Bottom - 1)
+                    If e.RowIndex = m.LastRow Then g.DrawLine(p, cb.Left, cb.Bottom - 1, cb.Right - 1, cb.Bottom - 1)
+                End Using
+            End If
+            Dim top = ws.CellAt(m.FirstRow, m.FirstColumn, False)
+            If top IsNot Nothing AndAlso _editing <> New Point(e.ColumnIndex, e.RowIndex) Then
+                Dim clip = g.Clip
+                g.SetClip(cb)
+                DrawText(g, ws.Owner.Text(top), style.Font, If(selected, style.SelectionForeColor, style.ForeColor), area, Alignment(top), top.CellStyle.WrapText)
+                g.Clip = clip
+            End If
+            Dim cell = ws.CellAt(e.RowIndex, e.ColumnIndex, False)
+            If cell IsNot Nothing Then DrawBorders(g, cb, cell.CellStyle, ws.Owner, m, e.RowIndex, e.ColumnIndex)
             e.Handled = True
         End Sub
 
-        Private Shared Function HasBorders(st As NP.ICellStyle) As Boolean
-            Return st.BorderTop <> NP.BorderStyle.None OrElse st.BorderBottom <> NP.BorderStyle.None OrElse
-                   st.BorderLeft <> NP.BorderStyle.None OrElse st.BorderRight <> NP.BorderStyle.None
-        End Function
-
-        Private Shared Sub DrawBorders(g As Graphics, r As Rectangle, st As NP.ICellStyle, b As Workbook)
+        ' The cell's own borders; inside a merged area m only the area's outer edges are drawn.
+        Private Shared Sub DrawBorders(g As Graphics, r As Rectangle, st As NP.ICellStyle, b As Workbook, m As CellRangeAddress, row As Integer, col As Integer)
             Dim line = Sub(kind As NP.BorderStyle, colorIndex As Short, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
                            If kind = NP.BorderStyle.None Then Return
                            Dim color = b.ToColor(colorIndex)
@@ -468,10 +504,10 @@ Namespace Windows.Forms
                                g.DrawLine(p, x1, y1, x2, y2)
                            End Using
                        End Sub
-            line(st.BorderTop, st.TopBorderColor, r.Left, r.Top, r.Right - 1, r.Top)
-            line(st.BorderBottom, st.BottomBorderColor, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1)
-            line(st.BorderLeft, st.LeftBorderColor, r.Left, r.Top, r.Left, r.Bottom - 1)
-            line(st.BorderRight, st.RightBorderColor, r.Right - 1, r.Top, r.Right - 1, r.Bottom - 1)
+            If row = m.FirstRow Then line(st.BorderTop, st.TopBorderColor, r.Left, r.Top, r.Right - 1, r.Top)
+            If row = m.LastRow Then line(st.BorderBottom, st.BottomBorderColor, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1)
+            If col = m.FirstColumn Then line(st.BorderLeft, st.LeftBorderColor, r.Left, r.Top, r.Left, r.Bottom - 1)
+            If col = m.LastColumn Then line(st.BorderRight, st.RightBorderColor, r.Right - 1, r.Top, r.Right - 1, r.Bottom - 1)
         End Sub
 
         Private Shared Sub DrawText(g As Graphics, text As String, font As Font, color As Color, area As RectangleF, align As DataGridViewContentAlignment, wrap As Boolean)
@@ -547,23 +583,44 @@ Namespace Windows.Forms
                         For i = 0 To b.Book.NumberOfSheets - 1
                             If b.Book.IsSheetHidden(i) OrElse b.Book.IsSheetVeryHidden(i) Then Continue For
                             Dim s = b.Book.GetSheetAt(i)
-                            If s.PhysicalNumberOfRows = 0 Then Continue For
-                            Dim lastCol = 0
+                            ' The printed area ends at the last cell with contents, borders or a fill.
+                            Dim lastRow = -1, lastCol = -1
                             For Each r As NP.IRow In s
-                                lastCol = Math.Max(lastCol, r.LastCellNum - 1)
+                                For Each c In r.Cells
+                                    Dim st = c.CellStyle
+                                    If c.CellType <> NP.CellType.Blank OrElse st.FillPattern <> NP.FillPattern.NoFill OrElse st.BorderTop <> NP.BorderStyle.None OrElse
+                                       st.BorderBottom <> NP.BorderStyle.None OrElse st.BorderLeft <> NP.BorderStyle.None OrElse st.BorderRight <> NP.BorderStyle.None Then
+                                        lastRow = Math.Max(lastRow, c.RowIndex)
+                                        lastCol = Math.Max(lastCol, c.ColumnIndex)
+                                    End If
+                                Next
                             Next
+                            If lastRow < 0 Then Continue For
                             For Each m In s.MergedRegions
+                                lastRow = Math.Max(lastRow, m.LastRow)
                                 lastCol = Math.Max(lastCol, m.LastColumn)
                             Next
                             Dim sh = s
                             For Each cb In bands(0, lastCol, Function(c) colWidth(sh, c), bounds.Width)
-                                For Each rb In bands(0, s.LastRowNum, Function(r) rowHeight(sh, r), bounds.Height)
+                                For Each rb In bands(0, lastRow, Function(r) rowHeight(sh, r), bounds.Height)
                                     pages.Add(New PageBlock With {.Sheet = s, .R1 = rb(0), .R2 = rb(1), .C1 = cb(0), .C2 = cb(1)})
                                 Next
                             Next
                         Next
                     End If
-                    If pages.Count > 0 Then DrawPage(e.Graphics, b, pages(index), bounds, colWidth, rowHeight)
+                    If pages.Count > 0 Then
+                        ' Drawn on a 300 dpi picture of the page first: Mono's printer graphics leave out text
+                        ' that is laid out in a rectangle or clipped.
+                        Using picture As New Bitmap(bounds.Width * 3, bounds.Height * 3)
+                            picture.SetResolution(100, 100)
+                            Using pg = Graphics.FromImage(picture)
+                                pg.ScaleTransform(3, 3)
+                                pg.TranslateTransform(-bounds.Left, -bounds.Top)
+                                DrawPage(pg, b, pages(index), bounds, colWidth, rowHeight)
+                            End Using
+                            e.Graphics.DrawImage(picture, bounds)
+                        End Using
+                    End If
                     index += 1
                     e.HasMorePages = index < pages.Count
                 End Sub
@@ -610,7 +667,7 @@ Namespace Windows.Forms
                     Dim fore = b.ToColor(f.Color)
                     Dim textCell = cell
                     If Not area.IsEmpty Then texts.Add(Sub() DrawText(g, b.Text(textCell), b.GdiFont(f), If(fore.IsEmpty, Color.Black, fore), area, Alignment(textCell), st.WrapText))
-                    DrawBorders(g, Rectangle.Round(rect), st, b)
+                    DrawBorders(g, Rectangle.Round(rect), st, b, If(m, New CellRangeAddress(r, r, c, c)), r, c)
                 Next
             Next
             texts.ForEach(Sub(a) a())

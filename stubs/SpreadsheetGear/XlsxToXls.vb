@@ -117,7 +117,7 @@ Friend Module XlsxToXls
                     End Select
                     If c.CellComment IsNot Nothing Then
                         If drawing Is Nothing Then drawing = d.CreateDrawingPatriarch()
-                        Dim cm = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, c.ColumnIndex + 1, r.RowNum, c.ColumnIndex + 4, r.RowNum + 4))
+                        Dim cm = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(c.ColumnIndex + 1, 252), r.RowNum, Math.Min(c.ColumnIndex + 4, 255), Math.Min(r.RowNum + 4, 65535)))
                         cm.String = New HSSFRichTextString(c.CellComment.String.String)
                         cm.Author = c.CellComment.Author
                         cm.Visible = c.CellComment.Visible
