@@ -2,6 +2,17 @@ Partial Public Class frmBillExcell
     Inherits WeifenLuo.WinFormsUI.DockContent
 
     Private components As System.ComponentModel.IContainer
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
     Friend WithEvents TDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MBLXToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TDRQToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
