@@ -77,7 +77,7 @@ Partial Public Class DataConfig
 #End Region
 
 #Region "按钮事件"
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Try
             ' The sort value is RowCount - 1, taken before the add. With a placeholder row that is
             ' the number of data rows, so 3 existing rows plus the placeholder give the new row
@@ -89,7 +89,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
             ' A null CurrentCell, or removing the uncommitted new row, throws. The Catch then
             ' leaves the grid as it was.
@@ -102,7 +102,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub DVQuery_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVQuery_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVQuery.CellClick
         Try
             ' Clearing the grid's child controls drops any floating editor when the user moves to
             ' another cell.
@@ -112,7 +112,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub DVQuery_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVQuery_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVQuery.CellDoubleClick
         Try
             ' The last row is the new-row placeholder. Double-clicking it only closes the editor.
             If e.RowIndex = DVQuery.RowCount - 1 Then
@@ -188,14 +188,14 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub DVQuery_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVQuery_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVQuery.CellEnter
         Try
             DVQuery.Controls.Clear()
         Catch ex As Exception
 
         End Try
     End Sub
-    Private Sub ComboBoxCompare_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxCompare_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxCompare.SelectedIndexChanged
         Try
             ' A non-Nothing Tag means the editor is still being set up.
             If ComboBoxCompare.Tag IsNot Nothing Then
@@ -300,13 +300,13 @@ Partial Public Class DataConfig
         setDVChartWidth()
     End Sub
 
-    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         DVChart_BindData()
         ' Button27 is enabled only after the charts have been loaded.
         Button27.Enabled = True
     End Sub
 
-    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
         Try
             ' New charts default to BarChart with SumValue. The sort value follows the same
             ' counting as the query grid.
@@ -317,7 +317,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
         Try
             If DVChart.CurrentCell.RowIndex >= 0 Then
                 DVChart.Rows.RemoveAt(DVChart.CurrentCell.RowIndex)
@@ -331,11 +331,11 @@ Partial Public Class DataConfig
 #End Region
 
 #Region "DataGridView双击事件"
-    Private Sub DVChart_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVChart_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVChart.CellContentClick
 
     End Sub
 
-    Private Sub DVChart_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVChart_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVChart.CellDoubleClick
         Try
             ' The last row is the new-row placeholder, where no editor opens.
             If e.RowIndex = DVChart.RowCount - 1 Then
@@ -385,7 +385,7 @@ Partial Public Class DataConfig
     End Sub
 
 
-    Private Sub DVChart_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVChart_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVChart.CellEnter
         Try
             DVChart.Controls.Clear()
         Catch ex As Exception
@@ -393,13 +393,13 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub DVChart_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DVChart_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DVChart.DoubleClick
     End Sub
 
 
 #End Region
 
-    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
         ' The button stays disabled while saving so a second click cannot start another delete and
         ' insert. Every path that leaves the method re-enables it.
         Button26.Enabled = False
@@ -443,7 +443,7 @@ Partial Public Class DataConfig
     End Sub
 
 
-    Private Sub ComboBoxChartType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxChartType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxChartType.SelectedIndexChanged
         Try
             ' A non-Nothing Tag means the editor is still being set up, so no value is written.
             If ComboBoxChartType.Tag Is Nothing Then
@@ -457,7 +457,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub ComboBoxDataType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxDataType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxDataType.SelectedIndexChanged
         Try
             If ComboBoxDataType.Tag Is Nothing Then
             Else
@@ -474,7 +474,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub ComboBoxChartField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxChartField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxChartField.SelectedIndexChanged
         Try
             If ComboBoxChartField.Tag Is Nothing Then
             Else

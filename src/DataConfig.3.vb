@@ -99,11 +99,11 @@ Partial Public Class DataConfig
         setDVNewWidth()
     End Sub
 
-    Private Sub Button13_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button13_Click(sender As System.Object, e As System.EventArgs) Handles Button13.Click
         DVNew_BindData()
     End Sub
 
-    Private Sub Button15_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button15_Click(sender As System.Object, e As System.EventArgs) Handles Button15.Click
         'DVNew 添加行
 
         If Me.ComboBoxNewTable.Text.Trim = "" Then
@@ -131,12 +131,12 @@ Partial Public Class DataConfig
     End Sub
 
 
-    Private Sub ComboBoxNewTable_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub ComboBoxNewTable_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxNewTable.SelectedIndexChanged
         If ComboBoxNewTable.Tag Is Nothing Then
         End If
     End Sub
 
-    Private Sub DVNew_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVNew_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVNew.CellClick
         Try
             DVNew.Controls.Clear()
         Catch ex As Exception
@@ -145,15 +145,15 @@ Partial Public Class DataConfig
     End Sub
 
 
-    Private Sub DVNew_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVNew_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVNew.CellContentClick
 
     End Sub
 
-    Private Sub DVNew_CellContentDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVNew_CellContentDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVNew.CellContentDoubleClick
 
     End Sub
 
-    Private Sub DVNew_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVNew_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVNew.CellDoubleClick
         Try
             ' The last row gets no editor, and any floating editor is removed.
             If e.RowIndex = (DVNew.RowCount - 1) Then
@@ -265,9 +265,11 @@ Partial Public Class DataConfig
         ds = AppDB.getDataSet(sysParams, sSQL, G_WS)
         ' If no DataSet comes back, the combo keeps its previous list.
         If (Not ds Is Nothing) Then
-            Me.ComboBoxAssData.DataSource = ds.Tables(0)
+            ' The members come first: binding selects the first source, and the grid takes its
+            ' name and ID, not the row object's text.
             Me.ComboBoxAssData.DisplayMember = "BD_NAME"
             Me.ComboBoxAssData.ValueMember = "BD_ID"
+            Me.ComboBoxAssData.DataSource = ds.Tables(0)
         End If
     End Sub
 
@@ -367,7 +369,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub Button30_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button30_Click(sender As System.Object, e As System.EventArgs) Handles Button30.Click
         'DVDel 添加行
 
         If TextEditorControlDel.Text.Trim = "" Then
@@ -386,7 +388,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub Button29_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button29_Click(sender As System.Object, e As System.EventArgs) Handles Button29.Click
         'DVDel 删除行
         Try
             If Me.DVDel.CurrentCell.RowIndex < 0 Then
@@ -399,11 +401,11 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button28_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button28_Click(sender As System.Object, e As System.EventArgs) Handles Button28.Click
         DVDel_BindData()
     End Sub
 
-    Private Sub Button31_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button31_Click(sender As System.Object, e As System.EventArgs) Handles Button31.Click
         '确定
         Try
             ' Saving replaces the whole set. Every TB_DEL row for this UIID is deleted first, and
@@ -443,7 +445,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub DVDel_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVDel_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVDel.CellClick
         '单击DVDel 显示TextEditorControlDel
         Try
             TextEditorControlDel.Text = DVDel.Rows(DVDel.CurrentCell.RowIndex).Cells(1).Value.ToString
@@ -453,7 +455,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub ComboBoxDelField_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub ComboBoxDelField_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxDelField.SelectedIndexChanged
         ' The delete template is built only when Tag is non-Nothing. It uses the chosen table, the
         ' field and the TextBox2 value.
         If ComboBoxDelField.Tag Is Nothing Then Exit Sub
@@ -464,7 +466,7 @@ Partial Public Class DataConfig
 #End Region
 
 #Region "基础信息"
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Try
             ' Saves the base settings first. Button2_Click catches its own errors, so the query
             ' below still runs if saving fails.
@@ -486,7 +488,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         '保存基础数据
 
         Me.Button2.Enabled = False
@@ -535,7 +537,7 @@ Partial Public Class DataConfig
     End Sub
 #End Region
 
-    Private Sub ComboBoxYN_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub ComboBoxYN_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxYN.SelectedIndexChanged
         Try
             If ComboBoxYN.Tag Is Nothing = False Then Exit Sub
             ' Dispatches on the tab caption text, so renaming a tab stops its branch from running.

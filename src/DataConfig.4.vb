@@ -8,7 +8,7 @@ Partial Public Class DataConfig
     Friend WithEvents Button16 As System.Windows.Forms.ToolStripButton
 
 #Region "下拉选择值"
-    Private Sub ComboBoxField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxField.SelectedIndexChanged
         Try
             ' A non-Nothing Tag makes this handler do nothing, so code that fills or moves the
             ' combo can set Tag to keep the change out of the grid.
@@ -57,7 +57,7 @@ Partial Public Class DataConfig
 
     End Sub
     '=================================================================================================================================================
-    Private Sub ComboBoxType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxType.SelectedIndexChanged
         Try
             If ComboBoxType.Tag IsNot Nothing Then Exit Sub
             Select Case tabControlMain.SelectedTab.Text
@@ -90,7 +90,7 @@ Partial Public Class DataConfig
     End Sub
 
     '刷新列表
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Try
 
             '计算有多少个选定的数值等于
@@ -128,7 +128,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
         Try
             If DVMtList.CurrentCell.RowIndex >= 0 Then
                 Dim num As Integer = DVMtList.CurrentCell.RowIndex
@@ -144,7 +144,7 @@ Partial Public Class DataConfig
     End Sub
 
     '清空列表
-    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         Try
             If MsgBox("您确定要删除所有数据吗？", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "系统提示") = MsgBoxResult.Yes Then
                 ' This removes every TB_FIELD row for this UI. Quotes are doubled so that, for
@@ -158,7 +158,7 @@ Partial Public Class DataConfig
     End Sub
 
     '增加列表
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             ' The defaults are type Text, flag Y, column 4 set to the field-combo item count minus
             ' one, white on black, "N", and an index equal to RowCount taken before the add.
@@ -170,7 +170,7 @@ Partial Public Class DataConfig
     End Sub
 
     '保存列表
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' The list is saved before the parent is flagged and its background run started, so the
         ' run sees the saved fields.
         Button5_Click(sender, e)
@@ -180,7 +180,7 @@ Partial Public Class DataConfig
         End If
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         If mfrmMainBasicData IsNot Nothing Then
             If mfrmMainBasicData.TBQuery.Checked = False Then
                 mfrmMainBasicData.TBQuery.Checked = True
@@ -190,7 +190,7 @@ Partial Public Class DataConfig
         Button8_Click(sender, e)
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' The button stays disabled while saving and is re-enabled on every exit path.
         Button8.Enabled = False
         Try
@@ -240,7 +240,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub ComboBoxAssData_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxAssData_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxAssData.SelectedIndexChanged
         Try
             If ComboBoxAssData.Tag IsNot Nothing Then Exit Sub
             Select Case tabControlMain.SelectedTab.Text
@@ -266,7 +266,7 @@ Partial Public Class DataConfig
     End Sub
 
 
-    Private Sub ComboBoxControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxControl.SelectedIndexChanged
         Try
             If ComboBoxControl.Tag IsNot Nothing Then Exit Sub
             Select Case tabControlMain.SelectedTab.Text
@@ -292,7 +292,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub ComboBoxData_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxData_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxData.SelectedIndexChanged
         Try
             If ComboBoxData.Tag IsNot Nothing Then Exit Sub
             ' This always writes to the query grid, whatever tab is showing.
@@ -303,7 +303,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub ComboBoxTable_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxTable_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxTable.SelectedIndexChanged
         Try
             If ComboBoxTable.Tag IsNot Nothing Then Exit Sub
             Select Case tabControlMain.SelectedTab.Text
@@ -318,7 +318,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub CBFiled_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CBFiled_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBFiled.SelectedIndexChanged
         Try
             If CBFiled.Tag IsNot Nothing Then Exit Sub
             ' This always writes to the query grid, whatever tab is showing.
@@ -331,7 +331,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         Try
             If DVNew.CurrentCell.RowIndex >= 0 Then
                 DVNew.Rows.RemoveAt(DVNew.CurrentCell.RowIndex)
@@ -344,7 +344,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
 
         Button16_Click(sender, e)
         If mfrmMainBasicData IsNot Nothing Then
@@ -355,7 +355,7 @@ Partial Public Class DataConfig
 
     End Sub
 
-    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         Button16.Enabled = False
         Try
             ' This delete runs before anything is checked, so saving with only the new-row
@@ -418,7 +418,7 @@ Partial Public Class DataConfig
         End Try
         Button16.Enabled = True
     End Sub
-    Private Sub ComboBoxNewControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxNewControl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxNewControl.SelectedIndexChanged
         Try
             If ComboBoxNewControl.Tag IsNot Nothing Then Exit Sub
             Select Case tabControlMain.SelectedTab.Text
@@ -440,7 +440,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub ComboBoxNewField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxNewField_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxNewField.SelectedIndexChanged
         Try
             If ComboBoxNewField.Tag IsNot Nothing Then Exit Sub
 
@@ -453,12 +453,12 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
         Button26_Click(sender, e)
 
     End Sub
 
-    Private Sub DVMtList_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVMtList_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVMtList.CellContentClick
 
     End Sub
 

@@ -90,8 +90,96 @@ Partial Public Class DataConfig
     Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
 
-    Public Sub showDataConfig()
-        Throw New NotImplementedException()
+    Public Sub New()
+        InitializeComponent()
     End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Loads the screen mUIID into every tab: its TB_SQL row, the tables and views of the
+    ''' database, the fields its SQL returns (as "name|caption" in the field pickers), then the
+    ''' column, query, chart, add/edit and delete grids.
+    ''' </summary>
+    Public Sub showDataConfig()
+        Try
+            TextBoxUIID.Text = mUIID
+            conn = New System.Data.OleDb.OleDbConnection(sysParams(2))
+            ini_DVMtList() : ini_DVQuery() : ini_DVChart() : ini_DVNew() : ini_DVDel()
+            filllistboxwithcolors()
+            Dim ds As DataSet = Nothing
+            texteditor1.Text = getTSQL(mUIID, ds)
+            If ds.Tables(0).Rows.Count > 0 Then
+                With ds.Tables(0).Rows(0)
+                    CheckBox1.Tag = .Item("BS_ROlE_ACTIVE").ToString
+                    CheckBox1.Checked = (CheckBox1.Tag = "Y")
+                    ComboBoxObjectDept.Text = .Item("BS_ROlE_DEPT").ToString
+                    ComboBox2.Text = .Item("BS_ROlE_PROJ").ToString
+                    ComboBox3.Text = .Item("BS_ROlE_HSS").ToString
+                    ComboBox4.Text = .Item("BS_ROlE_TEMPLATE").ToString
+                End With
+            End If
+            conn.Open()
+            For Each row As DataRow In conn.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, Nothing}).Rows
+                If row("TABLE_TYPE").ToString = "VIEW" Then
+                    ComboBoxView.Items.Add(row("TABLE_NAME").ToString)
+                Else
+                    ComboBoxTable.Items.Add(row("TABLE_NAME").ToString)
+                    ComboBoxNewTable.Items.Add(row("TABLE_NAME").ToString)
+                    ComboBoxDelTable.Items.Add(row("TABLE_NAME").ToString)
+                End If
+            Next
+            conn.Close()
+            ' A reference list only: the Tag keeps a pick out of the grids.
+            ComboBoxTable.Tag = ""
+            ComboBoxNewField.Items.Clear()
+            Try
+                Dim sSQL As String = texteditor1.Text
+                getGdimValue(sSQL, "", "")
+                If sSQL.Trim <> "" Then
+                    For Each col As DataColumn In AppDB.getDataSet(sysParams, sSQL, G_WS).Tables(0).Columns
+                        ComboBoxField.Items.Add(col.ColumnName & "|" & getSigleFiledLang(col.ColumnName))
+                        ComboBoxNewField.Items.Add(col.ColumnName & "|" & getSigleFiledLang(col.ColumnName))
+                        For Each c As Object In New Object() {ComboBoxNewKey, ComboBoxModfield, ComboBoxDelField, ComboBoxObjectDept, ComboBox2, ComboBox3, ComboBox4}
+                            c.Items.Add(col.ColumnName)
+                        Next
+                    Next
+                End If
+            Catch ex As Exception
+                ShowStandardError(ex, "showDataConfig")
+            End Try
+            ' From here on, picking a key field writes the delete statement template.
+            ComboBoxDelField.Tag = ""
+            DVMtList_BindData() : DVQuery_BindData() : DVChart_BindData() : DVNew_BindData() : DVDel_BindData()
+        Catch ex As Exception
+            ShowStandardError(ex, "showDataConfig")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' "增加辅数" on the column, query and add/edit tabs: keeps the lookup sources (TB_ASS_DATA)
+    ''' that the query and add/edit fields of a list control pick from.
+    ''' </summary>
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click, Button20.Click, Button22.Click
+        Dim frm As New frmAssData
+        frm.ShowDialog()
+    End Sub
+
+    ' This control's own paths for two modFunction helpers: a field's caption from the language
+    ' table, and the $G_ variables of a screen's SQL replaced in place.
+    Private Function getSigleFiledLang(ByVal field As String) As String
+        Return get_Lang(field, mUIID, "")
+    End Function
+
+    Private Function getGdimValue(ByRef sql As String, ByVal billId As String, ByVal x As String) As String
+        sql = Replace(Replace(Replace(sql, "$G_SITE", sysParams(0)), "$G_HS", sysParams(5)), "$G_USER", sysParams(1))
+        Return sql
+    End Function
 
 End Class

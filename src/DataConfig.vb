@@ -184,9 +184,9 @@ Partial Public Class DataConfig
                     s1(jj, 9) = "BF_INDEX〓" & icsd
                 Next
                 Call AddNew(sysParams, "TB_FIELD", "BF_ID", s1, True, G_WS)
-                ' This reloads from the table and only stops recursing once TB_FIELD returns rows
-                ' for mUIID.
-                DVMtList_BindData()
+                ' This reloads the rows just made. With no field to make them from, nothing was
+                ' added and a reload would only come back here.
+                If s1 IsNot Nothing Then DVMtList_BindData()
                 ' The inner call has already set mBooSize and the widths, so this call stops here.
                 Exit Sub
             Catch ex As Exception
@@ -198,7 +198,7 @@ Partial Public Class DataConfig
         setWidth()
     End Sub
 
-    Private Sub DVMtList_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVMtList_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVMtList.CellClick
 
         Try
             ' Removing the child controls hides any overlay editor left on the previous cell.
@@ -207,7 +207,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
     '点击单元格触发事件，开始编辑
-    Private Sub DVMtList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVMtList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVMtList.CellDoubleClick
         Try
             ' The last row is the new-entry row, so no editor is shown there.
             If e.RowIndex = DVMtList.RowCount - 1 Then
@@ -271,7 +271,7 @@ Partial Public Class DataConfig
         End Try
     End Sub
 
-    Private Sub DVMtList_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DVMtList_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DVMtList.CellEnter
         Try
             DVMtList.Controls.Clear()
         Catch ex As Exception
@@ -290,7 +290,7 @@ Partial Public Class DataConfig
         Next
         Me.ComboBoxColor.EndUpdate()
     End Sub
-    Private Sub ComboBoxColor_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub ComboBoxColor_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ComboBoxColor.DrawItem
         If e.Index < 0 Then
             Exit Sub
         End If
@@ -309,7 +309,7 @@ Partial Public Class DataConfig
         e.Graphics.DrawRectangle(System.Drawing.Pens.Black, r)
     End Sub
 
-    Private Sub ComboBoxColor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxColor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxColor.SelectedIndexChanged
         Try
             ' The overlay editors set Tag while they are positioned. Only changes made while Tag
             ' is Nothing are copied into the cell.
@@ -330,7 +330,7 @@ Partial Public Class DataConfig
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         '保存数据
         Button5.Enabled = False
         Try

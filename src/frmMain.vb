@@ -83,6 +83,7 @@ Public Class frmMain
         ' ShowDialog blocks until the login form closes, so get_UIds and the right-hand dock panel
         ' are only set up after login.
         loginForm.ShowDialog()
+        ToolStripButton1.Visible = (G_USER_TYPE = "root")
         get_UIds()
         Try
             Dim mfrm As New frmDockRight

@@ -44,7 +44,16 @@ Module modFunction
     End Function
 
     Public Function getTdmFiledLang(ByVal field As String, ByVal table As String) As String
-        Throw New NotImplementedException()
+        ' The caption of a table's field in the language table (GB), shown beside a picked column:
+        ' the field's row for that table (UIL_UIID) first, else any row of the field; "" if none.
+        If G_Main.UI_LANG_CS Is Nothing Then
+            G_Main.UI_LANG_CS = AppDB.getDataSet(sysParams, "SELECT UIL_SID,UIL_DESC,UIL_UIID FROM  TUI_LANG_CS WHERE (UIL_LANG = 'GB') ORDER BY UIL_UIID DESC", Nothing)
+        End If
+        Dim byField As String = "UIL_SID='" & Replace(field, "'", "''") & "'"
+        Dim rows() As DataRow = G_Main.UI_LANG_CS.Tables(0).Select(byField & " and UIL_UIID='" & Replace(table, "'", "''") & "'")
+        If rows.Length = 0 Then rows = G_Main.UI_LANG_CS.Tables(0).Select(byField)
+        If rows.Length = 0 Then Return ""
+        Return rows(0)("UIL_DESC").ToString()
     End Function
 
     Public Sub getComboValue(ByVal sysParams As String(), ByVal combo As PowerComboBox, ByVal ws As DBBase.localhost.WebService, ByVal nameField As String, ByVal valueField As String, ByVal table As String, ByVal where As String, ByVal extra As String, ByVal flag As Boolean)
