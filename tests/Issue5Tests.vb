@@ -219,4 +219,52 @@ Public Class Issue5Tests
         Assert.Equal(1, dc.DVNew.RowCount)
     End Sub
 
+    <Fact>
+    Public Sub SavingATabReplacesThatScreensRowsOnly()
+        DBBase.AppDB.ExecuteSql(sysParams, "insert into TB_QUERY (BQ_ID, BQ_UIID, BQ_FIELD, BQ_INDEX) values ('Q1', '1.2.1.1', 'DEPARTMENT_CODE', 1), ('Q2', '1.2.1.1', 'DEPARTMENT_NAME', 2), ('Q3', '1.1.1.3', 'ROLE_NAME', 1)")
+        Dim dc As DataConfig = OpenConfig("1.2.1.1")
+        dc.tabControlMain.SelectedTab = dc.TabPage3
+        Assert.Equal(3, dc.DVQuery.RowCount)
+        dc.DVQuery.CurrentCell = dc.DVQuery(1, 0)
+        dc.Button10.PerformClick()
+        dc.Button9.PerformClick()
+        Assert.Equal("DEPARTMENT_NAME", Rows("select BQ_FIELD from TB_QUERY where BQ_UIID='1.2.1.1'")(0)(0))
+        Assert.Equal(1, Rows("select * from TB_QUERY where BQ_UIID='1.2.1.1'").Count)
+        Assert.Equal(1, Rows("select * from TB_QUERY where BQ_UIID='1.1.1.3'").Count)
+    End Sub
+
+    <Fact>
+    Public Sub AScreenWithNoColumnRowsGetsThemFromItsSql()
+        OpenConfig("1.2.1.1")
+        Dim made As DataRowCollection = Rows("select BF_NAME, BF_VISUAL from TB_FIELD where BF_UIID='1.2.1.1' order by BF_NAME")
+        Assert.Equal(6, made.Count)
+        ' Visible where the SQL names the field ("order by department_code"), left out elsewhere.
+        For Each r As DataRow In made
+            Assert.Equal(If(r("BF_NAME").ToString() = "DEPARTMENT_CODE", "Y", "排除"), r("BF_VISUAL"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AScreenWhoseSqlFailsStillOpens()
+        DBBase.AppDB.ExecuteSql(sysParams, "update TB_SQL set BS_SQL='select * from TNOSUCH' where BS_UID='1.1.1.3'")
+        Dim dc As DataConfig = OpenConfig("1.1.1.3")
+        Assert.Single(Messages)
+        Assert.EndsWith("showDataConfig", Messages(0))
+        Assert.Equal("select * from TNOSUCH", dc.texteditor1.Text)
+        Assert.Equal(1, dc.DVMtList.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub APickedColumnShowsItsCaptionForThatTable()
+        DBBase.AppDB.ExecuteSql(sysParams, "insert into TUI_LANG_CS (UIL_LANG, UIL_SID, UIL_DESC, UIL_UIID) values ('GB', 'DEPARTMENT_NAME', '名称', ''), ('GB', 'DEPARTMENT_NAME', '部门名称', 'TDEPARTMENT'), ('GB', 'DEPARTMENT_ID', '编号', '')")
+        Dim ass As New frmAssData
+        ass.Show()
+        ass.ComboBoxTable.SelectedItem = "TDEPARTMENT"
+        ass.ComboBoxName.SelectedItem = "DEPARTMENT_NAME"
+        ass.ComboBoxValue.SelectedItem = "DEPARTMENT_ID"
+        Assert.Equal("部门名称", ass.Label14.Text)
+        Assert.Equal("编号", ass.Label13.Text)
+        ass.Dispose()
+    End Sub
+
 End Class
