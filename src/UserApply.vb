@@ -1,5 +1,9 @@
 ''' <summary>
 ''' The left panel's "my applications": the TUI entries, each with the DS_ID of its count query.
+''' A click opens the entry's screen as its UI_TYPE says: "I" fills a new bill from the template
+''' whose FORM_ID is UI_SID (frmBillExcell "new"), "C" designs a new template (frmBillExcell
+''' "newdesign"), any other type ("M", "P") opens the list screen of the UIID UI_SID
+''' (frmMainBasicData).
 ''' </summary>
 Public Class UserApply
     Inherits System.Windows.Forms.UserControl
@@ -16,16 +20,79 @@ Public Class UserApply
     End Sub
 
     ''' <summary>
-    ''' Lists the entries of "get_UI" (TUI rows). Each item's Tag is "UI_MID|UI_SID"; UI_SID is the
-    ''' DS_ID of the entry's count query.
+    ''' Lists the entries of "get_UI" (TUI rows), which G_Main.UIDs keeps for the role settings of
+    ''' each entry. Each item's Tag is "UI_MID|UI_SID"; UI_SID is the DS_ID of the entry's count
+    ''' query.
     ''' </summary>
     Public Sub getApplyUI(ByVal result As Object)
         Dim ds As DataSet = result
+        G_Main.UIDs = ds
         ListView1.Items.Clear()
         For Each dr As DataRow In ds.Tables(0).Select("UI_APPLY='Y'", "UI_SEQ_NO")
             Dim item As ListViewItem = ListView1.Items.Add(dr("UI_NAME").ToString)
             item.Tag = dr("UI_MID").ToString & "|" & dr("UI_SID").ToString
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Counts each entry whose DS_ID has a count query in ds (TDATA_SQL: one row, the count in
+    ''' column 0) on its own, as "getUIApplyCount": mKey is the DS_ID and mKeyValue the item's
+    ''' index. Its handler writes "name (n)" and pops the task reminder for a to-do count above 0.
+    ''' </summary>
+    Public Sub getUIApplyCount(ByVal ds As DataSet)
+        If ds Is Nothing Then Exit Sub
+        For i As Integer = 0 To ListView1.Items.Count - 1
+            Dim strDsID As String = ListView1.Items(i).Tag.ToString.Split("|")(1)
+            For Each dr As DataRow In ds.Tables(0).Select("DS_ID='" & strDsID.Replace("'", "''") & "'")
+                Dim obj As New DatabaseBackDo
+                obj.mType = "getUIApplyCount"
+                obj.mKey = strDsID
+                obj.mKeyValue = i.ToString
+                ' $G_USER in the configured SQL stands for the user id, inside a quoted literal.
+                obj.mSql = dr("DS_SQL").ToString.Replace("$G_USER", sysParams(1).Replace("'", "''"))
+                obj.startRunBGSearch()
+            Next
+        Next
+    End Sub
+
+    Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        Dim arrTag() As String = ListView1.SelectedItems(0).Tag.ToString.Split("|")
+        For Each dr As DataRow In G_Main.UIDs.Tables(0).Select("UI_MID='" & arrTag(0).Replace("'", "''") & "' and UI_SID='" & arrTag(1).Replace("'", "''") & "'")
+            openApply(dr)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the screen of a TUI row, titled with its UI_NAME; an open window of that title is
+    ''' brought to the front instead.
+    ''' </summary>
+    Private Sub openApply(ByVal dr As DataRow)
+        Dim strName As String = dr("UI_NAME").ToString
+        Dim strSID As String = dr("UI_SID").ToString
+        Try
+            Select Case dr("UI_TYPE").ToString.ToUpper
+                Case "I", "C"
+                    If G_Main.boo_ShowFormTure(strName) Then Exit Sub
+                    Dim frm As New frmBillExcell
+                    frm.Text = strName
+                    frm.TabText = strName
+                    frm.Tag = strSID
+                    If dr("UI_TYPE").ToString.ToUpper = "I" Then
+                        frm.mType = "new"
+                        frm.mFormID = strSID
+                        frm.Show(G_Main.DockPanel)
+                        frm.getTemplateExcelDs()
+                    Else
+                        frm.mType = "newdesign"
+                        frm.Show(G_Main.DockPanel)
+                    End If
+                Case Else
+                    G_Main.showfrmMainBasicData(strName, strSID)
+            End Select
+        Catch ex As Exception
+            ShowStandardError(ex, "UserApply")
+        End Try
     End Sub
 
 End Class

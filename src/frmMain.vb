@@ -428,6 +428,8 @@ Public Class frmMain
                     Me.HeadshipID &= ro("HEADSHIP_ID").ToString & "|"
                 Next
             End If
+            ' The counts of "my applications" (getUserApplyCount) need these posts.
+            getIniDataSql()
         End If
     End Sub
 
@@ -560,6 +562,7 @@ Public Class frmMain
                 myForm.ShowDialog()
                 If G_CHECK_RIGHT = "" Then
                     System.Windows.Forms.Application.Exit()
+                    Exit Sub
                 End If
             Else
                 ' Below 50 the count is only raised in memory here.

@@ -1,11 +1,11 @@
 ''' <summary>
-''' The trial dialog: this copy runs as a trial; the hardware number that a licence is bound to.
+''' The trial dialog: this copy runs as a trial; a licence (me.sn, read by frmMain.check_right at
+''' the next start) is bound to this machine's hardware number, shown here.
 ''' </summary>
 Public Class frmShiYong
-    Inherits Form
 
-    Public Sub New()
-        Throw New NotImplementedException()
+    Private Sub frmShiYong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        TextBoxHardNo.Text = getHardNo()
     End Sub
 
 End Class

@@ -1,17 +1,11 @@
-Imports WeifenLuo.WinFormsUI
-
 ''' <summary>
-''' A web page in a tab or a dialog.
+''' A web page in a tab or a dialog: the address above the browser control that shows it.
 ''' </summary>
 Public Class frmWeb
-    Inherits DockContent
-
-    Friend WithEvents WebBrowser1 As WebBrowser
 
     Public Sub New(ByVal url As String)
-        WebBrowser1 = New WebBrowser()
-        WebBrowser1.Dock = DockStyle.Fill
-        Controls.Add(WebBrowser1)
+        InitializeComponent()
+        TextBoxUrl.Text = url
         WebBrowser1.Navigate(url)
     End Sub
 

@@ -215,7 +215,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8088/")> _
         Public Property WebService() As String
             Get
                 Return CType(Me("WebService"), String)

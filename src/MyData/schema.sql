@@ -639,4 +639,12 @@ INSERT INTO TCHAT (CHAT_ID, CHAT_CONTENT, CHAT_GROUP, CHAT_TIME, CHAT_REMARK, CH
     ('C0001', '欢迎使用 iExcel' || char(13) || char(10) || '这是演示帐套 Demo：管理员 admin（密码 admin），普通用户 zhang（密码 123456）。',
      '', '', '', 'admin', '', '', 1, 'admin', '', '2024-01-01 09:00:00', '宋体, 9pt', 'Black', 'mynews');
 
+-- Issue 3 (main window jobs): a bill that zhang submitted, waiting for admin, so that admin's
+-- "待办" counts 1 (and pops the task reminder), zhang's "我发布的单据" counts 1 and zhang's start
+-- page lists it among the focused bills.
+INSERT INTO TBILL (BILL_ID, BILL_NO, BILL_SITE, BILL_HS_SYSTEM, BILL_USER, BILL_SUBMIT_USER, BILL_FLAG, BILL_SUBMIT_DATETIME, BILL_CREATE_USER, BILL_CREATE_DATE) VALUES
+    ('B0001', '202401020001', 'S0001', 'HS_PUBLIC', 'u001', 'u001', 'APP', '2024-01-02 10:00:00', 'u001', '2024-01-02 10:00:00');
+INSERT INTO TWFE_TASK (TASK_ID, TASK_FORM_ID, TASK_USER, TASK_HEADSHIP, TASK_SITE, TASK_HSS, TASK_FLAG, TASK_LAST_USER, TASK_LAST_DATETIME) VALUES
+    ('T0001', 'B0001', '▓admin▓', '', 'S0001', 'HS_PUBLIC', 0, '', '');
+
 COMMIT;

@@ -12,8 +12,20 @@ Public Module CryptoHelper
         Return ""
     End Function
 
+    ''' <summary>
+    ''' This machine's hardware number: the physical (MAC) address of its first network adapter
+    ''' by name, loopback left out, as 12 hex digits; the machine name where it has none.
+    ''' </summary>
     Public Function getHardNo() As String
-        Throw New NotImplementedException()
+        Dim adapters As New System.Collections.Generic.SortedDictionary(Of String, String)(StringComparer.Ordinal)
+        For Each nic As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+            Dim mac As String = nic.GetPhysicalAddress().ToString()
+            If nic.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback AndAlso mac.Trim("0"c) <> "" Then adapters(nic.Name) = mac
+        Next
+        For Each mac As String In adapters.Values
+            Return mac
+        Next
+        Return Environment.MachineName.ToUpper()
     End Function
 
 End Module
