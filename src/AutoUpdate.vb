@@ -19,8 +19,11 @@ Public Class AutoUpdate
 
     ''' <summary>Starts the check in the background; a check still running is left to finish.</summary>
     Public Sub startRunBGSearch()
+        Dim address As String = My.Settings.WebService
+        ' Mono saves a setting still at its default as an empty value; the default stands for it.
+        If address = "" Then address = My.Settings.Properties("WebService").DefaultValue.ToString
         If Not m_AsyncWorkerSearch.IsBusy Then
-            m_AsyncWorkerSearch.RunWorkerAsync(My.Settings.WebService)
+            m_AsyncWorkerSearch.RunWorkerAsync(address)
         End If
     End Sub
 

@@ -13,7 +13,11 @@ Public Class UserApply
     Public Sub New()
         ListView1 = New ListView()
         ListView1.Dock = DockStyle.Fill
-        ListView1.View = View.List
+        ' One column as wide as the list, so that a name keeps room for the " (n)" added later.
+        ListView1.View = View.Details
+        ListView1.HeaderStyle = ColumnHeaderStyle.None
+        ListView1.Columns.Add("UI_NAME")
+        ListView1.FullRowSelect = True
         ListView1.MultiSelect = False
         ListView1.BorderStyle = BorderStyle.None
         Controls.Add(ListView1)
@@ -53,6 +57,10 @@ Public Class UserApply
                 obj.startRunBGSearch()
             Next
         Next
+    End Sub
+
+    Private Sub ListView1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Resize
+        ListView1.Columns(0).Width = ListView1.ClientSize.Width
     End Sub
 
     Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
