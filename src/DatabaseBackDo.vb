@@ -44,6 +44,9 @@ Public Class DatabaseBackDo
                 Case "getReAudit", "getFORM_ROLES", "getUserRoles", "getApplyCount", "deleteBillAllData", "getBasicData", "getUSER_ROLES", "getUSER_HEADSHIPS"
 
                     e.Result = AppDB.getMulDataSet(sysParams, mSql, mTable, Nothing)
+                Case "getDEPARTMENT_OBJECT", "getTPROJECT_OBJECT", "getTHS_SYSTEM_OBJECT", "getTTEMPLATE_OBJECT", "getUI_ROLES", "getBILLC_SUBJECT_FEE_BUDGET", "getREPORT_OBJECT", "getEXDATA_OBJECT", "getUSER_HEADSHIPS_TASK", "getSUBJECT_FEE_OBJECT", "getASS_DATA", "getBillFeeTreeCheck"
+                    ' frmTreeviewCheck's trees: its "|"-joined statements, tables named by mTable.
+                    e.Result = AppDB.getMulDataSet(sysParams, mSql, mTable, Nothing)
                 Case "getIniBillNo"
                     e.Result = BillNoGenerator.GenerateBillNo(sysParams, sysParams(5), G_WS)
                 Case "submitBillExcel"
@@ -128,6 +131,12 @@ Public Class DatabaseBackDo
                     Case "getDEPARTMENT_OBJECT", "getTPROJECT_OBJECT", "getTHS_SYSTEM_OBJECT", "getTTEMPLATE_OBJECT", "getUSER_ROLES", "getUSER_HEADSHIPS", "getUI_ROLES", "getBILLC_SUBJECT_FEE_BUDGET", "getREPORT_OBJECT", "getEXDATA_OBJECT", "getUSER_HEADSHIPS_TASK", "getSUBJECT_FEE_OBJECT", "getASS_DATA", "getFORM_ROLES"
                         Dim frm As frmTreeviewCheck = mForm
                         frm.get_Tree(e.Result, frm.FieldParent, frm.mFieldName, frm.mFieldID, frm.FieldCode)
+                    Case "getBillFeeTreeCheck"
+                        Dim frm As frmTreeviewCheck = mForm
+                        frm.get_Tree(e.Result, frm.FieldParent, frm.mFieldName, frm.mFieldID, frm.FieldCode)
+                    Case "getTemplateField"
+                        Dim frm As frmTreeviewCheck = mForm
+                        frm.getXmlStruct(e.Result)
                     Case "get_UI_NEW_DIY"
                         G_Main.UI_NEW_DIY1.get_UI(e.Result)
                     Case "getUserRoles"

@@ -138,9 +138,9 @@ Partial Public Class frmMainBasicData
 			fdg.FileName = Me.TabText & ".xls"
 			fdg.ShowDialog(Me)
 			Dim mySaveFile As String = fdg.FileName
-			' FileName starts as the bare tab name, so a path without "\" means no file was
-			' chosen.
-			If mySaveFile.IndexOf("\") > -1 Then
+			' FileName starts as the bare tab name, so a path without a directory separator means
+			' no file was chosen.
+			If mySaveFile.IndexOf(System.IO.Path.DirectorySeparatorChar) > -1 Then
 				Dim myvalues As String = PrintDataGridView(Me.DVData)
 				' The grid text is saved as UTF-8 under an .xls name and opened with its
 				' associated program.

@@ -41,6 +41,8 @@ Partial Public Class frmMainBasicData
             DVData.DataSource = ds.Tables(0).DefaultView
             DVData.Tag = ds '提供EXCEL导出用
             Me.Tag = DVData.Rows.Count
+            '树形界面按查询结果重建树
+            If mType = "tree" Then CheckBoxActive_CheckedChanged(Nothing, Nothing)
         Catch ex As Exception
             ShowStandardError(ex, strSQL)
         End Try

@@ -36,11 +36,20 @@ Module modFunction
     End Function
 
     Public Function getGdimValue(ByRef sql As String, Optional ByVal billId As String = "", Optional ByVal x As String = "") As String
-        Throw New NotImplementedException()
+        ' The $G_ variables of the configured SQL (DataConfig offers them): the site, the accounting
+        ' system, the user, the year, and the bill and delete keys given by the caller, whose quotes
+        ' are doubled because they stand inside quoted literals.
+        sql = If(sql, "").Replace("$G_SITE", sysParams(0)).Replace("$G_HS", sysParams(5)).Replace("$G_USER", sysParams(1)) _
+            .Replace("$G_BILL_ID", If(billId, "").Replace("'", "''")).Replace("$G_DEL_VALUE", If(x, "").Replace("'", "''")) _
+            .Replace("$G_YEAR", Now.Year.ToString)
+        Return sql
     End Function
 
     Public Function getSigleFiledLang(ByVal field As String) As String
-        Throw New NotImplementedException()
+        ' The field's caption in the language table, "" when it has none.
+        Dim ds As DataSet = AppDB.getDataSet(sysParams, "SELECT UIL_DESC FROM TUI_LANG_CS WHERE UIL_LANG='" & Replace(sysParams(4), "'", "''") & "' and UIL_SID='" & Replace(field, "'", "''") & "'", G_WS)
+        If ds.Tables(0).Rows.Count > 0 Then Return ds.Tables(0).Rows(0)("UIL_DESC").ToString
+        Return ""
     End Function
 
     Public Function getTdmFiledLang(ByVal field As String, ByVal table As String) As String
@@ -48,11 +57,28 @@ Module modFunction
     End Function
 
     Public Sub getComboValue(ByVal sysParams As String(), ByVal combo As PowerComboBox, ByVal ws As DBBase.localhost.WebService, ByVal nameField As String, ByVal valueField As String, ByVal table As String, ByVal where As String, ByVal extra As String, ByVal flag As Boolean)
-        Throw New NotImplementedException()
+        ' Fills the list with "value,name" lines from table (where is a " and ..." condition);
+        ' extra, when given, becomes the text; flag True keeps the lines already in the list.
+        Dim strSql As String = "select " & valueField & "," & nameField & " from " & table & " where 1=1 " & where
+        getGdimValue(strSql)
+        Dim ds As DataSet = AppDB.getDataSet(sysParams, strSql, ws)
+        If Not flag Then combo.Items.Clear()
+        For Each dr As DataRow In ds.Tables(0).Rows
+            combo.Items.Add(dr(0).ToString & combo.ItemSeparator1 & dr(1).ToString)
+        Next
+        If extra <> "" Then combo.Text = extra
     End Sub
 
     Public Sub getTreeView(ByVal parentId As String, ByVal parentNode As TreeNode, ByVal parentField As String, ByVal nameField As String, ByVal valueField As String, ByVal ds As DataSet, ByVal tv As TreeView, Optional ByVal a As String = "", Optional ByVal b As String = "", Optional ByVal c As String = "")
-        Throw New NotImplementedException()
+        ' Adds the rows of ds.Tables(0) whose parentField is parentId under parentNode (the tree's
+        ' root when Nothing), then their children; roots have '' as parent. A node shows nameField
+        ' and its Tag is a & valueField; b and c sort each level (column, "desc").
+        Dim nodes As TreeNodeCollection = If(parentNode Is Nothing, tv.Nodes, parentNode.Nodes)
+        For Each dr As DataRow In ds.Tables(0).Select(parentField & " = '" & Replace(parentId, "'", "''") & "'", (b & " " & c).Trim)
+            Dim tn As TreeNode = nodes.Add(dr(valueField).ToString, dr(nameField).ToString, 1, 0)
+            tn.Tag = a & dr(valueField).ToString
+            getTreeView(dr(valueField).ToString, tn, parentField, nameField, valueField, ds, tv, a, b, c)
+        Next
     End Sub
 
     Public Function getQyZm(ByVal s As String) As String
@@ -64,11 +90,25 @@ Module modFunction
     End Function
 
     Public Function getRoleobjects(ByVal catalog As String, ByVal field As String) As String
-        Throw New NotImplementedException()
+        ' Keeps the rows whose field is an object of the catalog granted (TROLE_OBJ) to one of the
+        ' user's roles; a user without roles keeps none.
+        Dim roles As String = G_Main.RolesID
+        If roles = "" Then roles = "''"
+        Return " and " & field & " in (select ROLEO_OBJECT from TROLE_OBJ where ROLEO_OBJECT_CATALOG='" & Replace(catalog, "'", "''") & "' and ROLEO_ROLE in (" & roles & "))"
     End Function
 
     Public Function getRolesData(ByVal ds As DataSet) As String
-        Throw New NotImplementedException()
+        ' The role filter of a screen's TB_SQL row: with BS_ROlE_ACTIVE 'Y', each of BS_ROlE_DEPT,
+        ' _PROJ, _HSS and _TEMPLATE that names a column limits it to the objects of that catalog
+        ' (DEPT, PROJ, HSS, TEMPLATE, as frmTreeviewCheck saves them) granted to the user's roles.
+        getRolesData = ""
+        If ds.Tables(0).Rows.Count = 0 Then Exit Function
+        Dim dr As DataRow = ds.Tables(0).Rows(0)
+        If dr("BS_ROlE_ACTIVE").ToString.ToUpper <> "Y" Then Exit Function
+        For Each catalog As String In New String() {"DEPT", "PROJ", "HSS", "TEMPLATE"}
+            Dim field As String = dr("BS_ROlE_" & catalog).ToString.Trim
+            If field <> "" Then getRolesData &= getRoleobjects(catalog, field)
+        Next
     End Function
 
     Public Function getMidStringTrue(ByVal s As String, ByVal startMark As String, ByVal endMark As String, ByVal flag As Boolean) As String
@@ -80,7 +120,30 @@ Module modFunction
     End Function
 
     Public Function PrintDataGridView(ByVal grid As DataGridView) As String
-        Throw New NotImplementedException()
+        ' The grid as text: the visible columns' captions, then one line per visible row, the
+        ' values separated by tabs.
+        Dim cols As New System.Collections.Generic.List(Of DataGridViewColumn)
+        For Each col As DataGridViewColumn In grid.Columns
+            If col.Visible Then cols.Add(col)
+        Next
+        cols.Sort(Function(p, q) p.DisplayIndex.CompareTo(q.DisplayIndex))
+        Dim sb As New System.Text.StringBuilder
+        Dim cells As New System.Collections.Generic.List(Of String)
+        For Each col As DataGridViewColumn In cols
+            cells.Add(col.HeaderText)
+        Next
+        sb.AppendLine(String.Join(vbTab, cells.ToArray))
+        For Each row As DataGridViewRow In grid.Rows
+            If row.Visible AndAlso Not row.IsNewRow Then
+                cells.Clear()
+                For Each col As DataGridViewColumn In cols
+                    Dim v As Object = row.Cells(col.Index).FormattedValue
+                    cells.Add(If(v Is Nothing, "", v.ToString).Replace(vbTab, " ").Replace(vbCr, " ").Replace(vbLf, " "))
+                Next
+                sb.AppendLine(String.Join(vbTab, cells.ToArray))
+            End If
+        Next
+        Return sb.ToString
     End Function
 
     Public Sub DataGridViewSelectCellsSum(ByVal grid As DataGridView, ByVal tip As ToolTip)

@@ -13,7 +13,7 @@ Public Class AppDBTests
     Public Sub GetMulDataSetNamesEachTableByPosition()
         Dim ds As DataSet = AppDB.getMulDataSet(sysParams, "select * from TROLE where ROLE_ID='ADMIN'|select * from TUSER", "ROLES|USERS", Nothing)
         Assert.Equal(1, ds.Tables("ROLES").Rows.Count)
-        Assert.Equal(2, ds.Tables("USERS").Rows.Count)
+        Assert.Equal(4, ds.Tables("USERS").Rows.Count)
     End Sub
 
     <Fact>
@@ -34,7 +34,7 @@ Public Class AppDBTests
 
         AppDB.DelData(sysParams, "TDEPARTMENT", "DEPARTMENT_ID", "D0002", False, "", Nothing)
         Dim left As DataSet = AppDB.getDataSet(sysParams, "select DEPARTMENT_ID from TDEPARTMENT")
-        Assert.Equal(1, left.Tables(0).Rows.Count)
+        Assert.Equal(5, left.Tables(0).Rows.Count)
         Assert.Equal("D0001", left.Tables(0).Rows(0)(0).ToString())
     End Sub
 

@@ -598,7 +598,8 @@ INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('adm
 
 -- Entries: UI_MID|UI_SID is the item Tag "x|DS_ID" (frmMain.vb:268). The bill task lists are
 -- "我的应用" entries (UI_APPLY 'Y', counted through TDATA_SQL); the basic-data screens are
--- menu entries for administrators only (UI_APPLY 'N', no TDATA_SQL row).
+-- menu entries for administrators only (UI_APPLY 'N', no TDATA_SQL row; issue 4's block below
+-- lists them in "我的应用" too).
 INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
     ('1.12.3', '1.12.3.5', '待办', 'M', 'Y', 'Y', 1, '▓ADMIN▓▓BASEUSER▓'),
     ('1.12.3', '1.12.3.3', '已处理', 'M', 'Y', 'Y', 2, '▓ADMIN▓▓BASEUSER▓'),
@@ -638,5 +639,153 @@ INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_
 INSERT INTO TCHAT (CHAT_ID, CHAT_CONTENT, CHAT_GROUP, CHAT_TIME, CHAT_REMARK, CHAT_NAME, CHAT_RESEIVER, CHAT_USERS, CHAT_ICON, CHAT_SENDER, CHAT_BILLS, CHAT_DATE, CHAT_FONT, CHAT_COLOR, CHAT_TYPE) VALUES
     ('C0001', '欢迎使用 iExcel' || char(13) || char(10) || '这是演示帐套 Demo：管理员 admin（密码 admin），普通用户 zhang（密码 123456）。',
      '', '', '', 'admin', '', '', 1, 'admin', '', '2024-01-01 09:00:00', '宋体, 9pt', 'Black', 'mynews');
+
+
+-- ---------------------------------------------------------------------------
+-- Issue 4: the basic-data screens (frmMainBasicData) for departments 1.2.1.1 and posts 1.2.1.6
+-- (trees), roles 1.1.1.3 and users 1.12.1.1 (grids): listed in "我的应用", their selects, columns,
+-- captions, add/edit panels (TB_NEW with their lookups in TB_ASS_DATA), query panels and delete
+-- statements, and sample data.
+-- ---------------------------------------------------------------------------
+UPDATE TUI SET UI_APPLY = 'Y' WHERE UI_SID IN ('1.2.1.1', '1.2.1.6', '1.1.1.3', '1.12.1.1');
+
+-- Each select carries the names its lookups show (PARENT_NAME, HSS_NAME, DEPARTMENT_NAME): the
+-- edit panel reads a combo's shown text from the row (frmMainBasicData.7.vb:150-154).
+UPDATE TB_SQL SET BS_SQL = 'select * from (select d.*, p.DEPARTMENT_NAME as PARENT_NAME, h.HSS_NAME from TDEPARTMENT d left join TDEPARTMENT p on d.DEPARTMENT_PARENT_DEPT = p.DEPARTMENT_ID left join THS_SYSTEM h on d.DEPARTMENT_HS_SYSTEM = h.HSS_ID) T where 1=1 order by department_code' WHERE BS_ID = 'BS0001';
+UPDATE TB_SQL SET BS_SQL = 'select * from (select s.*, p.HEADSHIP_NAME as PARENT_NAME, h.HSS_NAME from THEADSHIP s left join THEADSHIP p on s.HEADSHIP_PARENT_HEADSHIP = p.HEADSHIP_ID left join THS_SYSTEM h on s.HEADSHIP_HS_SYSTEM = h.HSS_ID) T where 1=1 order by headship_code' WHERE BS_ID = 'BS0002';
+UPDATE TB_SQL SET BS_SQL = 'select * from (select r.*, h.HSS_NAME from TROLE r left join THS_SYSTEM h on r.ROLE_HS_SYSTEM = h.HSS_ID) T where 1=1 order by role_code' WHERE BS_ID = 'BS0003';
+UPDATE TB_SQL SET BS_SQL = 'select * from (select u.*, d.DEPARTMENT_NAME, h.HSS_NAME from TUSER u left join TDEPARTMENT d on u.USER_DEPARTMENT = d.DEPARTMENT_ID left join THS_SYSTEM h on u.USER_HS_SYSTEM = h.HSS_ID) T where 1=1 order by user_code' WHERE BS_ID = 'BS0004';
+
+-- Columns. The trees' captions are left blank and come from TUI_LANG_CS (UI.vb:62).
+INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
+    ('BF0101', '1.2.1.1', 'DEPARTMENT_ID', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 1, ''),
+    ('BF0102', '1.2.1.1', 'DEPARTMENT_CODE', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 2, ''),
+    ('BF0103', '1.2.1.1', 'DEPARTMENT_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 3, ''),
+    ('BF0104', '1.2.1.1', 'DEPARTMENT_PARENT_DEPT', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 4, ''),
+    ('BF0105', '1.2.1.1', 'PARENT_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 5, ''),
+    ('BF0106', '1.2.1.1', 'DEPARTMENT_HS_SYSTEM', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 6, ''),
+    ('BF0107', '1.2.1.1', 'HSS_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 7, ''),
+    ('BF0108', '1.2.1.1', 'DEPARTMENT_ACTIVE', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 8, ''),
+    ('BF0201', '1.2.1.6', 'HEADSHIP_ID', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 1, ''),
+    ('BF0202', '1.2.1.6', 'HEADSHIP_CODE', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 2, ''),
+    ('BF0203', '1.2.1.6', 'HEADSHIP_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 3, ''),
+    ('BF0204', '1.2.1.6', 'HEADSHIP_PARENT_HEADSHIP', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 4, ''),
+    ('BF0205', '1.2.1.6', 'PARENT_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 5, ''),
+    ('BF0206', '1.2.1.6', 'HEADSHIP_HS_SYSTEM', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 6, ''),
+    ('BF0207', '1.2.1.6', 'HSS_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 7, ''),
+    ('BF0208', '1.2.1.6', 'HEADSHIP_ACTIVE', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 8, ''),
+    ('BF0301', '1.1.1.3', 'ROLE_ID', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 1, '角色ID'),
+    ('BF0302', '1.1.1.3', 'ROLE_CODE', 'Text', 'Y', 5, 'White', 'Black', 'Y', '', '', 2, '角色编码'),
+    ('BF0303', '1.1.1.3', 'ROLE_NAME', 'Text', 'Y', 5, 'White', 'Black', 'N', '', '', 3, '角色名称'),
+    ('BF0304', '1.1.1.3', 'ROLE_DESC', 'Text', 'Y', 3, 'White', 'Black', 'N', '', '', 4, '说明'),
+    ('BF0305', '1.1.1.3', 'ROLE_HS_SYSTEM', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 5, '核算体系ID'),
+    ('BF0306', '1.1.1.3', 'HSS_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 6, '核算体系'),
+    ('BF0307', '1.1.1.3', 'ROLE_ACTIVE', 'Text', 'Y', 8, 'White', 'Black', 'N', '', '', 7, '启用'),
+    ('BF0007', '1.12.1.1', 'DEPARTMENT_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 7, '部门名称'),
+    ('BF0008', '1.12.1.1', 'USER_HS_SYSTEM', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 8, '核算体系ID'),
+    ('BF0009', '1.12.1.1', 'HSS_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 9, '核算体系');
+
+INSERT INTO TUI_LANG_CS (UIL_LANG, UIL_SITE, UIL_SID, UIL_DESC, UIL_HELP, UIL_UIID) VALUES
+    ('GB', 'S0001', 'DEPARTMENT_ID', '部门ID', '', '1.2.1.1'),
+    ('GB', 'S0001', 'DEPARTMENT_CODE', '部门编码', '', '1.2.1.1'),
+    ('GB', 'S0001', 'DEPARTMENT_NAME', '部门名称', '', '1.2.1.1'),
+    ('GB', 'S0001', 'DEPARTMENT_PARENT_DEPT', '上级部门ID', '', '1.2.1.1'),
+    ('GB', 'S0001', 'DEPARTMENT_HS_SYSTEM', '核算体系ID', '', '1.2.1.1'),
+    ('GB', 'S0001', 'DEPARTMENT_ACTIVE', '启用', '', '1.2.1.1'),
+    ('GB', 'S0001', 'HEADSHIP_ID', '职位ID', '', '1.2.1.6'),
+    ('GB', 'S0001', 'HEADSHIP_CODE', '职位编码', '', '1.2.1.6'),
+    ('GB', 'S0001', 'HEADSHIP_NAME', '职位名称', '', '1.2.1.6'),
+    ('GB', 'S0001', 'HEADSHIP_PARENT_HEADSHIP', '上级职位ID', '', '1.2.1.6'),
+    ('GB', 'S0001', 'HEADSHIP_HS_SYSTEM', '核算体系ID', '', '1.2.1.6'),
+    ('GB', 'S0001', 'HEADSHIP_ACTIVE', '启用', '', '1.2.1.6'),
+    ('GB', 'S0001', 'PARENT_NAME', '上级', '', ''),
+    ('GB', 'S0001', 'HSS_NAME', '核算体系', '', '');
+
+-- Lookups of the panels: BD_QUERY is a " and ..." suffix.
+INSERT INTO TB_ASS_DATA (BD_ID, BD_NAME, BD_TYPE, BD_TABLE, BD_FVALUE, BD_FNAME, BD_FPARENT, BD_SQL, BD_QUERY, BD_DEFAULT) VALUES
+    ('BD0001', '部门', 'ComboTree', 'TDEPARTMENT', 'DEPARTMENT_ID', 'DEPARTMENT_NAME', 'DEPARTMENT_PARENT_DEPT', '', ' and DEPARTMENT_ACTIVE=''Y''', ''),
+    ('BD0002', '职位', 'ComboTree', 'THEADSHIP', 'HEADSHIP_ID', 'HEADSHIP_NAME', 'HEADSHIP_PARENT_HEADSHIP', '', ' and HEADSHIP_ACTIVE=''Y''', ''),
+    ('BD0003', '核算体系', 'CombBox', 'THS_SYSTEM', 'HSS_ID', 'HSS_NAME', '', '', '', ''),
+    ('BD0004', '核算体系(多选)', 'SupperCombBox', 'THS_SYSTEM', 'HSS_ID', 'HSS_NAME', '', '', '', '');
+
+-- Add/edit panels. BN_EMPTY 'N': required; BN_DUPLICATE 'N': no repeated value; BN_MODIFY 'N':
+-- read-only when editing; BN_FIELD_NAME: the column that shows a lookup's text.
+INSERT INTO TB_NEW (BN_ID, BN_UIID, BN_FIELD, BN_FIELD_NAME, BN_FIELD_TYPE, BN_CONTROL_TYPE, BN_DATA_TYPE, BN_DATA_TYPEID, BN_EMPTY, BN_DUPLICATE, BN_FORMAT, BN_TABLE, BN_VALUE, BN_NAME, BN_QUERY, BN_DEFAULT, BN_INDEX, BN_OBJECT_TABLE, BN_OBJECT_KEY, BN_MODIFY_KEY, BN_MODIFY, BN_LANG_GB) VALUES
+    ('BN0101', '1.2.1.1', 'DEPARTMENT_CODE', 'DEPARTMENT_CODE', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 1, 'TDEPARTMENT', 'DEPARTMENT_ID', '', 'Y', '部门编码'),
+    ('BN0102', '1.2.1.1', 'DEPARTMENT_NAME', 'DEPARTMENT_NAME', 'Text', 'TextBox', '', '', 'N', 'Y', '', '', '', '', '', '', 2, 'TDEPARTMENT', 'DEPARTMENT_ID', '', 'Y', '部门名称'),
+    ('BN0103', '1.2.1.1', 'DEPARTMENT_PARENT_DEPT', 'PARENT_NAME', 'Text', 'ComboTree', '', 'BD0001', 'Y', 'Y', '', '', '', '', '', '', 3, 'TDEPARTMENT', 'DEPARTMENT_ID', '', 'Y', '上级部门'),
+    ('BN0104', '1.2.1.1', 'DEPARTMENT_HS_SYSTEM', 'HSS_NAME', 'Text', 'CombBox', '', 'BD0003', 'N', 'Y', '', '', '', '', '', '', 4, 'TDEPARTMENT', 'DEPARTMENT_ID', '', 'Y', '核算体系'),
+    ('BN0105', '1.2.1.1', 'DEPARTMENT_ACTIVE', 'DEPARTMENT_ACTIVE', 'Text', 'CheckBox', '', '', 'Y', 'Y', '', '', '', '', '', '', 5, 'TDEPARTMENT', 'DEPARTMENT_ID', '', 'Y', '启用'),
+    ('BN0201', '1.2.1.6', 'HEADSHIP_CODE', 'HEADSHIP_CODE', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 1, 'THEADSHIP', 'HEADSHIP_ID', '', 'Y', '职位编码'),
+    ('BN0202', '1.2.1.6', 'HEADSHIP_NAME', 'HEADSHIP_NAME', 'Text', 'TextBox', '', '', 'N', 'Y', '', '', '', '', '', '', 2, 'THEADSHIP', 'HEADSHIP_ID', '', 'Y', '职位名称'),
+    ('BN0203', '1.2.1.6', 'HEADSHIP_PARENT_HEADSHIP', 'PARENT_NAME', 'Text', 'ComboTree', '', 'BD0002', 'Y', 'Y', '', '', '', '', '', '', 3, 'THEADSHIP', 'HEADSHIP_ID', '', 'Y', '上级职位'),
+    ('BN0204', '1.2.1.6', 'HEADSHIP_HS_SYSTEM', 'HSS_NAME', 'Text', 'CombBox', '', 'BD0003', 'N', 'Y', '', '', '', '', '', '', 4, 'THEADSHIP', 'HEADSHIP_ID', '', 'Y', '核算体系'),
+    ('BN0205', '1.2.1.6', 'HEADSHIP_ACTIVE', 'HEADSHIP_ACTIVE', 'Text', 'CheckBox', '', '', 'Y', 'Y', '', '', '', '', '', '', 5, 'THEADSHIP', 'HEADSHIP_ID', '', 'Y', '启用'),
+    ('BN0301', '1.1.1.3', 'ROLE_CODE', 'ROLE_CODE', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 1, 'TROLE', 'ROLE_ID', '', 'Y', '角色编码'),
+    ('BN0302', '1.1.1.3', 'ROLE_NAME', 'ROLE_NAME', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 2, 'TROLE', 'ROLE_ID', '', 'Y', '角色名称'),
+    ('BN0303', '1.1.1.3', 'ROLE_DESC', 'ROLE_DESC', 'Text', 'TextBox', '', '', 'Y', 'Y', '', '', '', '', '', '', 3, 'TROLE', 'ROLE_ID', '', 'Y', '说明'),
+    ('BN0304', '1.1.1.3', 'ROLE_HS_SYSTEM', 'HSS_NAME', 'Text', 'CombBox', '', 'BD0003', 'N', 'Y', '', '', '', '', '', '', 4, 'TROLE', 'ROLE_ID', '', 'Y', '核算体系'),
+    ('BN0305', '1.1.1.3', 'ROLE_ACTIVE', 'ROLE_ACTIVE', 'Text', 'CheckBox', '', '', 'Y', 'Y', '', '', '', '', '', '', 5, 'TROLE', 'ROLE_ID', '', 'Y', '启用'),
+    ('BN0401', '1.12.1.1', 'USER_ID', 'USER_ID', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 1, 'TUSER', 'USER_ID', '', 'N', '用户ID'),
+    ('BN0402', '1.12.1.1', 'USER_CODE', 'USER_CODE', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 2, 'TUSER', 'USER_ID', '', 'Y', '用户编码'),
+    ('BN0403', '1.12.1.1', 'USER_NAME', 'USER_NAME', 'Text', 'TextBox', '', '', 'N', 'N', '', '', '', '', '', '', 3, 'TUSER', 'USER_ID', '', 'Y', '用户名'),
+    ('BN0404', '1.12.1.1', 'USER_DEPARTMENT', 'DEPARTMENT_NAME', 'Text', 'ComboTree', '', 'BD0001', 'N', 'Y', '', '', '', '', '', '', 4, 'TUSER', 'USER_ID', '', 'Y', '部门'),
+    ('BN0405', '1.12.1.1', 'USER_HS_SYSTEM', 'HSS_NAME', 'Text', 'CombBox', '', 'BD0003', 'N', 'Y', '', '', '', '', '', '', 5, 'TUSER', 'USER_ID', '', 'Y', '核算体系'),
+    ('BN0406', '1.12.1.1', 'USER_SITE', 'USER_SITE', 'Text', 'TextBox', '', '', 'N', 'Y', '', '', '', '', '', '', 6, 'TUSER', 'USER_ID', '', 'Y', '站点'),
+    ('BN0407', '1.12.1.1', 'USER_ACTIVE', 'USER_ACTIVE', 'Text', 'CheckBox', '', '', 'Y', 'Y', '', '', '', '', '', '', 7, 'TUSER', 'USER_ID', '', 'Y', '启用');
+
+-- Query panels (the trees are rebuilt from the narrowed list).
+INSERT INTO TB_QUERY (BQ_ID, BQ_UIID, BQ_FIELD, BQ_FIELD_TYPE, BQ_COMPARE, BQ_CONTROL_TYPE, BQ_DATA_TYPE, BQ_DATA_TYPEID, BQ_TABLE, BQ_VALUE, BQ_NAME, BQ_QUERY, BQ_DEFAULT, BQ_INDEX, BQ_LANG_GB) VALUES
+    ('BQ0101', '1.2.1.1', 'DEPARTMENT_NAME', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 1, '部门名称'),
+    ('BQ0102', '1.2.1.1', 'DEPARTMENT_HS_SYSTEM', 'Text', 'in', 'SupperCombBox', '', 'BD0004', '', '', '', '', '', 2, '核算体系'),
+    ('BQ0201', '1.2.1.6', 'HEADSHIP_NAME', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 1, '职位名称'),
+    ('BQ0202', '1.2.1.6', 'HEADSHIP_HS_SYSTEM', 'Text', 'in', 'SupperCombBox', '', 'BD0004', '', '', '', '', '', 2, '核算体系'),
+    ('BQ0301', '1.1.1.3', 'ROLE_CODE', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 1, '角色编码'),
+    ('BQ0302', '1.1.1.3', 'ROLE_NAME', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 2, '角色名称'),
+    ('BQ0303', '1.1.1.3', 'ROLE_HS_SYSTEM', 'Text', 'in', 'SupperCombBox', '', 'BD0004', '', '', '', '', '', 3, '核算体系'),
+    ('BQ0401', '1.12.1.1', 'USER_CODE', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 1, '用户编码'),
+    ('BQ0402', '1.12.1.1', 'USER_NAME', 'Text', 'like', 'TextBox', '', '', '', '', '', '', '', 2, '用户名'),
+    ('BQ0403', '1.12.1.1', 'USER_DEPARTMENT', 'Text', '=', 'ComboTree', '', 'BD0001', '', '', '', '', '', 3, '部门');
+
+-- Delete statements; $G_DEL_VALUE is the key of the row or node. A tree runs one statement
+-- (frmMainBasicData.10.vb:94 joins them without a separator).
+INSERT INTO TB_DEL (BD_ID, BD_UIID, BD_SQL, BD_TABLE, BD_FIELD, BD_INDEX) VALUES
+    ('BDL101', '1.2.1.1', 'delete from TDEPARTMENT where DEPARTMENT_ID=''$G_DEL_VALUE''', 'TDEPARTMENT', 'DEPARTMENT_ID', 1),
+    ('BDL201', '1.2.1.6', 'delete from THEADSHIP where HEADSHIP_ID=''$G_DEL_VALUE''', 'THEADSHIP', 'HEADSHIP_ID', 1),
+    ('BDL301', '1.1.1.3', 'delete from TROLE where ROLE_ID=''$G_DEL_VALUE''', 'TROLE', 'ROLE_ID', 1),
+    ('BDL302', '1.1.1.3', 'delete from TROLE_USER where ROLEU_ROLE=''$G_DEL_VALUE''', 'TROLE', 'ROLE_ID', 2),
+    ('BDL303', '1.1.1.3', 'delete from TROLE_OBJ where ROLEO_ROLE=''$G_DEL_VALUE''', 'TROLE', 'ROLE_ID', 3),
+    ('BDL401', '1.12.1.1', 'delete from TUSER where USER_ID=''$G_DEL_VALUE''', 'TUSER', 'USER_ID', 1),
+    ('BDL402', '1.12.1.1', 'delete from TROLE_USER where ROLEU_USER=''$G_DEL_VALUE''', 'TUSER', 'USER_ID', 2),
+    ('BDL403', '1.12.1.1', 'delete from TUSER_HEADSHIP where USERH_USER=''$G_DEL_VALUE''', 'TUSER', 'USER_ID', 3);
+
+-- Sample data. lisi and wangwu log in with 123456.
+INSERT INTO TDEPARTMENT (DEPARTMENT_ID, DEPARTMENT_CODE, DEPARTMENT_NAME, DEPARTMENT_PARENT_DEPT, DEPARTMENT_HS_SYSTEM, DEPARTMENT_ACTIVE) VALUES
+    ('D0003', 'D0003', '人事部', 'D0001', 'HS_PUBLIC', 'Y'),
+    ('D0004', 'D0004', '销售部', 'D0001', 'HS_PUBLIC', 'Y'),
+    ('D0005', 'D0005', '华东销售部', 'D0004', 'HS_PUBLIC', 'Y'),
+    ('D0006', 'D0006', '市场部', 'D0001', 'HS_PUBLIC', 'N');
+
+INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES
+    ('H0002', 'H0002', '总经理', '', 'HS_PUBLIC', 'Y'),
+    ('H0003', 'H0003', '财务经理', 'H0002', 'HS_PUBLIC', 'Y'),
+    ('H0004', 'H0004', '会计', 'H0003', 'HS_PUBLIC', 'Y'),
+    ('H0005', 'H0005', '销售经理', 'H0002', 'HS_PUBLIC', 'Y'),
+    ('H0006', 'H0006', '出纳', 'H0003', 'HS_PUBLIC', 'N');
+
+INSERT INTO TROLE (ROLE_ID, ROLE_CODE, ROLE_NAME, ROLE_DESC, ROLE_ACTIVE, ROLE_HS_SYSTEM, ROLE_MODEL) VALUES
+    ('R0001', 'FINANCE', '财务人员', '报销审核与付款', 'Y', 'HS_PUBLIC', 'myself▓formwf▓budget▓'),
+    ('R0002', 'APPROVER', '审批人', '单据审批', 'Y', 'HS_PUBLIC', 'myself▓formwf▓');
+
+INSERT INTO TUSER (USER_ID, USER_CODE, USER_NAME, USER_PWD, USER_ACTIVE, USER_SITE, USER_DEPARTMENT, USER_ISADMIN, USER_HS_SYSTEM, USER_PROJECT, USER_SIGN_HEADSHIP, USER_EX_STR001, USER_EX_STR002, USER_EX_STR003) VALUES
+    ('u002', 'lisi', '李四', 'E10ADC3949BA59ABBE56E057F20F883E', 'Y', 'S0001', 'D0003', 'N', 'HS_PUBLIC', '', '', '', '', ''),
+    ('u003', 'wangwu', '王五', 'E10ADC3949BA59ABBE56E057F20F883E', 'Y', 'S0001', 'D0005', 'N', 'HS_PUBLIC', '', '', '', '', '');
+
+INSERT INTO TROLE_USER (ROLEU_USER, ROLEU_ROLE, ROLEU_SITE) VALUES
+    ('u002', 'BASEUSER', 'S0001'),
+    ('u003', 'BASEUSER', 'S0001'),
+    ('u003', 'R0001', 'S0001');
+
+INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u003', 'H0005', 'S0001');
 
 COMMIT;
