@@ -100,6 +100,8 @@ Public Class DatabaseBackDo
                         Dim frm As frmLG = mForm
                         frm.checkUser(e.Result)
                     Case "get_UI"
+                        ' The TUI rows; frmTreeviewCheck's UI_ROLES marks a role's entries from them.
+                        G_Main.UIDs = e.Result
                         G_Main.UserApply1.getApplyUI(e.Result)
                         G_Main.getUserRoles()
                     Case "getIniDataSql"

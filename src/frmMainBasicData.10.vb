@@ -95,7 +95,7 @@ Partial Public Class frmMainBasicData
 
                             AppDB.ExecuteSql(sysParams, GET_DEL_TABLE_BOO)
 
-                            TreeView.Nodes.Remove(TreeView.SelectedNode)
+                            TreeView.SelectedNode.Remove()
                         Else
                             MsgBox("下面还有子项目，不能删除，请先删除子项！", MsgBoxStyle.Information, "系统提示")
 

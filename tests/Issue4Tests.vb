@@ -327,6 +327,19 @@ Public Class Issue4Tests
         Assert.Null(Scalar("select ROLE_ID from TROLE where ROLE_CODE='ONEIL'"))
         Assert.Null(Scalar("select ROLEO_ROLE from TROLE_OBJ where ROLEO_OBJECT_CATALOG='DEPT'"))
         Assert.Equal("4", Scalar("select count(*) from TROLE"))
+
+        ' On a tree it is the picked node's ID, and only a node without children goes.
+        G_Main.showfrmMainBasicData("职位管理", "1.2.1.6")
+        Dim tree As frmMainBasicData = G_Main.ActiveMdiChild
+        Pump(Function() tree.TreeView.Nodes.Count > 0)
+        tree.TreeView.SelectedNode = FindNode(tree.TreeView.Nodes, "财务经理")
+        tree.TBDel.PerformClick()
+        Assert.Equal("下面还有子项目，不能删除，请先删除子项！", mMessages(mMessages.Count - 1))
+        tree.TreeView.SelectedNode = FindNode(tree.TreeView.Nodes, "会计")
+        tree.TBDel.PerformClick()
+        Assert.Null(Scalar("select HEADSHIP_ID from THEADSHIP where HEADSHIP_ID='H0004'"))
+        Assert.Null(FindNode(tree.TreeView.Nodes, "会计"))
+        Assert.Equal("5", Scalar("select count(*) from THEADSHIP"))
     End Sub
 
 End Class
