@@ -206,7 +206,7 @@ Partial Public Class frmMainBasicData
             Else
                 mSqlUnion = mSqlUnions(0) & mRole & getSpecial() & " order " & mSqlUnions(1)
             End If
-            mSql = "select " & mFLang & " " & mSqlUnion
+            mSql = "select " & zNose & mFLang & " " & mSqlUnion
             mSqlValue = mSql
             getBackData = AppDB.getDataSet(sysParams, mSqlValue, G_WS)
         Catch ex As Exception

@@ -342,4 +342,18 @@ Public Class Issue4Tests
         Assert.Equal("5", Scalar("select count(*) from THEADSHIP"))
     End Sub
 
+    <Fact>
+    Public Sub DataShowCountLimitsTheListedRows()
+        iExcel.My.Settings.DataShowCount = 2
+        Try
+            Dim frm As frmMainBasicData = OpenScreen("角色管理", "1.1.1.3")
+            Assert.Equal(2, frm.DVData.Rows.Count)
+            frm.TBQuery.PerformClick()
+            RaiseClick(frm.LinkLabelNew)
+            Assert.Equal(2, frm.DVData.Rows.Count)
+        Finally
+            iExcel.My.Settings.DataShowCount = 0
+        End Try
+    End Sub
+
 End Class
