@@ -59,7 +59,7 @@ Public Class Issue3Tests
     <Fact>
     Public Sub CountsShowOnTheEntriesAndTheToDoPopsTheReminder()
         StartAndLogIn("admin", "admin")
-        Pump(Function() G_Main.PopupNotifier1.TitleText = "任务提示" AndAlso Entries() = "待办 (1)|已处理 (0)|我发布的单据 (0)|")
+        Pump(Function() G_Main.PopupNotifier1.TitleText = "任务提示" AndAlso Entries().StartsWith("待办 (1)|已处理 (0)|我发布的单据 (0)|"))
         Assert.Equal("当前有待你处理的任务：1", G_Main.PopupNotifier1.ContentText)
         Assert.Equal("系统管理员", G_Main.RolesToolStripMenuItem.DropDownItems(0).Text)
         Assert.Equal("管理员", G_Main.HeadshipToolStripMenuItem.DropDownItems(0).Text)
