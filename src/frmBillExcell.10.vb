@@ -33,7 +33,47 @@ Partial Public Class frmBillExcell
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
 
     Public Sub openExcelBill(ByVal path As String)
-        Throw New NotImplementedException()
+        ' The template or bill is already a local working file (getFileToLocal or the download), so
+        ' it is shown as it is and set up for the current mode, as openExcelFile does for a chosen
+        ' file. Errors are swallowed as there.
+        Try
+            ComboBoxSheeet.Tag = Nothing
+            SetActiveWorkbook(path)
+            WorkbookView.Tag = path
+            Select Case mType
+                Case "design"
+                    SplitterRight.Visible = True
+                    PanelRight.Visible = True
+                    ToolStripLabel1.Visible = False
+                    mBooMidify = True
+                Case "modify"
+                    ' A saved template: 修改模板配置 turns it to design with its mapping.
+                    ToolStripButton9.Visible = True
+                    ToolStripLabel1.Visible = False
+                    mBooMidify = True
+                Case "read", "audit", "file"
+                    mBooMidify = True
+            End Select
+            ComboBoxSheeet.Items.Clear()
+            Call iniMulSheet()
+            ComboBoxSheeet.Tag = ""
+            Select Case mType
+                Case "design"
+                    ComboBoxSheeet_SelectedIndexChanged(Nothing, Nothing)
+                Case "new"
+                    ' The sheet's initial values, then the bill number into its cell (setBillNo).
+                    WorkbookView_ActiveTabChanged(Nothing, Nothing)
+                    Dim bg As DatabaseBackDo = New DatabaseBackDo
+                    bg.mType = "getIniBillNo"
+                    bg.mForm = Me
+                    bg.startRunBGSearch()
+                Case "read", "audit"
+                    getExcelTaskList()
+            End Select
+        Catch ex As Exception
+
+        End Try
+        PictureBox2.Visible = False
     End Sub
 
     Public Function setAuditBill(ByVal xml As String) As Object
@@ -44,8 +84,32 @@ Partial Public Class frmBillExcell
         Throw New NotImplementedException()
     End Sub
 
-    Public Sub ComboBoxSheeet_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+    Public Sub ComboBoxSheeet_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxSheeet.SelectedIndexChanged
+        ' Tag is Nothing while a workbook and its sheet list load.
+        If ComboBoxSheeet.Tag Is Nothing Or ComboBoxSheeet.SelectedIndex < 0 Then Exit Sub
+        WorkbookView.GetLock()
+        Try
+            If WorkbookView.ActiveWorksheet.Index <> ComboBoxSheeet.SelectedIndex Then
+                Dim worksheets As SpreadsheetGear.IWorksheets = WorkbookView.ActiveWorkbook.Worksheets
+                WorkbookView.ActiveWorksheet = worksheets(ComboBoxSheeet.SelectedIndex)
+            End If
+        Finally
+            WorkbookView.ReleaseLock()
+        End Try
+        ' The sheet's mapping as saveSheetConfig keeps it; a sheet not mapped yet clears the panel.
+        Dim sConfig As String = Nothing
+        If Not mSheetConfig Is Nothing AndAlso ComboBoxSheeet.SelectedIndex < mSheetConfig.Length Then
+            sConfig = mSheetConfig(ComboBoxSheeet.SelectedIndex)
+        End If
+        getSheetConfig(sConfig)
+        mSelectValue = ""
+        mIniDataValue = ""
+        Try
+            mSelectValue = sConfig.Split("▓")(9).Split("：")(1)
+            mIniDataValue = sConfig.Split("▓")(11).Split("：")(1)
+        Catch ex As Exception
+
+        End Try
     End Sub
 
 End Class

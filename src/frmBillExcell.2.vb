@@ -249,7 +249,8 @@ Partial Public Class frmBillExcell
             ' The dialog result is not checked. On cancel, FileName is empty, contains no \, and
             ' nothing happens.
             file.ShowDialog(Me)
-            C_Line = file.FileName
+            ' The program's paths are written with "\"; a dialog under Mono gives "/".
+            C_Line = file.FileName.Replace("/", "\")
 
             If C_Line.IndexOf("\") > -1 Then
                 sTy = C_Line
@@ -288,6 +289,14 @@ Partial Public Class frmBillExcell
                     Case "design"
                         SplitterRight.Visible = True
                         PanelRight.Visible = True
+                        WorkbookView.Tag = C_Line
+                        ToolStripLabel1.Visible = False
+                    Case "newdesign"
+                        mType = "design"
+                        ' A template keeps its markers when its tabs are switched (ActiveTabChanged).
+                        mBooMidify = True
+                        ToolStripButton9.Visible = True
+                        ToolStripButton9.Text = "模板配置"
                         WorkbookView.Tag = C_Line
                         ToolStripLabel1.Visible = False
                     Case "new"
@@ -460,6 +469,8 @@ Partial Public Class frmBillExcell
                 DateToolStripMenuItem.Visible = False
             Case Else
         End Select
+        ' PictureBox2 covers the form while a template or bill loads; a new template loads nothing.
+        If mType = "newdesign" Then PictureBox2.Visible = False
         WorkbookView.ContextMenuStrip = ContextMenuStripExcel
     End Sub
 

@@ -17,7 +17,8 @@ Partial Public Class frmBillExcell
                     strConfig = Split(sItem, "▓")
                     ' When no item matches, strConfig keeps the last non-blank item. If every item
                     ' is blank it stays Nothing, and the Try below ends with an empty result.
-                    If Split(strConfig(0), "：")(1) = iSheet.ToString Then Exit For
+                    ' Field 0 is "工作表：<index>:<name>"; the index picks the sheet's config.
+                    If Split(Split(strConfig(0), "：")(1), ":")(0) = iSheet.ToString Then Exit For
                 End If
             Next
 

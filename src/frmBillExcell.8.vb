@@ -163,7 +163,8 @@ Partial Public Class frmBillExcell
         sfiledialog.RestoreDirectory = True
         sfiledialog.Filter = "Excel文件 (*.xls)|*.xls"
         sfiledialog.ShowDialog(Me)
-        Dim sFile As String = sfiledialog.FileName
+        ' The program's paths are written with "\"; a dialog under Mono gives "/".
+        Dim sFile As String = sfiledialog.FileName.Replace("/", "\")
         ' A cancelled dialog leaves FileName as "", which has no backslash.
         If sFile.IndexOf("\") = -1 Then
             Exit Sub

@@ -20,8 +20,8 @@ Partial Public Class frmBillExcell
 
     Public mBillNoQY As String
     Public mSheetConfig As String()
-    Public mSelectValue As String
-    Public mIniDataValue As String
+    Public mSelectValue As String = ""
+    Public mIniDataValue As String = ""
     Private mBooMidify As Boolean
 
 

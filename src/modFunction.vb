@@ -55,12 +55,27 @@ Module modFunction
         Throw New NotImplementedException()
     End Sub
 
+    ''' <summary>
+    ''' The column letters of a cell address: "B20" gives "B", "AB7" gives "AB".
+    ''' </summary>
     Public Function getQyZm(ByVal s As String) As String
-        Throw New NotImplementedException()
+        Dim sZm As String = ""
+        For Each c As Char In s.Trim
+            If Char.IsLetter(c) Then sZm &= c
+        Next
+        Return sZm
     End Function
 
+    ''' <summary>
+    ''' A cell's caption made fit to be a column name: spaces and every character other than a
+    ''' letter, a digit or "_" are dropped, so "金额 (元)" gives "金额元".
+    ''' </summary>
     Public Function ReplaceSQLCharSpace(ByVal s As String) As String
-        Throw New NotImplementedException()
+        Dim sName As String = ""
+        For Each c As Char In s
+            If Char.IsLetterOrDigit(c) OrElse c = "_"c Then sName &= c
+        Next
+        Return sName
     End Function
 
     Public Function getRoleobjects(ByVal catalog As String, ByVal field As String) As String

@@ -639,4 +639,9 @@ INSERT INTO TCHAT (CHAT_ID, CHAT_CONTENT, CHAT_GROUP, CHAT_TIME, CHAT_REMARK, CH
     ('C0001', '欢迎使用 iExcel' || char(13) || char(10) || '这是演示帐套 Demo：管理员 admin（密码 admin），普通用户 zhang（密码 123456）。',
      '', '', '', 'admin', '', '', 1, 'admin', '', '2024-01-01 09:00:00', '宋体, 9pt', 'Black', 'mynews');
 
+-- issue 6: the "我的应用" entry that designs a new bill template. UI_TYPE 'C' opens frmBillExcell
+-- with mType "newdesign" (Tag = UI_SID, Show in the main DockPanel); no count query.
+INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
+    ('1.4', '1.4.5', '新建模板', 'C', 'Y', 'Y', 4, '▓ADMIN▓');
+
 COMMIT;

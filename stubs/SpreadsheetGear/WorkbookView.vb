@@ -340,6 +340,9 @@ Namespace Windows.Forms
         End Sub
 
         Private Sub GridMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+            ' A right click ends an edit first, so the menu's commands find the cell's value in the model
+            ' and the editor does not write its old text back over what they put there.
+            If e.Button = MouseButtons.Right AndAlso _grid.IsCurrentCellInEditMode Then _grid.EndEdit()
             ' A right click selects the cell under it first, as in Excel.
             If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso Not _grid(e.ColumnIndex, e.RowIndex).Selected Then
                 _grid.CurrentCell = _grid(e.ColumnIndex, e.RowIndex)
@@ -389,6 +392,11 @@ Namespace Windows.Forms
 
         Private Sub GridBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
             Dim ws = Sheet
+            ' Mono's grid starts an edit on a click at the current cell, a right click too; that one opens the menu.
+            If (Control.MouseButtons And MouseButtons.Right) = MouseButtons.Right Then
+                e.Cancel = True
+                Return
+            End If
             Dim cell = ws.CellAt(e.RowIndex, e.ColumnIndex, False)
             ' On a protected sheet only unlocked cells take input.
             If ws.Sheet.Protect AndAlso (cell Is Nothing OrElse cell.CellStyle.IsLocked) Then
