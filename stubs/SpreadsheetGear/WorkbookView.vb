@@ -490,6 +490,8 @@ Namespace Windows.Forms
                     If e.RowIndex = m.LastRow Then g.DrawLine(p, cb.Left, cb.Bottom - 1, cb.Right - 1, cb.Bottom - 1)
                 End Using
             End If
+            ' An edit cancelled with Esc raises no CellEndEdit under Mono; it is over once the grid is out of edit mode.
+            If _editing.X >= 0 AndAlso Not _grid.IsCurrentCellInEditMode Then _editing = New Point(-1, -1)
             Dim top = ws.CellAt(m.FirstRow, m.FirstColumn, False)
             If top IsNot Nothing AndAlso _editing <> New Point(e.ColumnIndex, e.RowIndex) Then
                 Dim clip = g.Clip
