@@ -63,7 +63,7 @@ Public Class Issue3Tests
         Assert.Equal("当前有待你处理的任务：1", G_Main.PopupNotifier1.ContentText)
         Assert.Equal("系统管理员", G_Main.RolesToolStripMenuItem.DropDownItems(0).Text)
         Assert.Equal("管理员", G_Main.HeadshipToolStripMenuItem.DropDownItems(0).Text)
-        Assert.Equal(7, G_Main.UIDs.Tables(0).Rows.Count)
+        Assert.Equal(8, G_Main.UIDs.Tables(0).Rows.Count)
         G_Main.Dispose()
     End Sub
 

@@ -794,5 +794,9 @@ INSERT INTO TROLE_USER (ROLEU_USER, ROLEU_ROLE, ROLEU_SITE) VALUES
     ('u003', 'R0001', 'S0001');
 
 INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u003', 'H0005', 'S0001');
+-- issue 6: the "我的应用" entry that designs a new bill template. UI_TYPE 'C' opens frmBillExcell
+-- with mType "newdesign" (Tag = UI_SID, Show in the main DockPanel); no count query.
+INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
+    ('1.4', '1.4.5', '新建模板', 'C', 'Y', 'Y', 4, '▓ADMIN▓');
 
 COMMIT;
