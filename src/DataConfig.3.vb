@@ -479,6 +479,9 @@ Partial Public Class DataConfig
                 mfrmMainBasicData.DVData.DataSource = dts.Tables(0).DefaultView
                 ' Tag keeps the DataSet behind the displayed view.
                 mfrmMainBasicData.DVData.Tag = dts
+                ' The screen then reloads as its 刷新 does, listing the saved select through its own
+                ' columns (captions, widths, tree), which its tree and edit panel read.
+                mfrmMainBasicData.ButtonRefresh_Click(Nothing, Nothing)
             End If
 
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")

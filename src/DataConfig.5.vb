@@ -171,15 +171,4 @@ Partial Public Class DataConfig
         frm.ShowDialog()
     End Sub
 
-    ' This control's own paths for two modFunction helpers: a field's caption from the language
-    ' table, and the $G_ variables of a screen's SQL replaced in place.
-    Private Function getSigleFiledLang(ByVal field As String) As String
-        Return get_Lang(field, mUIID, "")
-    End Function
-
-    Private Function getGdimValue(ByRef sql As String, ByVal billId As String, ByVal x As String) As String
-        sql = Replace(Replace(Replace(sql, "$G_SITE", sysParams(0)), "$G_HS", sysParams(5)), "$G_USER", sysParams(1))
-        Return sql
-    End Function
-
 End Class

@@ -57,11 +57,12 @@ Public Class Issue5Tests
     Public Sub BaseSqlIsSavedByApply()
         Dim dc As DataConfig = OpenConfig("1.2.1.1")
         Assert.Equal("1.2.1.1", dc.TextBoxUIID.Text)
-        Assert.Equal("select * from tdepartment where 1=1 order by department_code", dc.texteditor1.Text)
-        dc.texteditor1.Text = "select * from tdepartment where department_active='Y' order by department_code"
+        Dim seeded As String = "select * from (select d.*, p.DEPARTMENT_NAME as PARENT_NAME, h.HSS_NAME from TDEPARTMENT d left join TDEPARTMENT p on d.DEPARTMENT_PARENT_DEPT = p.DEPARTMENT_ID left join THS_SYSTEM h on d.DEPARTMENT_HS_SYSTEM = h.HSS_ID) T where 1=1 order by department_code"
+        Assert.Equal(seeded, dc.texteditor1.Text)
+        dc.texteditor1.Text = seeded.Replace("where 1=1", "where department_active='Y'")
         dc.Button1.PerformClick()
         Assert.Equal({"应用保存成功!"}, Messages)
-        Assert.Equal("select * from tdepartment where department_active='Y' order by department_code", Rows("select BS_SQL from TB_SQL where BS_UID='1.2.1.1'")(0)(0))
+        Assert.Equal(seeded.Replace("where 1=1", "where department_active='Y'"), Rows("select BS_SQL from TB_SQL where BS_UID='1.2.1.1'")(0)(0))
     End Sub
 
     <Fact>
@@ -88,6 +89,63 @@ Public Class Issue5Tests
     End Sub
 
     <Fact>
+    Public Sub TheRootUserConfiguresAScreenOpenedFromMyApplications()
+        ' Logs in as admin and opens 角色管理 from "my applications".
+        Dim driver As New Timer With {.Interval = 50}
+        Dim configure As Action(Of DataConfig) = Nothing
+        AddHandler driver.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        Dim lg As frmLG = TryCast(f, frmLG)
+                                        If lg IsNot Nothing AndAlso lg.Timer1.Enabled Then
+                                            lg.ComboBoxUserName.Text = "admin"
+                                            lg.PasswordTextBox.Text = "admin"
+                                            lg.OK.PerformClick()
+                                            Exit For
+                                        End If
+                                        Dim cfg As frmDataConfig = TryCast(f, frmDataConfig)
+                                        If cfg IsNot Nothing AndAlso cfg.Visible AndAlso configure IsNot Nothing Then
+                                            Dim act As Action(Of DataConfig) = configure
+                                            configure = Nothing
+                                            act(cfg.DataConfig1)
+                                            cfg.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        driver.Start()
+        G_Main.Show()
+        Pump(Function() G_Main.BasicDataDS IsNot Nothing AndAlso G_Main.UserApply1.ListView1.Items.Count > 0)
+        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
+            item.Selected = (item.Text = "角色管理")
+        Next
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, New Object() {EventArgs.Empty})
+        Dim frm As frmMainBasicData = G_Main.ActiveMdiChild
+        Pump(Function() frm.ToolStripStatusLabel1.Text = "记录数: 4")
+        Assert.True(frm.TBConfig.Visible)
+
+        ' 数据源: a narrower select, then 应用; the screen lists through its own columns.
+        configure = Sub(dc)
+                        dc.texteditor1.Text = dc.texteditor1.Text.Replace("where 1=1", "where ROLE_CODE like 'A%'")
+                        dc.Button1.PerformClick()
+                    End Sub
+        frm.TBConfig.PerformClick()
+        Pump(Function() frm.ToolStripStatusLabel1.Text = "记录数: 2")
+        Assert.Equal("APPROVER", frm.DVData(frm.DVData.Columns("角色编码").Index, 1).Value)
+
+        ' 显示设置: the caption of ROLE_NAME (row 2), then 应用.
+        configure = Sub(dc)
+                        dc.tabControlMain.SelectedTab = dc.TabPage2
+                        dc.DVMtList(10, 2).Value = "名称"
+                        dc.Button4.PerformClick()
+                    End Sub
+        frm.TBConfig.PerformClick()
+        Pump(Function() frm.DVData.Columns.Contains("名称"))
+        Assert.False(frm.DVData.Columns.Contains("角色名称"))
+        Assert.Equal({"应用保存成功!", "应用保存成功!"}, Messages)
+        driver.Stop()
+    End Sub
+
+    <Fact>
     Public Sub ColumnCaptionWidthColourAndVisibilityAreSaved()
         Dim dc As DataConfig = OpenConfig("1.12.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage2
@@ -102,7 +160,7 @@ Public Class Issue5Tests
         dc.Button4.PerformClick()
         Assert.Equal({"应用保存成功!"}, Messages)
         Dim saved As DataRowCollection = Rows("select BF_LANG_GB, BF_WIDTH, BF_BACKCOLOR, BF_VISUAL from TB_FIELD where BF_UIID='1.12.1.1' order by BF_INDEX")
-        Assert.Equal(6, saved.Count)
+        Assert.Equal(9, saved.Count)
         Assert.Equal({"姓名", "3", "Yellow", "Y"}, Array.ConvertAll(saved(2).ItemArray, Function(v) v.ToString()))
         Assert.Equal("N", saved(3)("BF_VISUAL"))
     End Sub
@@ -112,12 +170,13 @@ Public Class Issue5Tests
         Dim dc As DataConfig = OpenConfig("1.2.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage3
         dc.Button7.PerformClick()
-        DoubleClickCell(dc.DVQuery, 1, 0)
-        dc.ComboBoxField.SelectedItem = "DEPARTMENT_NAME|"
+        DoubleClickCell(dc.DVQuery, 1, 2)
+        dc.ComboBoxField.SelectedItem = "DEPARTMENT_CODE|部门编码"
         dc.Button9.PerformClick()
         Assert.Equal({"应用保存成功!"}, Messages)
-        Dim saved As DataRowCollection = Rows("select BQ_FIELD, BQ_FIELD_TYPE, BQ_COMPARE, BQ_CONTROL_TYPE from TB_QUERY where BQ_UIID='1.2.1.1'")
-        Assert.Equal({"DEPARTMENT_NAME", "Text", "=", "TextBox"}, Array.ConvertAll(saved(0).ItemArray, Function(v) v.ToString()))
+        Assert.Equal(3, Rows("select * from TB_QUERY where BQ_UIID='1.2.1.1'").Count)
+        Dim saved As DataRowCollection = Rows("select BQ_FIELD, BQ_FIELD_TYPE, BQ_COMPARE, BQ_CONTROL_TYPE from TB_QUERY where BQ_UIID='1.2.1.1' and BQ_FIELD='DEPARTMENT_CODE'")
+        Assert.Equal({"DEPARTMENT_CODE", "Text", "=", "TextBox"}, Array.ConvertAll(saved(0).ItemArray, Function(v) v.ToString()))
     End Sub
 
     <Fact>
@@ -127,12 +186,13 @@ Public Class Issue5Tests
         dc.ComboBoxNewTable.Text = "TDEPARTMENT"
         dc.ComboBoxNewKey.SelectedItem = "DEPARTMENT_ID"
         dc.Button15.PerformClick()
-        DoubleClickCell(dc.DVNew, 1, 0)
-        dc.ComboBoxNewField.SelectedItem = "DEPARTMENT_NAME|"
+        DoubleClickCell(dc.DVNew, 1, 5)
+        dc.ComboBoxNewField.SelectedItem = "DEPARTMENT_ID|部门ID"
         dc.Button17.PerformClick()
         Assert.Equal({"应用保存成功!"}, Messages)
-        Dim saved As DataRowCollection = Rows("select BN_FIELD, BN_FIELD_NAME, BN_CONTROL_TYPE, BN_OBJECT_TABLE, BN_OBJECT_KEY from TB_NEW where BN_UIID='1.2.1.1'")
-        Assert.Equal({"DEPARTMENT_NAME", "DEPARTMENT_NAME", "TextBox", "TDEPARTMENT", "DEPARTMENT_ID"}, Array.ConvertAll(saved(0).ItemArray, Function(v) v.ToString()))
+        Assert.Equal(6, Rows("select * from TB_NEW where BN_UIID='1.2.1.1'").Count)
+        Dim saved As DataRowCollection = Rows("select BN_FIELD, BN_FIELD_NAME, BN_CONTROL_TYPE, BN_OBJECT_TABLE, BN_OBJECT_KEY from TB_NEW where BN_UIID='1.2.1.1' and BN_FIELD='DEPARTMENT_ID'")
+        Assert.Equal({"DEPARTMENT_ID", "DEPARTMENT_ID", "TextBox", "TDEPARTMENT", "DEPARTMENT_ID"}, Array.ConvertAll(saved(0).ItemArray, Function(v) v.ToString()))
     End Sub
 
     <Fact>
@@ -174,7 +234,7 @@ Public Class Issue5Tests
                                         Dim ass As frmAssData = TryCast(f, frmAssData)
                                         If ass IsNot Nothing AndAlso ass.Visible Then
                                             driver.Stop()
-                                            ass.TextBoxName.Text = "部门"
+                                            ass.TextBoxName.Text = "部门(列表)"
                                             ass.ComboBoxType.SelectedItem = "CombBox"
                                             ass.ComboBoxTable.SelectedItem = "TDEPARTMENT"
                                             ass.ComboBoxValue.SelectedItem = "DEPARTMENT_ID"
@@ -190,23 +250,20 @@ Public Class Issue5Tests
                                 End Sub
         driver.Start()
         dc.Button22.PerformClick()
-        Assert.Equal(2, previewed)
+        Assert.Equal(6, previewed)
         Assert.Equal({"测试通过!", "操作完成!"}, Messages)
-        Dim source As DataRow = Rows("select BD_ID, BD_TYPE, BD_SQL from TB_ASS_DATA where BD_NAME='部门'")(0)
+        Dim source As DataRow = Rows("select BD_ID, BD_TYPE, BD_SQL from TB_ASS_DATA where BD_NAME='部门(列表)'")(0)
         Assert.Equal("select DEPARTMENT_ID,DEPARTMENT_NAME from TDEPARTMENT where 1=1", source("BD_SQL"))
 
-        dc.ComboBoxNewTable.Text = "TUSER"
-        dc.ComboBoxNewKey.SelectedItem = "USER_ID"
-        dc.Button15.PerformClick()
-        DoubleClickCell(dc.DVNew, 1, 0)
-        dc.ComboBoxNewField.SelectedItem = "USER_DEPARTMENT|"
-        DoubleClickCell(dc.DVNew, 4, 0)
+        ' The users' department field (row 3, a ComboTree on "部门") becomes a list on the new source.
+        Assert.Equal("USER_DEPARTMENT", dc.DVNew(1, 3).Value)
+        DoubleClickCell(dc.DVNew, 4, 3)
         dc.ComboBoxNewControl.SelectedItem = "CombBox"
-        DoubleClickCell(dc.DVNew, 5, 0)
-        Assert.Equal("部门", dc.ComboBoxAssData.Text)
+        DoubleClickCell(dc.DVNew, 5, 3)
+        dc.ComboBoxAssData.SelectedValue = source("BD_ID").ToString()
         dc.Button17.PerformClick()
-        Dim saved As DataRow = Rows("select BN_FIELD, BN_CONTROL_TYPE, BN_DATA_TYPE, BN_DATA_TYPEID from TB_NEW where BN_UIID='1.12.1.1'")(0)
-        Assert.Equal({"USER_DEPARTMENT", "CombBox", "部门", source("BD_ID").ToString()}, Array.ConvertAll(saved.ItemArray, Function(v) v.ToString()))
+        Dim saved As DataRow = Rows("select BN_FIELD, BN_CONTROL_TYPE, BN_DATA_TYPE, BN_DATA_TYPEID from TB_NEW where BN_UIID='1.12.1.1' and BN_FIELD='USER_DEPARTMENT'")(0)
+        Assert.Equal({"USER_DEPARTMENT", "CombBox", "部门(列表)", source("BD_ID").ToString()}, Array.ConvertAll(saved.ItemArray, Function(v) v.ToString()))
     End Sub
 
     <Fact>
@@ -214,40 +271,41 @@ Public Class Issue5Tests
         Dim dc As DataConfig = OpenConfig("1.2.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage4
         dc.ComboBoxNewTable.Text = "TDEPARTMENT"
+        dc.ComboBoxNewKey.Text = ""
         dc.Button15.PerformClick()
         Assert.Equal({"字段不能为空！"}, Messages)
-        Assert.Equal(1, dc.DVNew.RowCount)
+        Assert.Equal(6, dc.DVNew.RowCount)
     End Sub
 
     <Fact>
     Public Sub SavingATabReplacesThatScreensRowsOnly()
-        DBBase.AppDB.ExecuteSql(sysParams, "insert into TB_QUERY (BQ_ID, BQ_UIID, BQ_FIELD, BQ_INDEX) values ('Q1', '1.2.1.1', 'DEPARTMENT_CODE', 1), ('Q2', '1.2.1.1', 'DEPARTMENT_NAME', 2), ('Q3', '1.1.1.3', 'ROLE_NAME', 1)")
         Dim dc As DataConfig = OpenConfig("1.2.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage3
         Assert.Equal(3, dc.DVQuery.RowCount)
         dc.DVQuery.CurrentCell = dc.DVQuery(1, 0)
         dc.Button10.PerformClick()
         dc.Button9.PerformClick()
-        Assert.Equal("DEPARTMENT_NAME", Rows("select BQ_FIELD from TB_QUERY where BQ_UIID='1.2.1.1'")(0)(0))
+        Assert.Equal("DEPARTMENT_HS_SYSTEM", Rows("select BQ_FIELD from TB_QUERY where BQ_UIID='1.2.1.1'")(0)(0))
         Assert.Equal(1, Rows("select * from TB_QUERY where BQ_UIID='1.2.1.1'").Count)
-        Assert.Equal(1, Rows("select * from TB_QUERY where BQ_UIID='1.1.1.3'").Count)
+        Assert.Equal(3, Rows("select * from TB_QUERY where BQ_UIID='1.1.1.3'").Count)
     End Sub
 
     <Fact>
     Public Sub AScreenWithNoColumnRowsGetsThemFromItsSql()
+        DBBase.AppDB.ExecuteSql(sysParams, "delete from TB_FIELD where BF_UIID='1.2.1.1'")
         OpenConfig("1.2.1.1")
         Dim made As DataRowCollection = Rows("select BF_NAME, BF_VISUAL from TB_FIELD where BF_UIID='1.2.1.1' order by BF_NAME")
-        Assert.Equal(6, made.Count)
-        ' Visible where the SQL names the field ("order by department_code"), left out elsewhere.
+        Assert.Equal(8, made.Count)
+        ' Visible where the SQL names the field (all but DEPARTMENT_ACTIVE), left out elsewhere.
         For Each r As DataRow In made
-            Assert.Equal(If(r("BF_NAME").ToString() = "DEPARTMENT_CODE", "Y", "排除"), r("BF_VISUAL"))
+            Assert.Equal(If(r("BF_NAME").ToString() = "DEPARTMENT_ACTIVE", "排除", "Y"), r("BF_VISUAL"))
         Next
     End Sub
 
     <Fact>
     Public Sub AScreenWhoseSqlFailsStillOpens()
-        DBBase.AppDB.ExecuteSql(sysParams, "update TB_SQL set BS_SQL='select * from TNOSUCH' where BS_UID='1.1.1.3'")
-        Dim dc As DataConfig = OpenConfig("1.1.1.3")
+        DBBase.AppDB.ExecuteSql(sysParams, "update TB_SQL set BS_SQL='select * from TNOSUCH' where BS_UID='1.12.3.2'")
+        Dim dc As DataConfig = OpenConfig("1.12.3.2")
         Assert.Single(Messages)
         Assert.EndsWith("showDataConfig", Messages(0))
         Assert.Equal("select * from TNOSUCH", dc.texteditor1.Text)
