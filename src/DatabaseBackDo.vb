@@ -175,6 +175,12 @@ Public Class DatabaseBackDo
                     Case "auditBillExcel"
                         Dim frm As frmBillExcell = mForm
                         frm.AuditOK(e.Result)
+                    Case "getTBILL_DATA_EXCEL"
+                        Dim frm As frmBillExcell = mForm
+                        frm.setTBILL_DATA(e.Result)
+                    Case "getBillAtt"
+                        Dim frm As ListFile = mObject
+                        frm.setBillAtt(e.Result)
 
                     Case "downloadfile"
                         Dim frm As frmBillExcell = mForm

@@ -3,6 +3,7 @@ Imports DBBase
 Imports DBBase.AppDB
 Public Class ListFile
     Public mBill_ID As String = ""
+    Public mBill_NO As String = ""
     Public mBooModify As Boolean = False
     Public mType As String = ""
     Private _smallImageList As New ImageList()
@@ -35,7 +36,11 @@ Public Class ListFile
                         MsgBox(myFileInfo.Name & "太大，加入失败！", MsgBoxStyle.Information, "单个文件大小不能超过3M！")
                     End If
                 Next
+                ' A submitted bill's new files are stored at once and the list is read again.
                 If mBooModify Then
+                    insertBillAtt(mBill_ID, mBill_NO)
+                    ListView1.Items.Clear()
+                    getBillAtt()
                 End If
             End If
             myOpenFileDialog.Dispose()
@@ -64,9 +69,10 @@ Public Class ListFile
                     ' "C:\x\report.pdf" gives ".pdf", so the new name is the bill folder plus a
                     ' GUID plus ".pdf".
                     mNewName = My.Settings.SiteNo & "\BillAtt\" & billNo & "\" & modFunction.GetNewGUID() & Microsoft.VisualBasic.Right(ListView1.Items(i).Text, 4)
-                    ' This is the file name after the last backslash, e.g. 15 - 4 - 1 = 10
-                    ' characters of "C:\x\report.pdf" gives "report.pdf".
-                    mMsgItemName = Microsoft.VisualBasic.Right(ListView1.Items(i).Text, ListView1.Items(i).Text.Length - ListView1.Items(i).Text.LastIndexOf("\") - 1)
+                    ' This is the file name after the last backslash (or slash, in the paths Mono's
+                    ' dialog gives), e.g. 15 - 4 - 1 = 10 characters of "C:\x\report.pdf" gives
+                    ' "report.pdf".
+                    mMsgItemName = Microsoft.VisualBasic.Right(ListView1.Items(i).Text, ListView1.Items(i).Text.Length - ListView1.Items(i).Text.LastIndexOfAny({"\"c, "/"c}) - 1)
                     ' Each entry is a "COLUMN〓value" pair in the form AddNewReDim takes.
                     BILLATT(0, mnum) = "BILLATT_BILL_ID〓" & billid
                     BILLATT(1, mnum) = "BILLATT_SRC_NAME〓" & mMsgItemName
@@ -162,7 +168,9 @@ Public Class ListFile
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
         Try
             Try
+                ' A submitted bill's file loses its record (the item's Tag is its BILLATT_DIR).
                 If mBooModify Then
+                    DBBase.AppDB.DelData(sysParams, "TBILL_ATTACHMENT", "BILLATT_DIR", ListView1.SelectedItems(0).Tag.ToString, False, "", G_WS)
                 End If
             Catch ex As Exception
             End Try
@@ -184,6 +192,7 @@ Public Class ListFile
         mDBBack.mSql = "SELECT BILLATT_ATTACHMENT_ID,BILLATT_SRC_NAME,BILLATT_DIR  FROM  TBILL_ATTACHMENT  WHERE (BILLATT_BILL_ID = '" & Replace(mBill_ID, "'", "''") & "')"
         mDBBack.mType = "getBillAtt"
         mDBBack.mTable = mType
+        mDBBack.mObject = Me
         mDBBack.startRunBGSearch()
     End Sub
 
@@ -231,8 +240,9 @@ Public Class ListFile
             Dim path As String = fileSave.FileName
 
             ' If the dialog is cancelled, FileName keeps the preset item text. For a loaded item
-            ' that is a bare name with no backslash, so nothing is downloaded.
-            If path.IndexOf("\") > -1 Then
+            ' that is a bare name with no backslash (or slash, in Mono's paths), so nothing is
+            ' downloaded.
+            If path.IndexOfAny({"\"c, "/"c}) > -1 Then
                 Dim mDir As String = ListView1.SelectedItems(0).Tag.ToString
                 FileServer.getFileFromWS(sysParams, "root", mDir, path, G_WS)
                 MsgBox("保存成功！", MsgBoxStyle.Information, "系统提示")

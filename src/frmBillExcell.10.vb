@@ -32,18 +32,6 @@ Partial Public Class frmBillExcell
     Friend WithEvents ToolStripButton10 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
 
-    Public Sub openExcelBill(ByVal path As String)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Function setAuditBill(ByVal xml As String) As Object
-        Throw New NotImplementedException()
-    End Function
-
-    Public Sub AuditOK(ByVal result As Object)
-        Throw New NotImplementedException()
-    End Sub
-
     Public Sub ComboBoxSheeet_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         Throw New NotImplementedException()
     End Sub

@@ -236,6 +236,12 @@ Partial Public Class frmBillExcell
         getTBILL_DATA()
     End Sub
     Public Sub getExcelFile(ByVal sFile As String)
+        ' Without the web service (G_DB_TYPE <> 2) BILLD_FILE is the file's full path under the
+        ' account set's Excels folder, read as getBillDetail reads it.
+        If G_DB_TYPE <> 2 Then
+            openExcelBill(getFileToLocal(sysParams(3) & Strings.Right(sFile, sFile.Length - sFile.ToLower.IndexOf("excels\"))))
+            Exit Sub
+        End If
 
         ' sFile is a path relative to G_StartPath and must contain a backslash. With none, Left
         ' receives -1 and throws. For example, "bill\2\a.xls" creates "bill\2".

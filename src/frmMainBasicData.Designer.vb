@@ -8,8 +8,4 @@ Partial Class frmMainBasicData
         Throw New NotImplementedException()
     End Sub
 
-    Public Sub show_billFromNo(ByVal billFromNo As String)
-        Throw New NotImplementedException()
-    End Sub
-
 End Class

@@ -71,8 +71,17 @@ Module modFunction
         Throw New NotImplementedException()
     End Function
 
+    ''' <summary>
+    ''' The text between the first startMark and the next endMark, e.g. "X" for ("a $X$ b", "$",
+    ''' "$", False); with flag True the marks are kept ("$X$"). "" when a mark is missing.
+    ''' </summary>
     Public Function getMidStringTrue(ByVal s As String, ByVal startMark As String, ByVal endMark As String, ByVal flag As Boolean) As String
-        Throw New NotImplementedException()
+        Dim iStart As Integer = s.IndexOf(startMark)
+        If iStart = -1 Then Return ""
+        Dim iEnd As Integer = s.IndexOf(endMark, iStart + startMark.Length)
+        If iEnd = -1 Then Return ""
+        If flag Then Return s.Substring(iStart, iEnd + endMark.Length - iStart)
+        Return s.Substring(iStart + startMark.Length, iEnd - iStart - startMark.Length)
     End Function
 
     Public Function PrintTreeDataGridView(ByVal grid As DataGridView) As String

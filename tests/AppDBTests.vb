@@ -13,7 +13,7 @@ Public Class AppDBTests
     Public Sub GetMulDataSetNamesEachTableByPosition()
         Dim ds As DataSet = AppDB.getMulDataSet(sysParams, "select * from TROLE where ROLE_ID='ADMIN'|select * from TUSER", "ROLES|USERS", Nothing)
         Assert.Equal(1, ds.Tables("ROLES").Rows.Count)
-        Assert.Equal(2, ds.Tables("USERS").Rows.Count)
+        Assert.Equal(3, ds.Tables("USERS").Rows.Count)
     End Sub
 
     <Fact>

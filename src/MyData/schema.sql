@@ -639,4 +639,31 @@ INSERT INTO TCHAT (CHAT_ID, CHAT_CONTENT, CHAT_GROUP, CHAT_TIME, CHAT_REMARK, CH
     ('C0001', '欢迎使用 iExcel' || char(13) || char(10) || '这是演示帐套 Demo：管理员 admin（密码 admin），普通用户 zhang（密码 123456）。',
      '', '', '', 'admin', '', '', 1, 'admin', '', '2024-01-01 09:00:00', '宋体, 9pt', 'Black', 'mynews');
 
+-- issue 7 (bill life cycle): a second approving user, 李四 (li / 123456) in the post 部门经理,
+-- and the captions of the bill task lists; a double-click on a row opens the bill of its 单号
+-- (frmMainBasicData.4.vb:318).
+INSERT INTO TUSER (USER_ID, USER_CODE, USER_NAME, USER_PWD, USER_ACTIVE, USER_SITE, USER_DEPARTMENT, USER_ISADMIN, USER_HS_SYSTEM, USER_PROJECT, USER_SIGN_HEADSHIP, USER_EX_STR001, USER_EX_STR002, USER_EX_STR003) VALUES
+    ('u002', 'li', '李四', 'E10ADC3949BA59ABBE56E057F20F883E', 'Y', 'S0001', 'D0001', 'N', 'HS_PUBLIC', '', '', '', '', '');
+INSERT INTO TROLE_USER (ROLEU_USER, ROLEU_ROLE, ROLEU_SITE) VALUES ('u002', 'BASEUSER', 'S0001');
+INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES
+    ('H0002', 'H0002', '部门经理', '', 'HS_PUBLIC', 'Y');
+INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u002', 'H0002', 'S0001');
+INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
+    ('BF0701', '1.12.3.5', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0702', '1.12.3.5', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0703', '1.12.3.5', 'TASK_USER_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '发送人'),
+    ('BF0704', '1.12.3.5', 'TASK_STARTTIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '发送时间'),
+    ('BF0705', '1.12.3.5', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '审批结果'),
+    ('BF0706', '1.12.3.5', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 6, '单据状态'),
+    ('BF0711', '1.12.3.3', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0712', '1.12.3.3', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0713', '1.12.3.3', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '审批结果'),
+    ('BF0714', '1.12.3.3', 'TASK_LAST_DATETIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '审批时间'),
+    ('BF0715', '1.12.3.3', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '单据状态'),
+    ('BF0721', '1.12.3.2', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0722', '1.12.3.2', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0723', '1.12.3.2', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '审批结果'),
+    ('BF0724', '1.12.3.2', 'BILL_SUBMIT_DATETIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '提单日期'),
+    ('BF0725', '1.12.3.2', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '单据状态');
+
 COMMIT;

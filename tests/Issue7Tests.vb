@@ -1,0 +1,474 @@
+Imports System.IO
+Imports DBBase
+Imports System.Reflection
+Imports System.Runtime.Serialization
+Imports SpreadsheetGear
+Imports SpreadsheetGear.Windows.Forms
+
+''' <summary>
+''' Issue 7, the bill life cycle: 张三 fills a bill from a published template and submits it,
+''' 李四 (部门经理) and admin (管理员) approve or reject it; read-only view with progress,
+''' revisions, attachments, collected data and print preview. Each test drives frmBillExcell and
+''' its openers as the program joins them; the modal windows are answered as a user would.
+''' </summary>
+Public Class Issue7Tests
+    Implements IDisposable
+
+    Private ReadOnly mFormID As String
+    Private ReadOnly mAnswers As New Answerer()
+    Private ReadOnly mToday As String = Now.ToString("yyyyMMdd")
+
+    Public Sub New()
+        FreshAccountSet()
+        G_Main = New frmMain()
+        ' The main window as it stands after the login, whose dialog LoginAs stands in for.
+        RemoveHandler G_Main.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), G_Main, "frmMain_Load"), EventHandler)
+        G_Main.Show()
+        mFormID = MakeTemplate()
+        LoginAs("u001")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mAnswers.Dispose()
+        G_Main.Dispose()
+    End Sub
+
+    ' ---------------------------------------------------------------- jobs
+
+    <Fact>
+    Public Sub NewBillGetsItsNumberUserDateAndDepartment_AndADatePicked()
+        Dim frm As frmBillExcell = OpenNewBill()
+        Assert.Equal(mToday & "0001", frm.mBillNo)
+        Assert.Equal(mToday & "0001", Cell(frm, "B2"))
+        Assert.Equal(Now.ToString("yyyy-MM-dd"), Cell(frm, "D2"))
+        Assert.Equal("张三", Cell(frm, "B3"))
+        Assert.Equal("财务部", Cell(frm, "D3"))
+
+        SelectCell(frm, "D4")
+        mAnswers.PickDate = New Date(2024, 6, 15)
+        frm.DateToolStripMenuItem.PerformClick()
+        Assert.Equal("2024-06-15", Cell(frm, "D4"))
+    End Sub
+
+    <Fact>
+    Public Sub ValueInTheValidationCellBlocksSubmission()
+        Dim frm As frmBillExcell = OpenNewBill()
+        frm.ToolStripButtonModify.PerformClick()
+        Assert.Contains("请填写金额", mAnswers.Said)
+        Assert.Equal(0, Rows("select * from TBILL").Count)
+        Assert.False(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub SubmitStoresTheBillItsDataItsFileAndTheFirstTask()
+        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
+        Dim billNo As String = SubmitBill("1200", "出差")
+
+        Dim bill As DataRow = Rows("select * from TBILL").Single()
+        Assert.Equal(billNo, bill("BILL_NO"))
+        Assert.Equal("APP", bill("BILL_FLAG"))
+        Assert.Equal("部门经理,", bill("BILL_CURRENT_HEADSHIP"))
+        Dim data As DataRow = Rows("select * from TBILL_DATA").Single()
+        Assert.True(File.Exists(data("BILLD_FILE").ToString()))
+        Dim row As DataRow = Rows("select * from 客户化_报销").Single()
+        Assert.Equal(1200.0, CDbl(row("报销金额")))
+        Assert.Equal("出差", row("事由"))
+        Assert.Equal(billNo, row("单据号_系统"))
+        Assert.Equal("张三", row("提单人_系统"))
+        Assert.Equal("未完成", row("单据状态_系统"))
+        Dim task As DataRow = Rows("select * from TWFE_TASK").Single()
+        Assert.Equal("▓H0002▓", task("TASK_HEADSHIP"))
+        Assert.Equal("B7", task("TASK_ACTION"))
+
+        ' 我的应用: the filler's "我发布的单据" now counts the bill.
+        G_Main.getUserApplyCount(AppDB.getDataSet(sysParams, "select * from TDATA_SQL"))
+        Pump(Function() G_Main.UserApply1.ListView1.Items(2).Text.EndsWith("(1)"))
+    End Sub
+
+    <Fact>
+    Public Sub ApproverSeesTheBillWithItsProgressAndApprovesIt()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        LoginAs("u002")
+        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
+        G_Main.getUserApplyCount(AppDB.getDataSet(sysParams, "select * from TDATA_SQL"))
+        Pump(Function() G_Main.UserApply1.ListView1.Items(0).Text = "待办 (1)")
+
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.5", billNo)
+        Assert.Equal("audit", frm.mType)
+        Assert.Equal("进行中...", Cell(frm, "B7"))
+        Audit(frm, agree:=True, opinion:="情况属实")
+
+        Dim bill As DataRow = Rows("select * from TBILL").Single()
+        Assert.Equal("APP", bill("BILL_FLAG"))
+        Assert.Equal("管理员,", bill("BILL_CURRENT_HEADSHIP"))
+        Dim done As DataRow = Rows("select * from TWFE_TASK where TASK_HEADSHIP='▓H0002▓'").Single()
+        Assert.Equal(1L, done("TASK_FLAG"))
+        Assert.Equal("同意：情况属实", done("TASK_RESULT"))
+        Assert.Equal("u002", done("TASK_LAST_USER"))
+        Assert.Equal(0L, Rows("select * from TWFE_TASK where TASK_HEADSHIP='▓H0001▓'").Single()("TASK_FLAG"))
+
+        ' The next post's approver closes the flow.
+        LoginAs("admin")
+        frm = OpenFromList("1.12.3.5", billNo)
+        Assert.Equal("李四(同意：情况属实)", Cell(frm, "B7"))
+        Audit(frm, agree:=True, opinion:="")
+        Assert.Equal("CLOSE", Rows("select * from TBILL").Single()("BILL_FLAG"))
+        Assert.Equal("已完成", Rows("select * from 客户化_报销").Single()("单据状态_系统"))
+        Assert.Equal(2, Rows("select * from TWFE_TASK where TASK_FLAG=1").Count)
+    End Sub
+
+    <Fact>
+    Public Sub ApproverRejectsTheBill()
+        Dim billNo As String = SubmitBill("800", "培训")
+        LoginAs("u002")
+        Audit(OpenFromList("1.12.3.5", billNo), agree:=False, opinion:="发票不全")
+
+        Dim bill As DataRow = Rows("select * from TBILL").Single()
+        Assert.Equal("NO", bill("BILL_FLAG"))
+        Assert.Equal("", bill("BILL_CURRENT_HEADSHIP"))
+        Assert.Equal("已驳回", Rows("select * from 客户化_报销").Single()("单据状态_系统"))
+        Assert.Equal("驳回：发票不全", Rows("select * from TWFE_TASK").Single()("TASK_RESULT"))
+    End Sub
+
+    <Fact>
+    Public Sub FillerViewsTheSubmittedBillReadOnlyWithItsProgress()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.2", billNo)
+        Assert.Equal("read", frm.mType)
+        Assert.Equal("1200", Cell(frm, "B4"))
+        Assert.Equal("张三", Cell(frm, "B3"))
+        Assert.Equal("进行中...", Cell(frm, "B7"))
+        Assert.False(frm.ToolStripButtonModify.Visible)
+        Assert.False(frm.ToolStripButtonAgree.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AModifiedBillListsItsRevisions_AndTheOlderOneOpensAsASnapshot()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        ' 部门经理's step may modify the bill (FREET_TYPE Y): 修改保存 stores a new revision.
+        LoginAs("u002")
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.5", billNo)
+        Assert.Equal("修改保存", frm.ToolStripButtonModify.Text)
+        SetCell(frm, "B5", "出差（已核）")
+        frm.ToolStripButtonModify.PerformClick()
+        Assert.Contains("修改成功！", mAnswers.Said)
+        Assert.Equal(2, Rows("select * from TBILL_DATA").Count)
+        frm.Close()
+
+        LoginAs("u001")
+        frm = OpenFromList("1.12.3.2", billNo)
+        Assert.Equal("出差（已核）", Cell(frm, "B5"))
+        Pump(Function() frm.ToolStripDropDownButtonMod.DropDownItems.Count = 2)
+        Assert.EndsWith("填单", frm.ToolStripDropDownButtonMod.DropDownItems(0).Text)
+
+        frm.ToolStripDropDownButtonMod.DropDownItems(0).PerformClick()
+        Dim snapshot As frmBillExcell = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.mType = "file")
+        Assert.StartsWith("文件快照：", snapshot.Text)
+        Pump(Function() Cell(snapshot, "B5") = "出差")
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentIsAddedOpenedSavedElsewhereAndRemoved()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.2", billNo)
+        Assert.True(frm.ToolStripButton5.Visible)
+        frm.ToolStripButton5.PerformClick()
+        Assert.True(frm.PanelDown.Visible)
+        Dim list As ListFile = frm.PanelDown.Controls.OfType(Of ListFile).Single()
+
+        Dim source As String = Path.Combine(Path.GetTempPath(), "发票" & GetNewGUID() & ".txt")
+        File.WriteAllText(source, "invoice 1200")
+        mAnswers.FileName = source
+        list.ToolStripButton5.PerformClick()
+        Pump(Function() list.ListView1.Items.Count = 1)
+        Dim item As ListViewItem = list.ListView1.Items(0)
+        Assert.Equal(Path.GetFileName(source), item.Text)
+        Assert.Equal(item.Tag, Rows("select * from TBILL_ATTACHMENT").Single()("BILLATT_DIR"))
+
+        item.Selected = True
+        list.ToolStripButton1.PerformClick()
+        Assert.Equal("invoice 1200", File.ReadAllText((G_StartPath & item.Tag.ToString()).Replace("\", "/")))
+
+        Dim copy As String = Path.Combine(Path.GetTempPath(), GetNewGUID() & ".txt")
+        mAnswers.FileName = copy
+        list.SaveasToolStripMenuItem.PerformClick()
+        Assert.Equal("invoice 1200", File.ReadAllText(copy))
+
+        list.ToolStripButton6.PerformClick()
+        Assert.Equal(0, list.ListView1.Items.Count)
+        Assert.Equal(0, Rows("select * from TBILL_ATTACHMENT").Count)
+        File.Delete(source) : File.Delete(copy)
+    End Sub
+
+    <Fact>
+    Public Sub MyCollectedDataOpensTheUsersRowsOfTheTemplatesTable()
+        Dim frm As frmBillExcell = OpenNewBill()
+        Assert.True(frm.ToolStripButton1.Visible)
+        frm.ToolStripButton1.PerformClick()
+
+        Dim data As frmMainData = G_Main.MdiChildren.OfType(Of frmMainData).SingleOrDefault()
+        If data IsNot Nothing Then
+            Assert.Equal("我的_报销", data.TabText)
+            Assert.Equal("select * from 客户化_报销 where 提单人_系统='张三' ", data.mSql)
+        Else
+            ' frmMainData is issue 8's: until it is written, the window the button opens throws.
+            Assert.Throws(Of NotImplementedException)(Function() New frmMainData())
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub BillIsPrintPreviewed()
+        Dim frm As frmBillExcell = OpenNewBill()
+        frm.YulanToolStripMenuItem.PerformClick()
+        Assert.Contains("preview", mAnswers.Said)
+    End Sub
+
+    ' ---------------------------------------------------------------- rules
+
+    <Fact>
+    Public Sub BillNumbersFollowTodaysHighestNumberOfTheAccountSet()
+        For Each no As String In {mToday & "0001", mToday & "0004", Now.AddDays(-1).ToString("yyyyMMdd") & "0009"}
+            AppDB.AddNew(sysParams, "TBILL", "BILL_ID", {"BILL_NO〓" & no}, True)
+        Next
+        Assert.Equal(mToday & "0005", BillNoGenerator.GenerateBillNo(sysParams, sysParams(5), Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub TaskXmlAfterAnApproval()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        LoginAs("u002")
+        Audit(OpenFromList("1.12.3.5", billNo), agree:=True, opinion:="同意报销")
+
+        Dim steps = TaskSteps()
+        Assert.Equal("已处理", steps(0)("FREET_STATUS"))
+        Assert.Equal("1", steps(0)("FREET_FLAG"))
+        Assert.Equal("同意报销", steps(0)("FREET_COMMENTS"))
+        Assert.Equal("李四", steps(0)("FREET_AUDIT_USER"))
+        Assert.Equal("进行中...", steps(1)("FREET_STATUS"))
+        Assert.Equal("", steps(1)("FREET_AUDIT_USER"))
+    End Sub
+
+    <Fact>
+    Public Sub TaskXmlAfterARejection()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        LoginAs("u002")
+        Audit(OpenFromList("1.12.3.5", billNo), agree:=False, opinion:="不符合规定")
+
+        Dim steps = TaskSteps()
+        Assert.Equal("已驳回", steps(0)("FREET_STATUS"))
+        Assert.Equal("不符合规定", steps(0)("FREET_COMMENTS"))
+        Assert.Equal("中止", steps(1)("FREET_STATUS"))
+        Assert.Equal("", steps(1)("FREET_FLAG"))
+    End Sub
+
+    ' ---------------------------------------------------------------- the program's paths
+
+    ''' <summary>sysParams and the globals as frmLG.checkUser and frmMain.getUserRolesName set them.</summary>
+    Private Sub LoginAs(ByVal userId As String)
+        Dim ds As DataSet = AppDB.getDataSet(sysParams, "select * from VUSER where USER_ID='" & userId & "'")
+        Dim dr As DataRow = ds.Tables(0).Rows(0)
+        G_Main.UserDS = ds
+        sysParams(1) = userId
+        sysParams(0) = dr("USER_SITE").ToString()
+        sysParams(5) = dr("USER_HS_SYSTEM").ToString()
+        G_USER_TYPE = If(userId = "admin", "root", "")
+        G_USER_NAME = dr("USER_NAME").ToString()
+        G_DEPT_NAME = dr("DEPARTMENT_NAME").ToString()
+        G_Main.HeadshipID = Nothing
+        G_Main.getUserRoles()
+        Pump(Function() G_Main.HeadshipID IsNot Nothing)
+    End Sub
+
+    ''' <summary>What the "我的应用" entry of a published template does (UserApply).</summary>
+    Private Function OpenNewBill() As frmBillExcell
+        Dim frm As New frmBillExcell
+        frm.mType = "new"
+        frm.mFormID = mFormID
+        frm.mBillType = "费用报销单"
+        frm.Text = "费用报销单"
+        frm.TabText = frm.Text
+        frm.Tag = frm.Text
+        frm.Show(G_Main.DockPanel)
+        frm.getTemplateExcelDs()
+        Pump(Function() frm.mBillNo <> "" AndAlso Cell(frm, "B2") <> "")
+        Return frm
+    End Function
+
+    Private Function SubmitBill(ByVal amount As String, ByVal reason As String) As String
+        Dim frm As frmBillExcell = OpenNewBill()
+        SetCell(frm, "B4", amount)
+        SetCell(frm, "B5", reason)
+        frm.ToolStripButtonModify.PerformClick()
+        Pump(Function() frm.IsDisposed)
+        Return frm.mBillNo
+    End Function
+
+    ''' <summary>
+    ''' A double-click on a row of a bill list (frmMainBasicData, whose designer is issue 4's):
+    ''' show_billFromNo reads only the list's UIID. The bill is shown once its progress is.
+    ''' </summary>
+    Private Function OpenFromList(ByVal uiid As String, ByVal billNo As String) As frmBillExcell
+        Dim list As frmMainBasicData = CType(FormatterServices.GetUninitializedObject(GetType(frmMainBasicData)), frmMainBasicData)
+        GC.SuppressFinalize(list)
+        list.mUIID = uiid
+        list.show_billFromNo(billNo)
+        Dim frm As frmBillExcell = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.Text = billNo)
+        Pump(Function() Cell(frm, "B7") <> "")
+        Return frm
+    End Function
+
+    Private Sub Audit(ByVal frm As frmBillExcell, ByVal agree As Boolean, ByVal opinion As String)
+        frm.ToolStripComboBox1.Text = opinion
+        If agree Then frm.ToolStripButtonAgree.PerformClick() Else frm.ToolStripButtonNo.PerformClick()
+        Pump(Function() frm.IsDisposed)
+    End Sub
+
+    ''' <summary>The TFREE_TASK steps of the bill's stored XML, each as element name → text.</summary>
+    Private Function TaskSteps() As List(Of Dictionary(Of String, String))
+        Dim doc As New Xml.XmlDocument()
+        doc.LoadXml(Rows("select * from TBILL_DATA").Single()("BILLD_XML").ToString())
+        Return doc.SelectNodes("//XmlData/SaveTable/TFREE_TASK").Cast(Of Xml.XmlNode)().
+            Select(Function(n) n.ChildNodes.Cast(Of Xml.XmlNode)().ToDictionary(Function(c) c.LocalName, Function(c) c.InnerText)).ToList()
+    End Function
+
+    ' ---------------------------------------------------------------- the template
+
+    ''' <summary>
+    ''' A published template as the template jobs store it: the workbook saved through the
+    ''' SpreadsheetGear stand-in in the account set's Excels folder, its 客户化_ table, TFORM and
+    ''' TFORM_VERSION (FORMV_XML the flow as getXmlData writes it, two steps; FORMV_XSL
+    ''' "file●sheet config◆") and its publication to the users' role.
+    ''' </summary>
+    Private Function MakeTemplate() As String
+        Dim view As New WorkbookView()
+        Dim cells As IRange = view.ActiveWorksheet.Cells
+        cells("A1").Value = "费用报销单"
+        cells("A2").Value = "单号：" : cells("C2").Value = "日期："
+        cells("A3").Value = "报销人：" : cells("C3").Value = "部门："
+        cells("A4").Value = "金额：" : cells("C4").Value = "发生日期："
+        cells("A5").Value = "事由："
+        cells("A7").Value = "部门经理：" : cells("C7").Value = "管理员："
+        cells("F1").Formula = "=IF(B4="""",""请填写金额"","""")"
+        Directory.CreateDirectory((sysParams(3) & "Excels\").Replace("\", "/"))
+        Dim file As String = sysParams(3) & "Excels\" & GetNewGUID() & ".xls"
+        view.ActiveWorksheet.SaveAs(file, FileFormat.Excel8)
+        view.Dispose()
+
+        AppDB.getDataSet(sysParams, "create table 客户化_报销(报销金额 float,发生日期 datetime,事由 varchar(50),提单人_系统 varchar(50),提单人部门_系统 varchar(50),提单日期_系统 datetime,单据类型_系统 varchar(50),单据号_系统 varchar(50),单据状态_系统 varchar(50),BILL_ID_系统 varchar(50),ID_系统 autoincrement PRIMARY KEY)")
+        Dim config As String = "工作表：0:Sheet1▓独立单元格：报销金额;B4|发生日期;D4|事由;B5|▓重复区域：▓开始行：▓结束行：:▓数据表：客户化_报销▓" &
+            "字段属性：独立;报销金额;B4;数字;float|独立;发生日期;D4;日期;datetime|独立;事由;B5;文本;varchar(50)|▓模板标识：A1:费用报销单▓数据验证：F1▓数据选取：▓" &
+            "是否只提交当前sheet：1▓初始化数据：B2;单据号|D2;提单日期|B3;提单人|D3;提单人部门|▓"
+        Dim xml As String = "<XmlData><SaveTable><TBILL><BILL_ID /><BILL_NO /><BILL_SITE /><BILL_HS_SYSTEM /><BILL_TEMPLATE /><BILL_TEMPLATE_TYPE />" &
+            "<BILL_USER desc='' /><BILL_SUBMIT_USER desc='' /><BILL_DEPARTMENT desc='' /><BILL_FLAG /><BILL_APPLY /></TBILL>" &
+            FlowStep(1, "部门经理,", "▓H0002▓", "Y", "B7") & FlowStep(2, "管理员,", "▓H0001▓", "N", "D7") & "</SaveTable></XmlData>"
+        Dim formId As String = AppDB.AddNew(sysParams, "TFORM", "FORM_ID", {"FORM_CODE〓BX01", "FORM_NAME〓费用报销单", "FORM_ACTIVE〓Y", "FORM_TYPE〓T-EX", "FORM_CREATE_USER〓admin"}, True).Tables(0).Rows(0)("FORM_ID").ToString()
+        AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", {"FORMV_FORM_ID〓" & formId, "FORMV_CODE〓BX01", "FORMV_XML〓" & xml, "FORMV_XSL〓" & file & "●" & config & "◆", "FORMV_ACTIVE〓Y"}, True)
+        AppDB.AddNew(sysParams, "TROLE_OBJ", "", {"ROLEO_ROLE〓BASEUSER", "ROLEO_SITE〓S0001", "ROLEO_OBJECT〓" & formId, "ROLEO_OBJECT_CATALOG〓TEMPLATE"}, False)
+        Return formId
+    End Function
+
+    ''' <summary>A TFREE_TASK node as getXmlData writes one from a DVAudit row.</summary>
+    Private Shared Function FlowStep(ByVal seq As Integer, ByVal post As String, ByVal postIds As String, ByVal mayModify As String, ByVal resultCell As String) As String
+        Return "<TFREE_TASK num='1' initial='0'><FREET_BILL_ID /><FREET_SEQ datatype='int' ini_data='Y' formula='@num'>" & seq & "</FREET_SEQ>" &
+            "<FREET_HEADSHIP desc='" & post & "' check='noempty' name='审批岗位'>" & postIds & "</FREET_HEADSHIP><FREET_STATUS desc='' name='状态' />" &
+            "<FREET_TYPE desc='' name='单据是否修改' >" & mayModify & "</FREET_TYPE><FREET_TASK_TYPE desc='业务审批' check='noempty' name='审批类型' >业务审批</FREET_TASK_TYPE>" &
+            "<FREET_CONDITION desc='' name='SQl条件'>" & resultCell & "</FREET_CONDITION><FREET_FLAG desc='' name='标志' /><FREET_COMMENTS name='审批意见'/>" &
+            "<FREET_AUDIT_DATE name='审批时间' /><FREET_AUDIT_USER desc='' name='审批人'/></TFREE_TASK>"
+    End Function
+
+    ' ---------------------------------------------------------------- the sheet and the database
+
+    Private Shared Function ViewOf(ByVal frm As frmBillExcell) As WorkbookView
+        Dim pending As New Queue(Of Control)({frm})
+        While pending.Count > 0
+            Dim c As Control = pending.Dequeue()
+            If TypeOf c Is WorkbookView Then Return DirectCast(c, WorkbookView)
+            For Each child As Control In c.Controls
+                pending.Enqueue(child)
+            Next
+        End While
+        Return Nothing
+    End Function
+
+    Private Shared Function Cell(ByVal frm As frmBillExcell, ByVal address As String) As String
+        Dim v As Object = ViewOf(frm).ActiveWorksheet.Cells(address).Value
+        Return If(v Is Nothing, "", v.ToString())
+    End Function
+
+    Private Shared Sub SetCell(ByVal frm As frmBillExcell, ByVal address As String, ByVal text As String)
+        Dim wv As WorkbookView = ViewOf(frm)
+        wv.GetLock()
+        Try
+            wv.ActiveWorksheet.Cells(address).Formula = text
+        Finally
+            wv.ReleaseLock()
+        End Try
+    End Sub
+
+    Private Shared Sub SelectCell(ByVal frm As frmBillExcell, ByVal address As String)
+        Dim wv As WorkbookView = ViewOf(frm)
+        wv.GetLock()
+        Try
+            wv.ActiveWorksheet.Cells(address).Select()
+        Finally
+            wv.ReleaseLock()
+        End Try
+        Pump(Function() frm.TextBoxSel.Text = address)
+    End Sub
+
+    Private Shared Function Rows(ByVal sql As String) As List(Of DataRow)
+        Return AppDB.getDataSet(sysParams, sql).Tables(0).Rows.Cast(Of DataRow)().ToList()
+    End Function
+
+    ''' <summary>
+    ''' Answers the modal windows the jobs open, as a user would, and keeps what they said: the
+    ''' submit confirmation (OK), message boxes (Yes/OK), the date picker, the file dialogs (the
+    ''' given file name) and the print preview (closed).
+    ''' </summary>
+    Private Class Answerer
+        Implements IDisposable
+
+        Public ReadOnly Said As New List(Of String)
+        Public PickDate As Date
+        Public FileName As String
+        Private ReadOnly mSeen As New Dictionary(Of Form, Date)
+        Private WithEvents mTimer As New Timer() With {.Interval = 50, .Enabled = True}
+
+        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
+            Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If TypeOf f Is frmSubmitMsg Then
+                    Dim msg As frmSubmitMsg = DirectCast(f, frmSubmitMsg)
+                    If msg.OK_Button.Visible Then
+                        Said.Add(msg.RichTextBoxContent.Text)
+                        msg.OK_Button.PerformClick()
+                    End If
+                ElseIf TypeOf f Is frmDateSelect Then
+                    Dim cal As MonthCalendar = DirectCast(f, frmDateSelect).MonthCalendar1
+                    cal.SetDate(PickDate)
+                    GetType(MonthCalendar).GetMethod("OnDateSelected", Hidden).Invoke(cal, {New DateRangeEventArgs(PickDate, PickDate)})
+                ElseIf TypeOf f Is PrintPreviewDialog Then
+                    Said.Add("preview")
+                    f.Close()
+                ElseIf f.GetType().Name = "MessageBoxForm" Then
+                    Said.Add(CStr(f.GetType().GetProperty("UIAMessage", Hidden).GetValue(f, Nothing)))
+                    f.DialogResult = DialogResult.Yes
+                ElseIf f.GetType().Name = "DialogForm" Then
+                    ' Mono's file dialog: the name typed and confirmed once the dialog has settled
+                    ' (closing it while it still draws the folder's thumbnails deadlocks).
+                    If Not mSeen.ContainsKey(f) Then mSeen(f) = Now
+                    Dim dialog As Object = f.GetType().GetField("owner", Hidden).GetValue(f)
+                    If TypeOf dialog Is FileDialog AndAlso Now > mSeen(f).AddSeconds(1.5) Then
+                        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = FileName
+                        DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                    End If
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mTimer.Dispose()
+        End Sub
+    End Class
+
+End Class
