@@ -350,9 +350,9 @@ Partial Public Class frmBillExcell
             vData(1) = "BILLD_XML〓" & sXml
             vData(2) = "BILLD_FORMV_ID〓" & mFormVersionID
             vData(3) = "BILLD_CREATE_USER〓" & sysParams(1)
-            vData(4) = "BILLD_CREATE_DATE〓" & Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd hh:mm:ss")
+            vData(4) = "BILLD_CREATE_DATE〓" & Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss")
             vData(5) = "BILLD_LAST_USER〓" & sysParams(1)
-            vData(6) = "BILLDL_LAST_DATETIME〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+            vData(6) = "BILLDL_LAST_DATETIME〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
             vData(7) = "BILLD_TASK_ID〓" & TaskID
             vData(8) = "BILLD_FILE〓" & sFile
 

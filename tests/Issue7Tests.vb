@@ -31,6 +31,10 @@ Public Class Issue7Tests
     Public Sub Dispose() Implements IDisposable.Dispose
         mAnswers.Dispose()
         G_Main.Dispose()
+        ' The files the jobs keep: bills and templates, the file store, local copies, attachments.
+        For Each folder As String In {Path.Combine(AccountSetFolder, "Excels"), Path.Combine(AccountSetFolder, "FileServer"), G_StartPath & "Temp", G_StartPath & "BillAtt"}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
     End Sub
 
     ' ---------------------------------------------------------------- jobs
