@@ -63,10 +63,7 @@ Partial Public Class frmBillExcell
                 Case "new"
                     ' The sheet's initial values, then the bill number into its cell (setBillNo).
                     WorkbookView_ActiveTabChanged(Nothing, Nothing)
-                    Dim bg As DatabaseBackDo = New DatabaseBackDo
-                    bg.mType = "getIniBillNo"
-                    bg.mForm = Me
-                    bg.startRunBGSearch()
+                    getIniBillNo()
                 Case "read", "audit"
                     getExcelTaskList()
             End Select
@@ -74,14 +71,6 @@ Partial Public Class frmBillExcell
 
         End Try
         PictureBox2.Visible = False
-    End Sub
-
-    Public Function setAuditBill(ByVal xml As String) As Object
-        Throw New NotImplementedException()
-    End Function
-
-    Public Sub AuditOK(ByVal result As Object)
-        Throw New NotImplementedException()
     End Sub
 
     Public Sub ComboBoxSheeet_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxSheeet.SelectedIndexChanged

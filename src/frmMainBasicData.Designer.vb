@@ -690,8 +690,4 @@ Partial Class frmMainBasicData
         End Try
     End Sub
 
-    Public Sub show_billFromNo(ByVal billFromNo As String)
-        Throw New NotImplementedException()
-    End Sub
-
 End Class

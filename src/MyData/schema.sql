@@ -774,10 +774,10 @@ INSERT INTO TDEPARTMENT (DEPARTMENT_ID, DEPARTMENT_CODE, DEPARTMENT_NAME, DEPART
     ('D0006', 'D0006', '市场部', 'D0001', 'HS_PUBLIC', 'N');
 
 INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES
-    ('H0002', 'H0002', '总经理', '', 'HS_PUBLIC', 'Y'),
-    ('H0003', 'H0003', '财务经理', 'H0002', 'HS_PUBLIC', 'Y'),
+    ('H0007', 'H0007', '总经理', '', 'HS_PUBLIC', 'Y'),
+    ('H0003', 'H0003', '财务经理', 'H0007', 'HS_PUBLIC', 'Y'),
     ('H0004', 'H0004', '会计', 'H0003', 'HS_PUBLIC', 'Y'),
-    ('H0005', 'H0005', '销售经理', 'H0002', 'HS_PUBLIC', 'Y'),
+    ('H0005', 'H0005', '销售经理', 'H0007', 'HS_PUBLIC', 'Y'),
     ('H0006', 'H0006', '出纳', 'H0003', 'HS_PUBLIC', 'N');
 
 INSERT INTO TROLE (ROLE_ID, ROLE_CODE, ROLE_NAME, ROLE_DESC, ROLE_ACTIVE, ROLE_HS_SYSTEM, ROLE_MODEL) VALUES
@@ -798,5 +798,28 @@ INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u00
 -- with mType "newdesign" (Tag = UI_SID, Show in the main DockPanel); no count query.
 INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
     ('1.4', '1.4.5', '新建模板', 'C', 'Y', 'Y', 4, '▓ADMIN▓');
+-- issue 7 (bill life cycle): the second approving user, 李四 (lisi / 123456), in the post 部门经理,
+-- and the captions of the bill task lists; a double-click on a row opens the bill of its 单号
+-- (frmMainBasicData.4.vb:318).
+INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES
+    ('H0002', 'H0002', '部门经理', '', 'HS_PUBLIC', 'Y');
+INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u002', 'H0002', 'S0001');
+INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
+    ('BF0701', '1.12.3.5', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0702', '1.12.3.5', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0703', '1.12.3.5', 'TASK_USER_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '发送人'),
+    ('BF0704', '1.12.3.5', 'TASK_STARTTIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '发送时间'),
+    ('BF0705', '1.12.3.5', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '审批结果'),
+    ('BF0706', '1.12.3.5', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 6, '单据状态'),
+    ('BF0711', '1.12.3.3', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0712', '1.12.3.3', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0713', '1.12.3.3', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '审批结果'),
+    ('BF0714', '1.12.3.3', 'TASK_LAST_DATETIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '审批时间'),
+    ('BF0715', '1.12.3.3', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '单据状态'),
+    ('BF0721', '1.12.3.2', 'BILL_NO', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '单号'),
+    ('BF0722', '1.12.3.2', 'TASK_HEADSHIP_NAME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '审批岗位'),
+    ('BF0723', '1.12.3.2', 'TASK_RESULT', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 3, '审批结果'),
+    ('BF0724', '1.12.3.2', 'BILL_SUBMIT_DATETIME', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 4, '提单日期'),
+    ('BF0725', '1.12.3.2', 'BILL_FLAG', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 5, '单据状态');
 
 COMMIT;
