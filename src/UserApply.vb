@@ -89,6 +89,7 @@ Public Class UserApply
                     If dr("UI_TYPE").ToString.ToUpper = "I" Then
                         frm.mType = "new"
                         frm.mFormID = strSID
+                        frm.mBillType = strName
                         frm.Show(G_Main.DockPanel)
                         frm.getTemplateExcelDs()
                     Else

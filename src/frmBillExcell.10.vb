@@ -37,6 +37,9 @@ Partial Public Class frmBillExcell
         ' it is shown as it is and set up for the current mode, as openExcelFile does for a chosen
         ' file. Errors are swallowed as there.
         Try
+            ' A submitted bill's file names the revisions modifyBill stores; a template keeps the
+            ' stored name getTemplateContent gave it.
+            If mExcelFile = "" Then mExcelFile = path
             ComboBoxSheeet.Tag = Nothing
             SetActiveWorkbook(path)
             WorkbookView.Tag = path

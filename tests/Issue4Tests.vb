@@ -250,7 +250,7 @@ Public Class Issue4Tests
         Assert.Null(FindNode(frm.TreeView.Nodes, "出纳"))
         frm.CheckBoxActive.Checked = True
         Assert.Equal(Color.DarkGray, FindNode(frm.TreeView.Nodes, "出纳").ForeColor)
-        Assert.Equal("是否包括禁用项(总 6)", frm.CheckBoxActive.Text)
+        Assert.Equal("是否包括禁用项(总 " & Scalar("select count(*) from THEADSHIP") & ")", frm.CheckBoxActive.Text)
     End Sub
 
     <Fact>
@@ -319,6 +319,7 @@ Public Class Issue4Tests
 
     <Fact>
     Public Sub DeleteStatementsTakeTheRowKeyAsDelValue()
+        Dim roles As String = Scalar("select count(*) from TROLE")
         AppDB.ExecuteSql(sysParams, "insert into TROLE (ROLE_ID, ROLE_CODE, ROLE_NAME, ROLE_ACTIVE, ROLE_HS_SYSTEM) values ('O''NEIL', 'ONEIL', '奥尼尔', 'Y', 'HS_PUBLIC')")
         AppDB.ExecuteSql(sysParams, "insert into TROLE_OBJ (ROLEO_ROLE, ROLEO_OBJECT, ROLEO_OBJECT_CATALOG) values ('O''NEIL', 'D0001', 'DEPT')")
         Dim frm As frmMainBasicData = OpenScreen("角色管理", "1.1.1.3")
@@ -326,12 +327,13 @@ Public Class Issue4Tests
         frm.TBDel.PerformClick()
         Assert.Null(Scalar("select ROLE_ID from TROLE where ROLE_CODE='ONEIL'"))
         Assert.Null(Scalar("select ROLEO_ROLE from TROLE_OBJ where ROLEO_OBJECT_CATALOG='DEPT'"))
-        Assert.Equal("4", Scalar("select count(*) from TROLE"))
+        Assert.Equal(roles, Scalar("select count(*) from TROLE"))
 
         ' On a tree it is the picked node's ID, and only a node without children goes.
         G_Main.showfrmMainBasicData("职位管理", "1.2.1.6")
         Dim tree As frmMainBasicData = G_Main.ActiveMdiChild
         Pump(Function() tree.TreeView.Nodes.Count > 0)
+        Dim posts As Integer = CInt(Scalar("select count(*) from THEADSHIP"))
         tree.TreeView.SelectedNode = FindNode(tree.TreeView.Nodes, "财务经理")
         tree.TBDel.PerformClick()
         Assert.Equal("下面还有子项目，不能删除，请先删除子项！", mMessages(mMessages.Count - 1))
@@ -339,7 +341,7 @@ Public Class Issue4Tests
         tree.TBDel.PerformClick()
         Assert.Null(Scalar("select HEADSHIP_ID from THEADSHIP where HEADSHIP_ID='H0004'"))
         Assert.Null(FindNode(tree.TreeView.Nodes, "会计"))
-        Assert.Equal("5", Scalar("select count(*) from THEADSHIP"))
+        Assert.Equal((posts - 1).ToString, Scalar("select count(*) from THEADSHIP"))
     End Sub
 
     <Fact>

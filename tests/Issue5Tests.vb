@@ -312,7 +312,8 @@ Public Class Issue5Tests
         Assert.Single(Messages)
         Assert.EndsWith("showDataConfig", Messages(0))
         Assert.Equal("select * from TNOSUCH", dc.texteditor1.Text)
-        Assert.Equal(1, dc.DVMtList.RowCount)
+        ' The screen's columns are listed all the same, above the grid's new row.
+        Assert.Equal(Rows("select * from TB_FIELD where BF_UIID='1.12.3.2'").Count + 1, dc.DVMtList.RowCount)
     End Sub
 
     <Fact>

@@ -14,7 +14,6 @@ Imports SpreadsheetGear.Windows.Forms
 Public Class Issue7Tests
     Implements IDisposable
 
-    Private ReadOnly mFormID As String
     Private ReadOnly mAnswers As New Answerer()
     Private ReadOnly mToday As String = Now.ToString("yyyyMMdd")
 
@@ -24,7 +23,7 @@ Public Class Issue7Tests
         ' The main window as it stands after the login, whose dialog LoginAs stands in for.
         RemoveHandler G_Main.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), G_Main, "frmMain_Load"), EventHandler)
         G_Main.Show()
-        mFormID = MakeTemplate()
+        MakeTemplate()
         LoginAs("u001")
     End Sub
 
@@ -59,17 +58,16 @@ Public Class Issue7Tests
         Dim frm As frmBillExcell = OpenNewBill()
         frm.ToolStripButtonModify.PerformClick()
         Assert.Contains("请填写金额", mAnswers.Said)
-        Assert.Equal(0, Rows("select * from TBILL").Count)
+        Assert.Empty(Rows("select * from TBILL where BILL_NO='" & frm.mBillNo & "'"))
         Assert.False(frm.IsDisposed)
     End Sub
 
     <Fact>
     Public Sub SubmitStoresTheBillItsDataItsFileAndTheFirstTask()
-        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
+        Dim published As Integer = Rows("select * from TBILL where BILL_SUBMIT_USER='u001'").Count
         Dim billNo As String = SubmitBill("1200", "出差")
 
-        Dim bill As DataRow = Rows("select * from TBILL").Single()
-        Assert.Equal(billNo, bill("BILL_NO"))
+        Dim bill As DataRow = BillOf(billNo)
         Assert.Equal("APP", bill("BILL_FLAG"))
         Assert.Equal("部门经理,", bill("BILL_CURRENT_HEADSHIP"))
         Dim data As DataRow = Rows("select * from TBILL_DATA").Single()
@@ -80,13 +78,14 @@ Public Class Issue7Tests
         Assert.Equal(billNo, row("单据号_系统"))
         Assert.Equal("张三", row("提单人_系统"))
         Assert.Equal("未完成", row("单据状态_系统"))
-        Dim task As DataRow = Rows("select * from TWFE_TASK").Single()
+        Assert.Equal("费用报销单", row("单据类型_系统"))
+        Dim task As DataRow = Rows("select * from TWFE_TASK where TASK_FORM_ID='" & bill("BILL_ID").ToString & "'").Single()
         Assert.Equal("▓H0002▓", task("TASK_HEADSHIP"))
         Assert.Equal("B7", task("TASK_ACTION"))
 
-        ' 我的应用: the filler's "我发布的单据" now counts the bill.
+        ' 我的应用: the filler's "我发布的单据" now counts the bill too.
         G_Main.getUserApplyCount(AppDB.getDataSet(sysParams, "select * from TDATA_SQL"))
-        Pump(Function() G_Main.UserApply1.ListView1.Items(2).Text.EndsWith("(1)"))
+        Pump(Function() G_Main.UserApply1.ListView1.Items(2).Text = "我发布的单据 (" & (published + 1) & ")")
     End Sub
 
     <Fact>
@@ -102,7 +101,7 @@ Public Class Issue7Tests
         Assert.Equal("进行中...", Cell(frm, "B7"))
         Audit(frm, agree:=True, opinion:="情况属实")
 
-        Dim bill As DataRow = Rows("select * from TBILL").Single()
+        Dim bill As DataRow = BillOf(billNo)
         Assert.Equal("APP", bill("BILL_FLAG"))
         Assert.Equal("管理员,", bill("BILL_CURRENT_HEADSHIP"))
         Dim done As DataRow = Rows("select * from TWFE_TASK where TASK_HEADSHIP='▓H0002▓'").Single()
@@ -116,7 +115,7 @@ Public Class Issue7Tests
         frm = OpenFromList("1.12.3.5", billNo)
         Assert.Equal("李四(同意：情况属实)", Cell(frm, "B7"))
         Audit(frm, agree:=True, opinion:="")
-        Assert.Equal("CLOSE", Rows("select * from TBILL").Single()("BILL_FLAG"))
+        Assert.Equal("CLOSE", BillOf(billNo)("BILL_FLAG"))
         Assert.Equal("已完成", Rows("select * from 客户化_报销").Single()("单据状态_系统"))
         Assert.Equal(2, Rows("select * from TWFE_TASK where TASK_FLAG=1").Count)
     End Sub
@@ -127,11 +126,11 @@ Public Class Issue7Tests
         LoginAs("u002")
         Audit(OpenFromList("1.12.3.5", billNo), agree:=False, opinion:="发票不全")
 
-        Dim bill As DataRow = Rows("select * from TBILL").Single()
+        Dim bill As DataRow = BillOf(billNo)
         Assert.Equal("NO", bill("BILL_FLAG"))
         Assert.Equal("", bill("BILL_CURRENT_HEADSHIP"))
         Assert.Equal("已驳回", Rows("select * from 客户化_报销").Single()("单据状态_系统"))
-        Assert.Equal("驳回：发票不全", Rows("select * from TWFE_TASK").Single()("TASK_RESULT"))
+        Assert.Equal("驳回：发票不全", Rows("select * from TWFE_TASK where TASK_FORM_ID='" & bill("BILL_ID").ToString & "'").Single()("TASK_RESULT"))
     End Sub
 
     <Fact>
@@ -283,17 +282,17 @@ Public Class Issue7Tests
         Pump(Function() G_Main.HeadshipID IsNot Nothing)
     End Sub
 
-    ''' <summary>What the "我的应用" entry of a published template does (UserApply).</summary>
+    ''' <summary>A click on the "我的应用" entry of the published template (UserApply).</summary>
     Private Function OpenNewBill() As frmBillExcell
-        Dim frm As New frmBillExcell
-        frm.mType = "new"
-        frm.mFormID = mFormID
-        frm.mBillType = "费用报销单"
-        frm.Text = "费用报销单"
-        frm.TabText = frm.Text
-        frm.Tag = frm.Text
-        frm.Show(G_Main.DockPanel)
-        frm.getTemplateExcelDs()
+        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
+        ' The left panel stays hidden without frmMain_Load; a selection counts once the list has
+        ' its window handle.
+        G_Main.UserApply1.ListView1.Handle.ToString()
+        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
+            item.Selected = (item.Text = "费用报销单")
+        Next
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, {EventArgs.Empty})
+        Dim frm As frmBillExcell = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.mType = "new")
         Pump(Function() frm.mBillNo <> "" AndAlso Cell(frm, "B2") <> "")
         Return frm
     End Function
@@ -341,7 +340,8 @@ Public Class Issue7Tests
     ''' A published template as the template jobs store it: the workbook saved through the
     ''' SpreadsheetGear stand-in in the account set's Excels folder, its 客户化_ table, TFORM and
     ''' TFORM_VERSION (FORMV_XML the flow as getXmlData writes it, two steps; FORMV_XSL
-    ''' "file●sheet config◆") and its publication to the users' role.
+    ''' "file●sheet config◆"), its publication to the users' role and its "我的应用" entry (UI_TYPE
+    ''' I, UI_SID the FORM_ID), which no code makes from the publication.
     ''' </summary>
     Private Function MakeTemplate() As String
         Dim view As New WorkbookView()
@@ -368,6 +368,7 @@ Public Class Issue7Tests
         Dim formId As String = AppDB.AddNew(sysParams, "TFORM", "FORM_ID", {"FORM_CODE〓BX01", "FORM_NAME〓费用报销单", "FORM_ACTIVE〓Y", "FORM_TYPE〓T-EX", "FORM_CREATE_USER〓admin"}, True).Tables(0).Rows(0)("FORM_ID").ToString()
         AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", {"FORMV_FORM_ID〓" & formId, "FORMV_CODE〓BX01", "FORMV_XML〓" & xml, "FORMV_XSL〓" & file & "●" & config & "◆", "FORMV_ACTIVE〓Y"}, True)
         AppDB.AddNew(sysParams, "TROLE_OBJ", "", {"ROLEO_ROLE〓BASEUSER", "ROLEO_SITE〓S0001", "ROLEO_OBJECT〓" & formId, "ROLEO_OBJECT_CATALOG〓TEMPLATE"}, False)
+        AppDB.AddNew(sysParams, "TUI", "", {"UI_MID〓1.4", "UI_SID〓" & formId, "UI_NAME〓费用报销单", "UI_TYPE〓I", "UI_ACTIVE〓N", "UI_APPLY〓Y", "UI_SEQ_NO〓20", "UI_RIGHT〓▓BASEUSER▓"}, False)
         Return formId
     End Function
 
@@ -419,6 +420,10 @@ Public Class Issue7Tests
         End Try
         Pump(Function() frm.TextBoxSel.Text = address)
     End Sub
+
+    Private Shared Function BillOf(ByVal billNo As String) As DataRow
+        Return Rows("select * from TBILL where BILL_NO='" & billNo & "'").Single()
+    End Function
 
     Private Shared Function Rows(ByVal sql As String) As List(Of DataRow)
         Return AppDB.getDataSet(sysParams, sql).Tables(0).Rows.Cast(Of DataRow)().ToList()

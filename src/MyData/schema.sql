@@ -598,16 +598,15 @@ INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('adm
 
 -- Entries: UI_MID|UI_SID is the item Tag "x|DS_ID" (frmMain.vb:268). The bill task lists are
 -- "我的应用" entries (UI_APPLY 'Y', counted through TDATA_SQL); the basic-data screens are
--- menu entries for administrators only (UI_APPLY 'N', no TDATA_SQL row; issue 4's block below
--- lists them in "我的应用" too).
+-- entries for administrators only (no TDATA_SQL row), listed in "我的应用" too (issue 4).
 INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
     ('1.12.3', '1.12.3.5', '待办', 'M', 'Y', 'Y', 1, '▓ADMIN▓▓BASEUSER▓'),
     ('1.12.3', '1.12.3.3', '已处理', 'M', 'Y', 'Y', 2, '▓ADMIN▓▓BASEUSER▓'),
     ('1.12.3', '1.12.3.2', '我发布的单据', 'M', 'Y', 'Y', 3, '▓ADMIN▓▓BASEUSER▓'),
-    ('1.2.1', '1.2.1.1', '部门管理', 'M', 'Y', 'N', 11, '▓ADMIN▓'),
-    ('1.2.1', '1.2.1.6', '职位管理', 'M', 'Y', 'N', 12, '▓ADMIN▓'),
-    ('1.1.1', '1.1.1.3', '角色管理', 'M', 'Y', 'N', 13, '▓ADMIN▓'),
-    ('1.12.1', '1.12.1.1', '用户管理', 'M', 'Y', 'N', 14, '▓ADMIN▓');
+    ('1.2.1', '1.2.1.1', '部门管理', 'M', 'Y', 'Y', 11, '▓ADMIN▓'),
+    ('1.2.1', '1.2.1.6', '职位管理', 'M', 'Y', 'Y', 12, '▓ADMIN▓'),
+    ('1.1.1', '1.1.1.3', '角色管理', 'M', 'Y', 'Y', 13, '▓ADMIN▓'),
+    ('1.12.1', '1.12.1.1', '用户管理', 'M', 'Y', 'Y', 14, '▓ADMIN▓');
 
 -- Count queries of the "我的应用" entries: one row, the count in column 0. They count the same
 -- bills as getUserApplyCount (frmMain.vb:279-310); $G_USER is replaced by getGdimValue.
@@ -617,12 +616,14 @@ INSERT INTO TDATA_SQL (DS_ID, DS_SQL) VALUES
     ('1.12.3.2', 'select count(*) as DS_COUNT from (select bill_no from VBILL_TASK where (BILL_USER = ''$G_USER'' or BILL_SUBMIT_USER = ''$G_USER'') group by bill_no) T');
 
 -- Base selects (lower-case "from " and "order "; "where 1=1" takes the appended " and ..."
--- filters of frmMainBasicData.9.vb:185-211).
+-- filters of frmMainBasicData.9.vb:185-211). The basic-data selects (issue 4) carry the names
+-- their lookups show (PARENT_NAME, HSS_NAME, DEPARTMENT_NAME): the edit panel reads a combo's
+-- shown text from the row (frmMainBasicData.7.vb:150-154).
 INSERT INTO TB_SQL (BS_ID, BS_UID, BS_SQL, BS_ROlE_ACTIVE, BS_ROlE_DEPT, BS_ROlE_PROJ, BS_ROlE_HSS, BS_ROlE_TEMPLATE) VALUES
-    ('BS0001', '1.2.1.1', 'select * from tdepartment where 1=1 order by department_code', 'N', '', '', '', ''),
-    ('BS0002', '1.2.1.6', 'select * from theadship where 1=1 order by headship_code', 'N', '', '', '', ''),
-    ('BS0003', '1.1.1.3', 'select * from trole where 1=1 order by role_code', 'N', '', '', '', ''),
-    ('BS0004', '1.12.1.1', 'select * from tuser where 1=1 order by user_code', 'N', '', '', '', ''),
+    ('BS0001', '1.2.1.1', 'select * from (select d.*, p.DEPARTMENT_NAME as PARENT_NAME, h.HSS_NAME from TDEPARTMENT d left join TDEPARTMENT p on d.DEPARTMENT_PARENT_DEPT = p.DEPARTMENT_ID left join THS_SYSTEM h on d.DEPARTMENT_HS_SYSTEM = h.HSS_ID) T where 1=1 order by department_code', 'N', '', '', '', ''),
+    ('BS0002', '1.2.1.6', 'select * from (select s.*, p.HEADSHIP_NAME as PARENT_NAME, h.HSS_NAME from THEADSHIP s left join THEADSHIP p on s.HEADSHIP_PARENT_HEADSHIP = p.HEADSHIP_ID left join THS_SYSTEM h on s.HEADSHIP_HS_SYSTEM = h.HSS_ID) T where 1=1 order by headship_code', 'N', '', '', '', ''),
+    ('BS0003', '1.1.1.3', 'select * from (select r.*, h.HSS_NAME from TROLE r left join THS_SYSTEM h on r.ROLE_HS_SYSTEM = h.HSS_ID) T where 1=1 order by role_code', 'N', '', '', '', ''),
+    ('BS0004', '1.12.1.1', 'select * from (select u.*, d.DEPARTMENT_NAME, h.HSS_NAME from TUSER u left join TDEPARTMENT d on u.USER_DEPARTMENT = d.DEPARTMENT_ID left join THS_SYSTEM h on u.USER_HS_SYSTEM = h.HSS_ID) T where 1=1 order by user_code', 'N', '', '', '', ''),
     ('BS0005', '1.12.3.5', 'select * from vbill_task where 1=1 order by bill_no', 'N', '', '', '', ''),
     ('BS0006', '1.12.3.3', 'select * from vbill_task where task_last_user=''$G_USER'' order by bill_no', 'N', '', '', '', ''),
     ('BS0007', '1.12.3.2', 'select * from vbill_task where (bill_user=''$G_USER'' or bill_submit_user=''$G_USER'') order by bill_no', 'N', '', '', '', '');
@@ -650,19 +651,10 @@ INSERT INTO TWFE_TASK (TASK_ID, TASK_FORM_ID, TASK_USER, TASK_HEADSHIP, TASK_SIT
 
 -- ---------------------------------------------------------------------------
 -- Issue 4: the basic-data screens (frmMainBasicData) for departments 1.2.1.1 and posts 1.2.1.6
--- (trees), roles 1.1.1.3 and users 1.12.1.1 (grids): listed in "我的应用", their selects, columns,
--- captions, add/edit panels (TB_NEW with their lookups in TB_ASS_DATA), query panels and delete
--- statements, and sample data.
+-- (trees), roles 1.1.1.3 and users 1.12.1.1 (grids), whose entries and selects are above: their
+-- columns, captions, add/edit panels (TB_NEW with their lookups in TB_ASS_DATA), query panels
+-- and delete statements, and sample data.
 -- ---------------------------------------------------------------------------
-UPDATE TUI SET UI_APPLY = 'Y' WHERE UI_SID IN ('1.2.1.1', '1.2.1.6', '1.1.1.3', '1.12.1.1');
-
--- Each select carries the names its lookups show (PARENT_NAME, HSS_NAME, DEPARTMENT_NAME): the
--- edit panel reads a combo's shown text from the row (frmMainBasicData.7.vb:150-154).
-UPDATE TB_SQL SET BS_SQL = 'select * from (select d.*, p.DEPARTMENT_NAME as PARENT_NAME, h.HSS_NAME from TDEPARTMENT d left join TDEPARTMENT p on d.DEPARTMENT_PARENT_DEPT = p.DEPARTMENT_ID left join THS_SYSTEM h on d.DEPARTMENT_HS_SYSTEM = h.HSS_ID) T where 1=1 order by department_code' WHERE BS_ID = 'BS0001';
-UPDATE TB_SQL SET BS_SQL = 'select * from (select s.*, p.HEADSHIP_NAME as PARENT_NAME, h.HSS_NAME from THEADSHIP s left join THEADSHIP p on s.HEADSHIP_PARENT_HEADSHIP = p.HEADSHIP_ID left join THS_SYSTEM h on s.HEADSHIP_HS_SYSTEM = h.HSS_ID) T where 1=1 order by headship_code' WHERE BS_ID = 'BS0002';
-UPDATE TB_SQL SET BS_SQL = 'select * from (select r.*, h.HSS_NAME from TROLE r left join THS_SYSTEM h on r.ROLE_HS_SYSTEM = h.HSS_ID) T where 1=1 order by role_code' WHERE BS_ID = 'BS0003';
-UPDATE TB_SQL SET BS_SQL = 'select * from (select u.*, d.DEPARTMENT_NAME, h.HSS_NAME from TUSER u left join TDEPARTMENT d on u.USER_DEPARTMENT = d.DEPARTMENT_ID left join THS_SYSTEM h on u.USER_HS_SYSTEM = h.HSS_ID) T where 1=1 order by user_code' WHERE BS_ID = 'BS0004';
-
 -- Columns. The trees' captions are left blank and come from TUI_LANG_CS (UI.vb:62).
 INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
     ('BF0101', '1.2.1.1', 'DEPARTMENT_ID', 'Text', 'N', 0, 'White', 'Black', 'N', '', '', 1, ''),
