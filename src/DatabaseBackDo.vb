@@ -39,7 +39,7 @@ Public Class DatabaseBackDo
             Select Case mType
                 Case "checkUser", "get_UI", "get_HSS", "getSiteDs", "getHssystemDs", "getTemplateDs", "getTemplateVersionDs", "getTemplateContentDs", "getTemplateContentDsNew", "getTemplateContentDsNewBill", "getDATA_DEFINITION", "getBillTree", "getBillData", "getProcessDs", "getTemplateAuditDs", "getListCount1.12.3.5", "getListCount1.12.3.2", "getAUDIT_ATTITUDE", "getChatList", "getBillChatList", "getProcessDs", "getTCREDITCount", "get_UI_NEWds", "getREPORT_FILE", "getNewsNotes", "getStandardTempDS", "getStandardTempDSAudit", "getBooUnion", "getBillAtt", "getCustomerChatList", "getBooBillUnion", "getTemplateField", "TROLE_FIELD", "getTROLE_FIELD", "getFormList", "checkUsermini", "getTBILL_DATA", "updateUserLogin", "getTaskImage", "getchart", "getDocManage", "getBillRemark", "getTitleFee", "getNoteList", "getBillChatListKH", "getFormsDS", "getUserData", "getBillFocus", "getUserChatList", "getTemplateExcelDs", "getExcelAudit", "getSumData", "getExcelTaskList", "getExcelReport", "getExcelDataTable", "getKehuData", "get_UI_NEW_DIY", "get_Save_Report", "getTBILL_DATA_EXCEL", "getUnionDataTable", "getExcelDataSql"
                     e.Result = AppDB.getDataSet(sysParams, mSql, G_WS)
-                Case "frmMainData_getIniData", "frmMainData_getData", "getIniDataSql", "getUIApplyCount"
+                Case "frmMainData_getIniData", "frmMainData_getData", "getIniDataSql", "getUIApplyCount", "getApplyTemplate"
                     e.Result = AppDB.getDataSet(sysParams, mSql, G_WS)
                 Case "getReAudit", "getFORM_ROLES", "getUserRoles", "getApplyCount", "deleteBillAllData", "getBasicData", "getUSER_ROLES", "getUSER_HEADSHIPS"
 
@@ -102,6 +102,8 @@ Public Class DatabaseBackDo
                     Case "get_UI"
                         G_Main.UserApply1.getApplyUI(e.Result)
                         G_Main.getUserRoles()
+                    Case "getApplyTemplate"
+                        G_Main.UserApply1.getApplyTemplate(e.Result)
                     Case "getIniDataSql"
                         G_Main.DataSqlDS = e.Result
                         G_Main.getUserApplyCount(G_Main.DataSqlDS)

@@ -1,5 +1,6 @@
 ''' <summary>
-''' The left panel's "my applications": the TUI entries, each with the DS_ID of its count query.
+''' The left panel's "my applications": the TUI entries, each with the DS_ID of its count query,
+''' then the templates published to the user's roles (as UI_TYPE "I" entries).
 ''' A click opens the entry's screen as its UI_TYPE says: "I" fills a new bill from the template
 ''' whose FORM_ID is UI_SID (frmBillExcell "new"), "C" designs a new template (frmBillExcell
 ''' "newdesign"), any other type ("M", "P") opens the list screen of the UIID UI_SID
@@ -9,6 +10,8 @@ Public Class UserApply
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents ListView1 As ListView
+    ' The user's published templates as TUI-like rows (UI_MID '', UI_SID the FORM_ID, UI_TYPE I).
+    Private TemplateDS As DataSet = Nothing
 
     Public Sub New()
         ListView1 = New ListView()
@@ -35,6 +38,28 @@ Public Class UserApply
         For Each dr As DataRow In ds.Tables(0).Select("UI_APPLY='Y'", "UI_SEQ_NO")
             Dim item As ListViewItem = ListView1.Items.Add(dr("UI_NAME").ToString)
             item.Tag = dr("UI_MID").ToString & "|" & dr("UI_SID").ToString
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Asks for the active templates published (TROLE_OBJ, catalog TEMPLATE) to one of the user's
+    ''' roles, as "getApplyTemplate"; run once getUserRolesName has filled G_Main.RolesID.
+    ''' </summary>
+    Public Sub getTemplateUI()
+        Dim obj As New DatabaseBackDo
+        obj.mType = "getApplyTemplate"
+        obj.mSql = "SELECT '' AS UI_MID, FORM_ID AS UI_SID, FORM_NAME AS UI_NAME, 'I' AS UI_TYPE FROM TFORM WHERE FORM_ACTIVE='Y'" & getRoleobjects("TEMPLATE", "FORM_ID") & " ORDER BY FORM_CODE"
+        obj.startRunBGSearch()
+    End Sub
+
+    ''' <summary>
+    ''' Adds an entry per published template after the TUI entries, Tag "|FORM_ID": an empty
+    ''' UI_MID that the click looks up in TemplateDS; no DS_ID has a count query for it.
+    ''' </summary>
+    Public Sub getApplyTemplate(ByVal result As Object)
+        TemplateDS = result
+        For Each dr As DataRow In TemplateDS.Tables(0).Rows
+            ListView1.Items.Add(dr("UI_NAME").ToString).Tag = "|" & dr("UI_SID").ToString
         Next
     End Sub
 
@@ -66,7 +91,8 @@ Public Class UserApply
     Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
         If ListView1.SelectedItems.Count = 0 Then Exit Sub
         Dim arrTag() As String = ListView1.SelectedItems(0).Tag.ToString.Split("|")
-        For Each dr As DataRow In G_Main.UIDs.Tables(0).Select("UI_MID='" & arrTag(0).Replace("'", "''") & "' and UI_SID='" & arrTag(1).Replace("'", "''") & "'")
+        Dim ds As DataSet = IIf(arrTag(0) = "", TemplateDS, G_Main.UIDs)
+        For Each dr As DataRow In ds.Tables(0).Select("UI_MID='" & arrTag(0).Replace("'", "''") & "' and UI_SID='" & arrTag(1).Replace("'", "''") & "'")
             openApply(dr)
         Next
     End Sub

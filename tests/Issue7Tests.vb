@@ -16,6 +16,7 @@ Public Class Issue7Tests
 
     Private ReadOnly mAnswers As New Answerer()
     Private ReadOnly mToday As String = Now.ToString("yyyyMMdd")
+    Private ReadOnly mFormId As String
 
     Public Sub New()
         FreshAccountSet()
@@ -23,7 +24,7 @@ Public Class Issue7Tests
         ' The main window as it stands after the login, whose dialog LoginAs stands in for.
         RemoveHandler G_Main.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), G_Main, "frmMain_Load"), EventHandler)
         G_Main.Show()
-        MakeTemplate()
+        mFormId = MakeTemplate()
         LoginAs("u001")
     End Sub
 
@@ -264,6 +265,16 @@ Public Class Issue7Tests
         Assert.Equal("", steps(1)("FREET_FLAG"))
     End Sub
 
+    <Fact>
+    Public Sub TemplatePublishedToTheUsersRoleIsHisEntryForANewBill()
+        ' The login (getUserRolesName) lists the templates published to 张三's role BASEUSER.
+        Pump(Function() G_Main.UserApply1.ListView1.Items.Count = 1)
+        Assert.Equal("费用报销单", G_Main.UserApply1.ListView1.Items(0).Text)
+        Dim frm As frmBillExcell = OpenNewBill()
+        Assert.Equal("new", frm.mType)
+        Assert.Equal(mFormId, frm.mFormID)
+    End Sub
+
     ' ---------------------------------------------------------------- the program's paths
 
     ''' <summary>sysParams and the globals as frmLG.checkUser and frmMain.getUserRolesName set them.</summary>
@@ -282,9 +293,14 @@ Public Class Issue7Tests
         Pump(Function() G_Main.HeadshipID IsNot Nothing)
     End Sub
 
-    ''' <summary>A click on the "我的应用" entry of the published template (UserApply).</summary>
+    ''' <summary>
+    ''' A click on the "我的应用" entry of the published template (UserApply), listed as "get_UI"'s
+    ''' completion lists it: the TUI entries, then the user's roles and their templates.
+    ''' </summary>
     Private Function OpenNewBill() As frmBillExcell
         G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
+        G_Main.getUserRoles()
+        Pump(Function() G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "费用报销单"))
         ' The left panel stays hidden without frmMain_Load; a selection counts once the list has
         ' its window handle.
         G_Main.UserApply1.ListView1.Handle.ToString()
@@ -340,8 +356,7 @@ Public Class Issue7Tests
     ''' A published template as the template jobs store it: the workbook saved through the
     ''' SpreadsheetGear stand-in in the account set's Excels folder, its 客户化_ table, TFORM and
     ''' TFORM_VERSION (FORMV_XML the flow as getXmlData writes it, two steps; FORMV_XSL
-    ''' "file●sheet config◆"), its publication to the users' role and its "我的应用" entry (UI_TYPE
-    ''' I, UI_SID the FORM_ID), which no code makes from the publication.
+    ''' "file●sheet config◆") and its publication to the users' role.
     ''' </summary>
     Private Function MakeTemplate() As String
         Dim view As New WorkbookView()
@@ -368,7 +383,6 @@ Public Class Issue7Tests
         Dim formId As String = AppDB.AddNew(sysParams, "TFORM", "FORM_ID", {"FORM_CODE〓BX01", "FORM_NAME〓费用报销单", "FORM_ACTIVE〓Y", "FORM_TYPE〓T-EX", "FORM_CREATE_USER〓admin"}, True).Tables(0).Rows(0)("FORM_ID").ToString()
         AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", {"FORMV_FORM_ID〓" & formId, "FORMV_CODE〓BX01", "FORMV_XML〓" & xml, "FORMV_XSL〓" & file & "●" & config & "◆", "FORMV_ACTIVE〓Y"}, True)
         AppDB.AddNew(sysParams, "TROLE_OBJ", "", {"ROLEO_ROLE〓BASEUSER", "ROLEO_SITE〓S0001", "ROLEO_OBJECT〓" & formId, "ROLEO_OBJECT_CATALOG〓TEMPLATE"}, False)
-        AppDB.AddNew(sysParams, "TUI", "", {"UI_MID〓1.4", "UI_SID〓" & formId, "UI_NAME〓费用报销单", "UI_TYPE〓I", "UI_ACTIVE〓N", "UI_APPLY〓Y", "UI_SEQ_NO〓20", "UI_RIGHT〓▓BASEUSER▓"}, False)
         Return formId
     End Function
 
