@@ -169,6 +169,9 @@ Partial Public Class DataConfig
     Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click, Button20.Click, Button22.Click
         Dim frm As New frmAssData
         frm.ShowDialog()
+        ' Left to the finalizer, the closed dialog detaches from its disposed owner off the UI
+        ' thread, and Mono's GDI+ ends the process there.
+        frm.Dispose()
     End Sub
 
 End Class
