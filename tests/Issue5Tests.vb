@@ -228,14 +228,12 @@ Public Class Issue5Tests
         Dim dc As DataConfig = OpenConfig("1.12.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage4
         Dim previewed As Integer = -1
-        Dim opened As frmAssData = Nothing
         Dim driver As New Timer With {.Interval = 50}
         AddHandler driver.Tick, Sub()
                                     For Each f As Form In Application.OpenForms
                                         Dim ass As frmAssData = TryCast(f, frmAssData)
                                         If ass IsNot Nothing AndAlso ass.Visible Then
                                             driver.Stop()
-                                            opened = ass
                                             ass.TextBoxName.Text = "部门(列表)"
                                             ass.ComboBoxType.SelectedItem = "CombBox"
                                             ass.ComboBoxTable.SelectedItem = "TDEPARTMENT"
@@ -252,7 +250,6 @@ Public Class Issue5Tests
                                 End Sub
         driver.Start()
         dc.Button22.PerformClick()
-        opened.Dispose()
         Assert.Equal(6, previewed)
         Assert.Equal({"测试通过!", "操作完成!"}, Messages)
         Dim source As DataRow = Rows("select BD_ID, BD_TYPE, BD_SQL from TB_ASS_DATA where BD_NAME='部门(列表)'")(0)
