@@ -8,6 +8,9 @@ Public Class frmBillExcelDA
     Public mSql As String = ""
     Public mDs As DataSet = Nothing
     Public mType As String = ""
+    ' The conditions of a saved search opened from the panel; 组合搜索 shows them once the rows
+    ' are loaded.
+    Public mFindValue As String = ""
     Private Sub CloseallToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseallToolStripMenuItem.Click
         G_Main.CloseAllForm()
     End Sub
@@ -270,6 +273,9 @@ Public Class frmBillExcelDA
 
             Me.ToolStripLabel1.Text = "记录数：" & myTreeGridView1.RowCount.ToString
             Me.PictureBox2.Visible = False
+            If mFindValue <> "" Then
+                TBQuery_Click(Nothing, Nothing)
+            End If
         Catch ex As Exception
         End Try
     End Sub
@@ -615,6 +621,8 @@ Public Class frmBillExcelDA
         Dim Fsea As New frmBillExcelFind
         Fsea.mfrmBillExcelDA = Me
         Fsea.mType = sType
+        Fsea.mValue = mFindValue
+        mFindValue = ""
         Fsea.ShowDialog()
         If Fsea.mBooOK Then
 

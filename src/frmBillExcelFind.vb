@@ -16,6 +16,15 @@ Public Class frmBillExcelFind
             End If
         End If
         getSaveData()
+        ' A saved search opened from the panel brings its conditions.
+        If mValue <> "" Then
+            For Each str As String In mValue.Split("|"c)
+                If str.Trim <> "" Then
+                    Dim mvt() As String = str.Split(";"c)
+                    DataGridView1.Rows.Add(New Object() {mvt(0), mvt(1), mvt(2), mvt(3)})
+                End If
+            Next
+        End If
     End Sub
     Private Sub getSheets()
         Try
@@ -30,9 +39,9 @@ Public Class frmBillExcelFind
                 Dim ds As DataSet = DV.Tag
                 If ds.Tables(0).Columns.Count > 0 Then
                     For i As Integer = 0 To ds.Tables(0).Columns.Count - 1
-                        If DV.Columns(i).HeaderText = "BILL_ID_系统" Then
-                        ElseIf DV.Columns(i).HeaderText = "BILL_ID" Then
-                        ElseIf DV.Columns(i).HeaderText = "ID_系统" Then
+                        If ds.Tables(0).Columns(i).ColumnName = "BILL_ID_系统" Then
+                        ElseIf ds.Tables(0).Columns(i).ColumnName = "BILL_ID" Then
+                        ElseIf ds.Tables(0).Columns(i).ColumnName = "ID_系统" Then
                         Else
                             ComboBoxField.Items.Add(ds.Tables(0).Columns(i).ColumnName)
                         End If
@@ -263,9 +272,10 @@ Public Class frmBillExcelFind
 
     Private Sub TBDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TBDel.Click
         Try
-            Dim mSql As String = "delete TUI_NEW where UIN_ID='" + getSqlText(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value.ToString) + "'"
+            Dim mSql As String = "delete from TUI_NEW where UIN_ID='" + getSqlText(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value.ToString) + "'"
             DBBase.AppDB.getDataSet(sysParams, mSql, Nothing)
             DataGridView2.Rows.RemoveAt(DataGridView2.CurrentCell.RowIndex)
+            G_Main.UI_NEW_DIY1.get_UI_NEWds()
         Catch ex As Exception
 
         End Try

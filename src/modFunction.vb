@@ -76,7 +76,50 @@ Module modFunction
     End Function
 
     Public Function PrintTreeDataGridView(ByVal grid As DataGridView) As String
-        Throw New NotImplementedException()
+        ' The export text: the visible columns' headers, then one line a row, cells separated by
+        ' tabs. A TreeGridView gives every node, expanded or not, in tree order, its first cell
+        ' indented two spaces a level.
+        Dim sb As New System.Text.StringBuilder
+        Dim cols As New Generic.List(Of DataGridViewColumn)
+        Dim line As New Generic.List(Of String)
+        For Each col As DataGridViewColumn In grid.Columns
+            If col.Visible Then
+                cols.Add(col)
+                line.Add(col.HeaderText.Replace(vbCrLf, " ").Replace(vbTab, " "))
+            End If
+        Next
+        sb.AppendLine(String.Join(vbTab, line.ToArray))
+        Dim rows As New Generic.List(Of Generic.KeyValuePair(Of Integer, DataGridViewRow))
+        Dim tree As AdvancedDataGridView.TreeGridView = TryCast(grid, AdvancedDataGridView.TreeGridView)
+        If tree IsNot Nothing Then
+            Dim stack As New Generic.Stack(Of Generic.KeyValuePair(Of Integer, AdvancedDataGridView.TreeGridNode))
+            For i As Integer = tree.Nodes.Count - 1 To 0 Step -1
+                stack.Push(New Generic.KeyValuePair(Of Integer, AdvancedDataGridView.TreeGridNode)(0, tree.Nodes(i)))
+            Next
+            While stack.Count > 0
+                Dim item As Generic.KeyValuePair(Of Integer, AdvancedDataGridView.TreeGridNode) = stack.Pop()
+                rows.Add(New Generic.KeyValuePair(Of Integer, DataGridViewRow)(item.Key, item.Value))
+                For i As Integer = item.Value.Nodes.Count - 1 To 0 Step -1
+                    stack.Push(New Generic.KeyValuePair(Of Integer, AdvancedDataGridView.TreeGridNode)(item.Key + 1, item.Value.Nodes(i)))
+                Next
+            End While
+        Else
+            For Each r As DataGridViewRow In grid.Rows
+                If Not r.IsNewRow Then rows.Add(New Generic.KeyValuePair(Of Integer, DataGridViewRow)(0, r))
+            Next
+        End If
+        For Each item As Generic.KeyValuePair(Of Integer, DataGridViewRow) In rows
+            line.Clear()
+            For Each col As DataGridViewColumn In cols
+                Dim v As Object = item.Value.Cells(col.Index).Value
+                Dim s As String = ""
+                If v IsNot Nothing Then s = v.ToString.Replace(vbCr, " ").Replace(vbLf, " ").Replace(vbTab, " ")
+                If line.Count = 0 Then s = New String(" "c, item.Key * 2) & s
+                line.Add(s)
+            Next
+            sb.AppendLine(String.Join(vbTab, line.ToArray))
+        Next
+        Return sb.ToString
     End Function
 
     Public Function PrintDataGridView(ByVal grid As DataGridView) As String
@@ -84,7 +127,20 @@ Module modFunction
     End Function
 
     Public Sub DataGridViewSelectCellsSum(ByVal grid As DataGridView, ByVal tip As ToolTip)
-        Throw New NotImplementedException()
+        ' With two or more cells selected, the tip beside the pointer (and over the grid until the
+        ' next selection) gives their count and the sum of those that hold numbers.
+        If grid.SelectedCells.Count < 2 Then
+            tip.SetToolTip(grid, "")
+            Exit Sub
+        End If
+        Dim sum As Decimal = 0
+        For Each c As DataGridViewCell In grid.SelectedCells
+            If c.Value IsNot Nothing AndAlso IsNumeric(c.Value.ToString) Then sum += CDec(c.Value.ToString)
+        Next
+        Dim text As String = "选中 " & grid.SelectedCells.Count.ToString & " 个单元格，合计：" & sum.ToString
+        tip.SetToolTip(grid, text)
+        Dim p As Point = grid.PointToClient(Control.MousePosition)
+        tip.Show(text, grid, p.X + 12, p.Y + 12, 5000)
     End Sub
 
 End Module
