@@ -46,6 +46,7 @@ Public Class Issue8Tests
         AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", New String() {"FORMV_FORM_ID〓F1", "FORMV_ACTIVE〓Y", "FORMV_XSL〓a.xls●" & String.Format(cfg, "差旅报销")}, True)
         AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", New String() {"FORMV_FORM_ID〓F2", "FORMV_ACTIVE〓Y", "FORMV_XSL〓b.xls●" & String.Format(cfg, "采购申请") & String.Format(cfg, "采购明细")}, True)
         G_Main = New frmMain()
+        ' Logs in a few ticks after the login window shows (clicked at once, its report never came).
         Dim loginTick As Integer = mTicks + 5
         WhenShown(Function(f) TypeOf f Is frmLG AndAlso mTicks > loginTick, Sub(f)
                                                                              Dim lg As frmLG = f
@@ -56,7 +57,7 @@ Public Class Issue8Tests
         G_Main.Show()
         ' The start-up tick (blog tab, start counter) is not part of these jobs.
         G_Main.Timer1.Enabled = False
-        Assert.Equal("admin", sysParams(1))
+        Assert.EndsWith(" - (Demo)", G_Main.Text)
     End Sub
 
     ''' <summary>A saved summary: the travel costs grouped by department and kind, with the sum and the count of 金额.</summary>
