@@ -44,17 +44,7 @@ Public Module AppDB
     ''' the result are as in the one-row AddNew.
     ''' </summary>
     Public Function AddNew(ByVal sysParams As String(), ByVal table As String, ByVal keyField As String, ByVal values As String(,), ByVal makeKey As Boolean, ByVal ws As localhost.WebService) As DataSet
-        Dim rows As New List(Of String())
-        If values IsNot Nothing Then
-            For r As Integer = 0 To values.GetUpperBound(0)
-                Dim items(values.GetUpperBound(1)) As String
-                For c As Integer = 0 To values.GetUpperBound(1)
-                    items(c) = values(r, c)
-                Next
-                rows.Add(items)
-            Next
-        End If
-        Return InsertItemRows(sysParams(2), table, keyField, rows, makeKey)
+        Return InsertItemRows(sysParams(2), table, keyField, ItemRows(values, 0), makeKey)
     End Function
 
     ''' <summary>
@@ -94,17 +84,25 @@ Public Module AppDB
     ''' callers that grow the array with ReDim Preserve fill it.
     ''' </summary>
     Public Function AddNewReDim(ByVal sysParams As String(), ByVal table As String, ByVal keyField As String, ByVal values As String(,), ByVal makeKey As Boolean, ByVal ws As localhost.WebService) As DataSet
+        Return InsertItemRows(sysParams(2), table, keyField, ItemRows(values, 1), makeKey)
+    End Function
+
+    ''' <summary>
+    ''' The rows of a two-dimensional item array, the row being its first index (rowIndex 0) or its
+    ''' second (rowIndex 1).
+    ''' </summary>
+    Private Function ItemRows(ByVal values As String(,), ByVal rowIndex As Integer) As List(Of String())
         Dim rows As New List(Of String())
         If values IsNot Nothing Then
-            For r As Integer = 0 To values.GetUpperBound(1)
-                Dim items(values.GetUpperBound(0)) As String
-                For c As Integer = 0 To values.GetUpperBound(0)
-                    items(c) = values(c, r)
+            For r As Integer = 0 To values.GetUpperBound(rowIndex)
+                Dim items(values.GetUpperBound(1 - rowIndex)) As String
+                For c As Integer = 0 To items.Length - 1
+                    items(c) = If(rowIndex = 0, values(r, c), values(c, r))
                 Next
                 rows.Add(items)
             Next
         End If
-        Return InsertItemRows(sysParams(2), table, keyField, rows, makeKey)
+        Return rows
     End Function
 
     ''' <summary>
