@@ -268,8 +268,9 @@ Public Class Issue7Tests
     <Fact>
     Public Sub TemplatePublishedToTheUsersRoleIsHisEntryForANewBill()
         ' The login (getUserRolesName) lists the templates published to 张三's role BASEUSER.
-        Pump(Function() G_Main.UserApply1.ListView1.Items.Count = 1)
-        Assert.Equal("费用报销单", G_Main.UserApply1.ListView1.Items(0).Text)
+        ' Counted by name: a worker left over from an earlier test may still add its own entries.
+        Pump(Function() G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "费用报销单"))
+        Assert.Single(G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Where(Function(i) i.Text = "费用报销单"))
         Dim frm As frmBillExcell = OpenNewBill()
         Assert.Equal("new", frm.mType)
         Assert.Equal(mFormId, frm.mFormID)
