@@ -93,9 +93,7 @@ Public Class Issue7Tests
     Public Sub ApproverSeesTheBillWithItsProgressAndApprovesIt()
         Dim billNo As String = SubmitBill("1200", "出差")
         LoginAs("u002")
-        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
-        G_Main.getUserApplyCount(AppDB.getDataSet(sysParams, "select * from TDATA_SQL"))
-        Pump(Function() G_Main.UserApply1.ListView1.Items(0).Text = "待办 (1)")
+        Assert.Equal("待办 (1)", G_Main.UserApply1.ListView1.Items(0).Text)
 
         Dim frm As frmBillExcell = OpenFromList("1.12.3.5", billNo)
         Assert.Equal("audit", frm.mType)
@@ -267,9 +265,9 @@ Public Class Issue7Tests
 
     <Fact>
     Public Sub TemplatePublishedToTheUsersRoleIsHisEntryForANewBill()
-        ' The login (getUserRolesName) lists the templates published to 张三's role BASEUSER.
-        ' Counted by name: a worker left over from an earlier test may still add its own entries.
-        Pump(Function() G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "费用报销单"))
+        ' The login (getUserRolesName) lists the templates published to 张三's role BASEUSER; a
+        ' second login lists the entries anew.
+        LoginAs("u001")
         Assert.Single(G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Where(Function(i) i.Text = "费用报销单"))
         Dim frm As frmBillExcell = OpenNewBill()
         Assert.Equal("new", frm.mType)
@@ -278,7 +276,10 @@ Public Class Issue7Tests
 
     ' ---------------------------------------------------------------- the program's paths
 
-    ''' <summary>sysParams and the globals as frmLG.checkUser and frmMain.getUserRolesName set them.</summary>
+    ''' <summary>
+    ''' sysParams and the globals as frmLG.checkUser sets them, then "我的应用" as the main window
+    ''' lists it after the login (get_UIds and the chain it starts), once no worker of it is left.
+    ''' </summary>
     Private Sub LoginAs(ByVal userId As String)
         Dim ds As DataSet = AppDB.getDataSet(sysParams, "select * from VUSER where USER_ID='" & userId & "'")
         Dim dr As DataRow = ds.Tables(0).Rows(0)
@@ -289,19 +290,11 @@ Public Class Issue7Tests
         G_USER_TYPE = If(userId = "admin", "root", "")
         G_USER_NAME = dr("USER_NAME").ToString()
         G_DEPT_NAME = dr("DEPARTMENT_NAME").ToString()
-        G_Main.HeadshipID = Nothing
-        G_Main.getUserRoles()
-        Pump(Function() G_Main.HeadshipID IsNot Nothing)
+        Settle(AddressOf G_Main.get_UIds)
     End Sub
 
-    ''' <summary>
-    ''' A click on the "我的应用" entry of the published template (UserApply), listed as "get_UI"'s
-    ''' completion lists it: the TUI entries, then the user's roles and their templates.
-    ''' </summary>
+    ''' <summary>A click on the "我的应用" entry of the published template (UserApply).</summary>
     Private Function OpenNewBill() As frmBillExcell
-        G_Main.UserApply1.getApplyUI(AppDB.getDataSet(sysParams, "select * from TUI"))
-        G_Main.getUserRoles()
-        Pump(Function() G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "费用报销单"))
         ' The left panel stays hidden without frmMain_Load; a selection counts once the list has
         ' its window handle.
         G_Main.UserApply1.ListView1.Handle.ToString()

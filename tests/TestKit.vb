@@ -49,4 +49,65 @@ Public Module TestKit
         End While
     End Sub
 
+    ''' <summary>
+    ''' A synchronization context that reports the program's background workers (each
+    ''' DatabaseBackDo query runs in a BackgroundWorker) back to the window messages, as Windows
+    ''' Forms' own does, and counts them.
+    ''' </summary>
+    Private NotInheritable Class WorkerCount
+        Inherits SynchronizationContext
+
+        Private ReadOnly mForms As New WindowsFormsSynchronizationContext()
+        Public Started As Integer
+        Public Running As Integer
+
+        Public Overrides Sub OperationStarted()
+            Interlocked.Increment(Started)
+            Interlocked.Increment(Running)
+        End Sub
+
+        Public Overrides Sub OperationCompleted()
+            Interlocked.Decrement(Running)
+        End Sub
+
+        Public Overrides Sub Post(ByVal d As SendOrPostCallback, ByVal state As Object)
+            mForms.Post(d, state)
+        End Sub
+
+        Public Overrides Sub Send(ByVal d As SendOrPostCallback, ByVal state As Object)
+            mForms.Send(d, state)
+        End Sub
+
+        Public Overrides Function CreateCopy() As SynchronizationContext
+            Return Me
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Runs start, then pumps window messages until no worker is left that it started, or that
+    ''' the completions of its workers started: none was running before a pump, and the
+    ''' completions that the pump ran started no other.
+    ''' </summary>
+    Public Sub Settle(ByVal start As Action, Optional ByVal seconds As Integer = 20)
+        Dim workers As New WorkerCount()
+        ' xunit gives a test method a context of its own, and a new window would put Windows
+        ' Forms' own in place of any other: this one stays until the workers are done.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        SynchronizationContext.SetSynchronizationContext(workers)
+        Try
+            start()
+            Dim until As Date = Now.AddSeconds(seconds)
+            Do
+                Dim idle As Boolean = (workers.Running = 0)
+                Dim started As Integer = workers.Started
+                Application.DoEvents()
+                If idle AndAlso workers.Started = started Then Exit Sub
+                If Now > until Then Throw New TimeoutException("background workers were still running")
+                Thread.Sleep(10)
+            Loop
+        Finally
+            WindowsFormsSynchronizationContext.AutoInstall = True
+        End Try
+    End Sub
+
 End Module
