@@ -27,25 +27,32 @@ Public Class UserApply
     End Sub
 
     ''' <summary>
-    ''' Lists the entries of "get_UI" (TUI rows), which G_Main.UIDs keeps for the role settings of
-    ''' each entry. Each item's Tag is "UI_MID|UI_SID"; UI_SID is the DS_ID of the entry's count
-    ''' query.
+    ''' Keeps the entries of "get_UI" (TUI rows) in G_Main.UIDs, for the role settings of each
+    ''' entry, and clears the list; getRoleUI lists them once the user's roles are known.
     ''' </summary>
     Public Sub getApplyUI(ByVal result As Object)
         Dim ds As DataSet = result
         G_Main.UIDs = ds
         ListView1.Items.Clear()
-        For Each dr As DataRow In ds.Tables(0).Select("UI_APPLY='Y'", "UI_SEQ_NO")
-            Dim item As ListViewItem = ListView1.Items.Add(dr("UI_NAME").ToString)
-            item.Tag = dr("UI_MID").ToString & "|" & dr("UI_SID").ToString
-        Next
     End Sub
 
     ''' <summary>
-    ''' Asks for the active templates published (TROLE_OBJ, catalog TEMPLATE) to one of the user's
-    ''' roles, as "getApplyTemplate"; run once getUserRolesName has filled G_Main.RolesID.
+    ''' Run once getUserRolesName has filled G_Main.RolesID: lists the entries of G_Main.UIDs whose
+    ''' UI_RIGHT ("▓R1▓▓R2▓", as frmTreeviewCheck writes it) names one of the user's roles, each
+    ''' item's Tag "UI_MID|UI_SID" (UI_SID the DS_ID of the entry's count query); then asks for the
+    ''' active templates published (TROLE_OBJ, catalog TEMPLATE) to those roles, as
+    ''' "getApplyTemplate".
     ''' </summary>
-    Public Sub getTemplateUI()
+    Public Sub getRoleUI()
+        Dim strRight As String = "1<>1"
+        For Each strRole As String In G_Main.RolesID.Split(","c)
+            If strRole <> "" Then strRight &= " or UI_RIGHT like '%▓" & strRole.Trim("'"c).Replace("'", "''") & "▓%'"
+        Next
+        For Each dr As DataRow In G_Main.UIDs.Tables(0).Select("UI_APPLY='Y' and (" & strRight & ")", "UI_SEQ_NO")
+            Dim item As ListViewItem = ListView1.Items.Add(dr("UI_NAME").ToString)
+            item.Tag = dr("UI_MID").ToString & "|" & dr("UI_SID").ToString
+        Next
+
         Dim obj As New DatabaseBackDo
         obj.mType = "getApplyTemplate"
         obj.mSql = "SELECT '' AS UI_MID, FORM_ID AS UI_SID, FORM_NAME AS UI_NAME, 'I' AS UI_TYPE FROM TFORM WHERE FORM_ACTIVE='Y'" & getRoleobjects("TEMPLATE", "FORM_ID") & " ORDER BY FORM_CODE"

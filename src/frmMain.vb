@@ -429,8 +429,8 @@ Public Class frmMain
                     Me.HeadshipID &= ro("HEADSHIP_ID").ToString & "|"
                 Next
             End If
-            ' "my applications" lists the templates published to these roles.
-            UserApply1.getTemplateUI()
+            ' "my applications" lists the entries and templates of these roles.
+            UserApply1.getRoleUI()
             ' The counts of "my applications" (getUserApplyCount) need these posts.
             getIniDataSql()
         End If

@@ -274,6 +274,67 @@ Public Class Issue7Tests
         Assert.Equal(mFormId, frm.mFormID)
     End Sub
 
+    ' ---------------------------------------------------------------- 我的应用 after login
+
+    <Fact>
+    Public Sub ABaseUserHasTheEntriesOfHisRoleAndItsTemplates()
+        ' 张三 (BASEUSER), logged in by the constructor; admin (ADMIN) has every entry.
+        Assert.Equal({"待办", "已处理", "我发布的单据", "费用报销单"}, EntryNames())
+        LoginAs("admin")
+        Assert.Equal({"待办", "已处理", "我发布的单据", "新建模板", "部门管理", "职位管理", "角色管理", "用户管理"}, EntryNames())
+    End Sub
+
+    <Fact>
+    Public Sub AnEntryIsListedWhenItsRightNamesOneOfTheUsersRolesWhole()
+        ' 王五 holds BASEUSER and R0001.
+        AppDB.getDataSet(sysParams, "update TUI set UI_RIGHT='▓ADMIN▓▓R0001▓' where UI_SID='1.2.1.1'")
+        AppDB.getDataSet(sysParams, "update TUI set UI_RIGHT='▓R00011▓' where UI_SID='1.2.1.6'")
+        LoginAs("u003")
+        Assert.Equal({"待办", "已处理", "我发布的单据", "部门管理", "费用报销单"}, EntryNames())
+    End Sub
+
+    <Fact>
+    Public Sub AHandledTaskLeavesTheToDoCountAndListForTheHandledOnes()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        LoginAs("u002")
+        Assert.Equal("待办 (1)", Entry("待办"))
+        Assert.Equal({billNo}, ListedBills("1.12.3.5"))
+
+        Audit(OpenFromList("1.12.3.5", billNo), agree:=True, opinion:="")
+        G_Main.PopupNotifier1.TitleText = ""
+        LoginAs("u002")
+        Assert.Equal("待办 (0)", Entry("待办"))
+        Assert.Empty(ListedBills("1.12.3.5"))
+        Assert.Equal("", G_Main.PopupNotifier1.TitleText)
+        Assert.Equal("已处理 (1)", Entry("已处理"))
+        Assert.Equal({billNo}, ListedBills("1.12.3.3"))
+    End Sub
+
+    <Fact>
+    Public Sub ATaskWaitsForTheNextPostOnly_RootListsEveryWaitingTask_AndMyBillsListsEachBillOnce()
+        Dim approved As String = SubmitBill("1200", "出差")
+        Dim rejected As String = SubmitBill("800", "培训")
+        LoginAs("u002")
+        Audit(OpenFromList("1.12.3.5", approved), agree:=True, opinion:="")
+        Audit(OpenFromList("1.12.3.5", rejected), agree:=False, opinion:="发票不全")
+
+        ' admin's post 管理员 has the approved bill's next step; the seed's bill waits for admin.
+        LoginAs("admin")
+        Assert.Equal("待办 (2)", Entry("待办"))
+        Assert.Equal({"202401020001", approved}, ListedBills("1.12.3.5"))
+        Audit(OpenFromList("1.12.3.5", approved), agree:=True, opinion:="")
+        LoginAs("admin")
+        Assert.Equal("待办 (1)", Entry("待办"))
+        Assert.Equal({"202401020001"}, ListedBills("1.12.3.5"))
+
+        LoginAs("u001")
+        Assert.Equal("我发布的单据 (3)", Entry("我发布的单据"))
+        Dim states As Dictionary(Of String, String) = ListedRows("1.12.3.2").ToDictionary(Function(r) r.Cells("单号").Value.ToString, Function(r) r.Cells("单据状态").Value.ToString)
+        Assert.Equal(3, states.Count)
+        Assert.Equal("CLOSE", states(approved))
+        Assert.Equal("NO", states(rejected))
+    End Sub
+
     ' ---------------------------------------------------------------- the program's paths
 
     ''' <summary>
@@ -305,6 +366,30 @@ Public Class Issue7Tests
         Dim frm As frmBillExcell = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.mType = "new")
         Pump(Function() frm.mBillNo <> "" AndAlso Cell(frm, "B2") <> "")
         Return frm
+    End Function
+
+    ''' <summary>The names of the "我的应用" entries, without their counts.</summary>
+    Private Shared Function EntryNames() As String()
+        Return G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Split({" ("}, StringSplitOptions.None)(0)).ToArray()
+    End Function
+
+    ''' <summary>The "我的应用" entry of the given name, with its count.</summary>
+    Private Shared Function Entry(ByVal name As String) As String
+        Return G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text.StartsWith(name & " (")).Text
+    End Function
+
+    ''' <summary>
+    ''' The rows of an entry's list screen (frmMainBasicData), opened as a click on the entry opens
+    ''' it, or refreshed when it is open.
+    ''' </summary>
+    Private Shared Function ListedRows(ByVal uiid As String) As List(Of DataGridViewRow)
+        Settle(Sub() G_Main.showfrmMainBasicData(uiid, uiid))
+        Dim frm As frmMainBasicData = G_Main.MdiChildren.OfType(Of frmMainBasicData).Single(Function(f) f.mUIID = uiid)
+        Return frm.DVData.Rows.Cast(Of DataGridViewRow).ToList()
+    End Function
+
+    Private Shared Function ListedBills(ByVal uiid As String) As String()
+        Return ListedRows(uiid).Select(Function(r) r.Cells("单号").Value.ToString).ToArray()
     End Function
 
     Private Function SubmitBill(ByVal amount As String, ByVal reason As String) As String

@@ -557,9 +557,20 @@ SELECT TB_QUERY.*, TB_ASS_DATA.BD_TABLE, TB_ASS_DATA.BD_FVALUE, TB_ASS_DATA.BD_F
        TB_ASS_DATA.BD_QUERY, TB_ASS_DATA.BD_DEFAULT, TB_ASS_DATA.BD_FPARENT
 FROM TB_QUERY LEFT JOIN TB_ASS_DATA ON TB_QUERY.BQ_DATA_TYPEID = TB_ASS_DATA.BD_ID;
 
--- One row per task of a bill.
+-- One row per task of a bill. A task stands for its post (TASK_HEADSHIP) and its user (TASK_USER)
+-- only until it is handled (TASK_FLAG 1): the to-do counts and lists select on those two alone,
+-- 已处理 on TASK_LAST_USER. TASK_LAST is 1 on the latest task of a bill, the step that the bill
+-- stands at or ended on.
 CREATE VIEW VBILL_TASK AS
-SELECT TBILL.*, TWFE_TASK.*
+SELECT TBILL.*, TASK_ID, TASK_CODE, TASK_PROCESS_ID, TASK_PROCESS_TYPE, TASK_CONDTION_G_ID,
+       TASK_CONDTION_R_ID, TASK_FORM_ID, TASK_TYPE, TASK_KIND, TASK_STATUS, TASK_PRI, TASK_APPOINT,
+       TASK_OPERATER,
+       CASE WHEN TASK_FLAG = 1 THEN '' ELSE TASK_USER END AS TASK_USER,
+       CASE WHEN TASK_FLAG = 1 THEN '' ELSE TASK_HEADSHIP END AS TASK_HEADSHIP,
+       TASK_USER_HEADSHIP, TASK_STARTTIME, TASK_USETIME, TASK_ACTION, TASK_REMARK, TASK_SVG,
+       TASK_SITE, TASK_HSS, TASK_DOWITH, TASK_USER_NAME, TASK_HEADSHIP_NAME, TASK_FLAG,
+       TASK_LAST_USER, TASK_LAST_DATETIME, TASK_RESULT,
+       TWFE_TASK.rowid = (SELECT MAX(rowid) FROM TWFE_TASK N WHERE N.TASK_FORM_ID = TWFE_TASK.TASK_FORM_ID) AS TASK_LAST
 FROM TBILL INNER JOIN TWFE_TASK ON TWFE_TASK.TASK_FORM_ID = TBILL.BILL_ID;
 
 CREATE VIEW VTASK_RESULT_LIST AS
@@ -624,9 +635,9 @@ INSERT INTO TB_SQL (BS_ID, BS_UID, BS_SQL, BS_ROlE_ACTIVE, BS_ROlE_DEPT, BS_ROlE
     ('BS0002', '1.2.1.6', 'select * from (select s.*, p.HEADSHIP_NAME as PARENT_NAME, h.HSS_NAME from THEADSHIP s left join THEADSHIP p on s.HEADSHIP_PARENT_HEADSHIP = p.HEADSHIP_ID left join THS_SYSTEM h on s.HEADSHIP_HS_SYSTEM = h.HSS_ID) T where 1=1 order by headship_code', 'N', '', '', '', ''),
     ('BS0003', '1.1.1.3', 'select * from (select r.*, h.HSS_NAME from TROLE r left join THS_SYSTEM h on r.ROLE_HS_SYSTEM = h.HSS_ID) T where 1=1 order by role_code', 'N', '', '', '', ''),
     ('BS0004', '1.12.1.1', 'select * from (select u.*, d.DEPARTMENT_NAME, h.HSS_NAME from TUSER u left join TDEPARTMENT d on u.USER_DEPARTMENT = d.DEPARTMENT_ID left join THS_SYSTEM h on u.USER_HS_SYSTEM = h.HSS_ID) T where 1=1 order by user_code', 'N', '', '', '', ''),
-    ('BS0005', '1.12.3.5', 'select * from vbill_task where 1=1 order by bill_no', 'N', '', '', '', ''),
+    ('BS0005', '1.12.3.5', 'select * from vbill_task where (TASK_HEADSHIP<>'''' or TASK_USER<>'''') order by bill_no', 'N', '', '', '', ''),
     ('BS0006', '1.12.3.3', 'select * from vbill_task where task_last_user=''$G_USER'' order by bill_no', 'N', '', '', '', ''),
-    ('BS0007', '1.12.3.2', 'select * from vbill_task where (bill_user=''$G_USER'' or bill_submit_user=''$G_USER'') order by bill_no', 'N', '', '', '', '');
+    ('BS0007', '1.12.3.2', 'select * from vbill_task where TASK_LAST=1 and (bill_user=''$G_USER'' or bill_submit_user=''$G_USER'') order by bill_no', 'N', '', '', '', '');
 
 -- The users screen: its grid needs a 用户名 column (frmMainBasicData.11.vb:180,198).
 INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
