@@ -10,7 +10,8 @@ Public Class UserApply
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents ListView1 As ListView
-    ' The user's published templates as TUI-like rows (UI_MID '', UI_SID the FORM_ID, UI_TYPE I).
+    ' The user's published templates as TUI-like rows (UI_MID '', UI_SID the FORM_ID, UI_TYPE I),
+    ' with their FORM_CREATE_USER.
     Private TemplateDS As DataSet = Nothing
 
     Public Sub New()
@@ -55,7 +56,7 @@ Public Class UserApply
 
         Dim obj As New DatabaseBackDo
         obj.mType = "getApplyTemplate"
-        obj.mSql = "SELECT '' AS UI_MID, FORM_ID AS UI_SID, FORM_NAME AS UI_NAME, 'I' AS UI_TYPE FROM TFORM WHERE FORM_ACTIVE='Y'" & getRoleobjects("TEMPLATE", "FORM_ID") & " ORDER BY FORM_CODE"
+        obj.mSql = "SELECT '' AS UI_MID, FORM_ID AS UI_SID, FORM_NAME AS UI_NAME, 'I' AS UI_TYPE, FORM_CREATE_USER FROM TFORM WHERE FORM_ACTIVE='Y'" & getRoleobjects("TEMPLATE", "FORM_ID") & " ORDER BY FORM_CODE"
         obj.startRunBGSearch()
     End Sub
 
@@ -123,6 +124,9 @@ Public Class UserApply
                         frm.mType = "new"
                         frm.mFormID = strSID
                         frm.mBillType = strName
+                        ' 修改模板配置 (frmBillExcell.8.vb) for those who may change the template: the
+                        ' root user and its creator, as the "1.4.1" selects have it.
+                        frm.ToolStripButton9.Visible = G_USER_TYPE = "root" OrElse (dr.Table.Columns.Contains("FORM_CREATE_USER") AndAlso dr("FORM_CREATE_USER").ToString = sysParams(1))
                         frm.Show(G_Main.DockPanel)
                         frm.getTemplateExcelDs()
                     Else

@@ -49,11 +49,6 @@ Partial Public Class frmBillExcell
                     PanelRight.Visible = True
                     ToolStripLabel1.Visible = False
                     mBooMidify = True
-                Case "modify"
-                    ' A saved template: 修改模板配置 turns it to design with its mapping.
-                    ToolStripButton9.Visible = True
-                    ToolStripLabel1.Visible = False
-                    mBooMidify = True
                 Case "read", "audit", "file"
                     mBooMidify = True
             End Select

@@ -200,7 +200,6 @@ Partial Public Class frmBillExcell
                     mfrmMainData.TBRefresh_Click(Nothing, Nothing)
                 End If
                 G_Main.TimerApplyCount.Enabled = True
-                Me.Close()
                 LinkLabel13.Enabled = True
                 LinkLabel14.Enabled = False
             Else

@@ -4,7 +4,8 @@ Imports SpreadsheetGear
 
 ''' <summary>
 ''' Bill templates (issue 6): open an Excel file as a template in frmBillExcell, map its cells,
-''' create the data table, cell settings, save, open again, publish, save a copy; then the rules
+''' create the data table, cell settings, save, publish, open again from the template's entry in
+''' 我的应用 (修改模板配置), save a copy; then the rules
 ''' they rest on. The template is an .xls with two sheets; frmBillExcell is opened as the "新建模板"
 ''' entry of my applications opens it (mType "newdesign", Show in the main DockPanel).
 ''' </summary>
@@ -186,16 +187,48 @@ Public Class Issue6Tests
         Click(frm.LinkLabel14)
     End Sub
 
-    ''' <summary>Opens a saved template as its opener does, then turns it to design (修改模板配置).</summary>
-    Private Sub OpenSavedForDesign(ByVal formID As String)
-        frm = New frmBillExcell
-        frm.Tag = formID
-        frm.mType = "modify"
-        frm.mFormID = formID
-        frm.Show(G_Main.DockPanel)
-        frm.getTemplateExcelDs()
-        Pump(Function() frm.ToolStripButton9.Visible)
-        ' 修改模板配置 loads the template once more, now for design.
+    ''' <summary>
+    ''' Publishes the open template to the role of that name through 发布模板 (frmTreeviewCheck
+    ''' "FORM_ROLES"), which closes the window once confirmed.
+    ''' </summary>
+    Private Sub Publish(ByVal role As String)
+        WhenShown("frmTreeviewCheck", Sub(f)
+                                          Dim dlg As frmTreeviewCheck = f
+                                          For Each n As TreeNode In dlg.TreeView.Nodes
+                                              If n.Text = role Then n.Checked = True
+                                          Next
+                                          AnswerMessage(DialogResult.Yes)
+                                          dlg.TBCheck.PerformClick()
+                                      End Sub, Function(f) CType(f, frmTreeviewCheck).TreeView.Nodes.Count > 0)
+        Click(frm.LinkLabel13)
+    End Sub
+
+    ''' <summary>Logs in again through the login window; 我的应用 is then listed as after the first login.</summary>
+    Private Shared Sub LogInAs(ByVal user As String, ByVal password As String)
+        Dim lg As New frmLG()
+        lg.Show()
+        lg.ComboBoxUserName.Text = user
+        lg.PasswordTextBox.Text = password
+        lg.OK.PerformClick()
+        Pump(Function() lg.IsDisposed)
+        Settle(AddressOf G_Main.get_UIds)
+    End Sub
+
+    Private Shared Function Entries() As String()
+        Return G_Main.UserApply1.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+    End Function
+
+    ''' <summary>A click on the "我的应用" entry of the template: a new bill from it, once it is filled.</summary>
+    Private Sub OpenEntry(ByVal name As String)
+        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
+            item.Selected = (item.Text = name)
+        Next
+        Settle(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, {EventArgs.Empty}))
+        frm = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.Text = name)
+    End Sub
+
+    ''' <summary>修改模板配置: the template loads once more, now for design with its mapping.</summary>
+    Private Sub TurnToDesign()
         Dim first As Object = View.Tag
         frm.ToolStripButton9.PerformClick()
         Pump(Function() frm.PanelRight.Visible AndAlso View.Tag IsNot first AndAlso frm.DataGridView1.RowCount > 0)
@@ -298,7 +331,26 @@ Public Class Issue6Tests
     End Sub
 
     <Fact>
-    Public Sub TemplateIsSavedAndOpensAgainForDesignWithItsMapping()
+    Public Sub TemplateIsSavedThenPublishedToARoleWhoseUsersGetItsEntry()
+        OpenNewTemplate()
+        OpenFileForDesign(MakeXls())
+        MapFirstSheet()
+        CreateTable()
+        SaveTemplate()
+        ' The window stays open for 发布单据 and 发布模板.
+        Assert.False(frm.IsDisposed)
+        Assert.True(frm.ToolStripButton3.Enabled)
+        Publish("普通用户")
+        Dim formID As String = Sql("select FORM_ID from TFORM").Rows(0)(0).ToString
+        Dim rows As DataTable = Sql("select ROLEO_ROLE, ROLEO_OBJECT from TROLE_OBJ where ROLEO_OBJECT_CATALOG='TEMPLATE'")
+        Assert.Equal({"BASEUSER", formID}, rows.Rows.Cast(Of DataRow).Single().ItemArray.Select(Function(o) o.ToString))
+        Assert.True(frm.IsDisposed)
+        LogInAs("zhang", "123456")
+        Assert.Contains("费用报销单", Entries())
+    End Sub
+
+    <Fact>
+    Public Sub TemplateIsSavedThenReopenedForDesignFromItsEntryWhereAChangeIsSaved()
         OpenNewTemplate()
         OpenFileForDesign(MakeXls())
         MapFirstSheet()
@@ -311,7 +363,6 @@ Public Class Issue6Tests
         frm.ProcessToolStripMenuItem.PerformClick()
         CreateTable()
         SaveTemplate()
-        Pump(Function() frm.IsDisposed)
         Dim form As DataRow = Sql("select * from TFORM").Rows(0)
         Assert.Equal("费用报销单", form("FORM_NAME"))
         Dim version As DataRow = Sql("select * from TFORM_VERSION").Rows(0)
@@ -324,39 +375,36 @@ Public Class Issue6Tests
         xml.LoadXml(version("FORMV_XML").ToString)
         Assert.Equal("▓H0001▓", xml.SelectSingleNode("//XmlData/SaveTable/TFREE_TASK/FREET_HEADSHIP").InnerText)
         Assert.NotNull(xml.SelectSingleNode("//XmlData/SaveTable/TBILL/BILL_NO"))
+        Publish("系统管理员")
 
-        OpenSavedForDesign(form("FORM_ID").ToString)
+        ' admin, its creator, opens a new bill from its entry and turns it to design.
+        LogInAs("admin", "admin")
+        OpenEntry("费用报销单")
+        Assert.Equal("new", frm.mType)
+        Assert.True(frm.ToolStripButton9.Visible)
+        TurnToDesign()
         Assert.Equal({"报销单", "差旅明细"}, frm.ComboBoxSheeet.Items.Cast(Of String)())
         Assert.Equal("报销人", frm.DataGridView1(0, 0).Value)
         Assert.Equal("A8:C8", frm.TextBoxQY.Text)
         Assert.Equal("费用报销单", frm.TextBoxTable.Text)
         Assert.Equal("管理员,", frm.DVAudit(1, 0).Value)
         Assert.Equal("保存修改", frm.ToolStripButton2.Text)
-    End Sub
 
-    <Fact>
-    Public Sub TemplateIsPublishedToARole()
-        OpenNewTemplate()
-        OpenFileForDesign(MakeXls())
-        MapFirstSheet()
-        CreateTable()
-        SaveTemplate()
-        Pump(Function() frm.IsDisposed)
-        Dim formID As String = Sql("select FORM_ID from TFORM").Rows(0)(0).ToString
-        OpenSavedForDesign(formID)
-        WhenShown("frmTreeviewCheck", Sub(f)
-                                          Dim dlg As frmTreeviewCheck = f
-                                          For Each n As TreeNode In dlg.TreeView.Nodes
-                                              If n.Text = "普通用户" Then n.Checked = True
-                                          Next
-                                          AnswerMessage(DialogResult.Yes)
-                                          dlg.TBCheck.PerformClick()
-                                      End Sub, Function(f) CType(f, frmTreeviewCheck).TreeView.Nodes.Count > 0)
-        Click(frm.LinkLabel13)
-        Dim rows As DataTable = Sql("select ROLEO_ROLE, ROLEO_OBJECT from TROLE_OBJ where ROLEO_OBJECT_CATALOG='TEMPLATE'")
-        Assert.Equal(1, rows.Rows.Count)
-        Assert.Equal({"BASEUSER", formID}, rows.Rows(0).ItemArray.Select(Function(o) o.ToString))
-        Assert.True(frm.IsDisposed)
+        ' A caption typed and kept by 保存修改; the next bill from the entry shows it.
+        View.GetLock()
+        Try
+            View.ActiveWorksheet.Cells("C1").Value = "（2024版）"
+        Finally
+            View.ReleaseLock()
+        End Try
+        AnswerMessage(DialogResult.OK)
+        Click(frm.LinkLabel14)
+        Dim saved() As String = Sql("select FORMV_XSL from TFORM_VERSION").Rows(0)(0).ToString.Split("●"c)
+        Assert.NotEqual(xsl(0), saved(0))
+        Assert.StartsWith("工作表：0:报销单▓独立单元格：报销人;B3|报销日期;B5|▓", saved(1))
+        frm.Close()
+        OpenEntry("费用报销单")
+        Assert.Equal("（2024版）", Cell("C1"))
     End Sub
 
     <Fact>

@@ -274,6 +274,23 @@ Public Class Issue7Tests
         Assert.Equal(mFormId, frm.mFormID)
     End Sub
 
+    <Fact>
+    Public Sub ModifyTemplateIsOfferedToTheTemplatesCreatorAndToRootOnly()
+        ' 张三, who did not make the template (admin did).
+        Dim frm As frmBillExcell = OpenNewBill()
+        Assert.False(frm.ToolStripButton9.Visible)
+        frm.Close()
+        AppDB.getDataSet(sysParams, "update TFORM set FORM_CREATE_USER='u001'")
+        LoginAs("u001")
+        frm = OpenNewBill()
+        Assert.True(frm.ToolStripButton9.Visible)
+        frm.Close()
+        ' The root user, to whom it is published too.
+        AppDB.AddNew(sysParams, "TROLE_OBJ", "", {"ROLEO_ROLE〓ADMIN", "ROLEO_SITE〓S0001", "ROLEO_OBJECT〓" & mFormId, "ROLEO_OBJECT_CATALOG〓TEMPLATE"}, False)
+        LoginAs("admin")
+        Assert.True(OpenNewBill().ToolStripButton9.Visible)
+    End Sub
+
     ' ---------------------------------------------------------------- 我的应用 after login
 
     <Fact>
