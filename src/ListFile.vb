@@ -79,9 +79,9 @@ Public Class ListFile
                     BILLATT(2, mnum) = "BILLATT_FILE_SIZE〓0"
                     BILLATT(3, mnum) = "BILLATT_DIR〓" & mNewName
                     BILLATT(4, mnum) = "BILLATT_CREATE_USER〓" & sysParams(1)
-                    BILLATT(5, mnum) = "BILLATT_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                    BILLATT(5, mnum) = "BILLATT_CREATE_DATE〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                     BILLATT(6, mnum) = "BILLATT_LAST_USER〓" & sysParams(1)
-                    BILLATT(7, mnum) = "BILLATT_LAST_DATETIME〓" & Format(Now, "yyyy-MM-dd hh:mm:ss")
+                    BILLATT(7, mnum) = "BILLATT_LAST_DATETIME〓" & Format(Now, "yyyy-MM-dd HH:mm:ss")
                     mnum += 1
                     FileServer.uploadFileFromWS(sysParams, "root", mNewName, ListView1.Items(i).Text, G_WS, "")
                 End If

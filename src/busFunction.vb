@@ -230,7 +230,7 @@ ByVal TASK_REMARK As String, ByVal TASK_DOWITH As String, ByVal TASK_USER_NAME A
     Try
       Dim ds As DataSet
       ' TASK_CODE is the time in 14 digits, and TASK_FLAG always starts as "0".
-      ds = DBBase.AppDB.AddNew(sysParams, "TWFE_TASK", "TASK_ID", {"TASK_CODE〓" + Format(Now, "yyyyMMddhhmmss"), _
+      ds = DBBase.AppDB.AddNew(sysParams, "TWFE_TASK", "TASK_ID", {"TASK_CODE〓" + Format(Now, "yyyyMMddHHmmss"), _
     "TASK_PROCESS_ID〓" + TASK_PROCESS_ID, _
     "TASK_CONDTION_G_ID〓" + TASK_CONDTION_G_ID, _
     "TASK_CONDTION_R_ID〓" + TASK_CONDTION_R_ID, _

@@ -223,7 +223,7 @@ Public Class frmBillExcelFind
             frmSave.mType = mType
             frmSave.ShowDialog()
             If frmSave.mValue <> "" Then
-                DataGridView2.Rows.Add(New Object() {frmSave.TextBox1.Text.Trim})
+                DataGridView2.Rows.Add(New Object() {frmSave.TextBox1.Text.Trim, frmSave.mID})
                 DataGridView2.Rows(DataGridView2.RowCount - 1).Cells(0).Tag = frmSave.mValue
             End If
         Catch ex As Exception

@@ -3,7 +3,8 @@
 ''' for frmBillExcelDataUnion the union's SQL and field mapping, "sql●table slots▓field◆...", under
 ''' the union form's Tag (an edited union is saved over its own item); for frmBillExcelFind the
 ''' conditions, "field;compare;value;logic|...", with the summary searched (the Tag of its
-''' frmBillExcelDA) as UIN_PARENT. mValue returns what was saved and mBooOK is set.
+''' frmBillExcelDA) as UIN_PARENT. mValue returns what was saved, mID its UIN_ID, and mBooOK is
+''' set.
 ''' </summary>
 Public Class frmBillExcelSave
 
@@ -12,6 +13,7 @@ Public Class frmBillExcelSave
     Public mType As String = ""
     Public mBooOK As Boolean = False
     Public mValue As String = ""
+    Public mID As String = ""
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         If TextBox1.Text.Trim = "" Then
@@ -49,9 +51,10 @@ Public Class frmBillExcelSave
                 mCol(6) = "UIN_ID〓" & sID
             End If
             If booNew Then
-                DBBase.AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", mCol, True, Nothing)
+                sID = DBBase.AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", mCol, True, Nothing).Tables(0).Rows(0)("UIN_ID").ToString
             End If
             mValue = sValue
+            mID = sID
             mBooOK = True
             G_Main.UI_NEW_DIY1.get_UI_NEWds()
             Me.Close()

@@ -162,7 +162,7 @@ Partial Public Class frmBillExcell
                                         Case "FREET_COMMENTS"
                                             otherXML.InnerText = ToolStripComboBox1.Text
                                         Case "FREET_AUDIT_DATE"
-                                            otherXML.InnerText = Format(Now, "yyyy-MM-dd hh:mm:ss")
+                                            otherXML.InnerText = Format(Now, "yyyy-MM-dd HH:mm:ss")
                                         Case "FREET_AUDIT_USER"
                                             otherXML.InnerText = G_USER_NAME
                                     End Select

@@ -173,9 +173,9 @@ Public Class frmFormExcel
             str(6) = "FORM_TYPE" & "〓" & Me.ComboBoxDiyType.Text
             str(7) = "FORM_EXPENSE_TYPE" & "〓" & "N"
             str(8) = "FORM_CREATE_USER" & "〓" & sysParams(1)
-            str(9) = "FORM_CREATE_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd hh:mm:ss")
+            str(9) = "FORM_CREATE_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd HH:mm:ss")
             str(10) = "FORM_LAST_USER" & "〓" & sysParams(1)
-            str(11) = "FORM_LAST_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd hh:mm:ss")
+            str(11) = "FORM_LAST_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd HH:mm:ss")
             str(12) = "FORM_DATA_TYPE" & "〓" & "N"
             str(13) = "FORM_UNION" & "〓" & ""
             str(14) = "FORM_UNION_TYPE" & "〓" & ""
@@ -196,9 +196,9 @@ Public Class frmFormExcel
             str(0) = "FORMV_FORM_ID" & "〓" & FORMV_FORM_ID
             str(1) = "FORMV_CODE" & "〓" & "1"
             str(2) = "FORMV_CREATE_USER" & "〓" & sysParams(1)
-            str(3) = "FORMV_CREATE_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd hh:mm:ss")
+            str(3) = "FORMV_CREATE_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd HH:mm:ss")
             str(4) = "FORMV_LAST_USER" & "〓" & sysParams(1)
-            str(5) = "FORMV_LAST_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd hh:mm:ss")
+            str(5) = "FORMV_LAST_DATETIME" & "〓" & Format(Now(), "yyyy-MM-dd HH:mm:ss")
             str(6) = "FORMV_XML" & "〓" & sXml
             str(7) = "FORMV_XSL" & "〓" & sXsl
             str(8) = "FORMV_PRINT" & "〓" & sPrint

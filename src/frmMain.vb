@@ -642,6 +642,17 @@ Public Class frmMain
         Me.Hide()
     End Sub
 
+    Private Sub ToolStripButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+        ' The start page: shown again as the login shows it once its tab is closed, else brought
+        ' to the front.
+        If G_StartForm Is Nothing OrElse G_StartForm.IsDisposed Then
+            Dim frm As frmStart = New frmStart()
+            frm.Show(G_Main.DockPanel)
+        Else
+            G_StartForm.Activate()
+        End If
+    End Sub
+
     Private Sub trayIcon_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles trayIcon.MouseClick
         Me.Show()
     End Sub

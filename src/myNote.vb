@@ -127,6 +127,9 @@ Public Class myNote
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         ToolStripButton1.Checked = Not ToolStripButton1.Checked
+        ' Mono sizes a border-less box by its text, so an empty one would be laid out zero pixels
+        ' wide: it keeps at least the designer's width.
+        ToolStripTextBox1.TextBox.MinimumSize = New Size(100, 0)
         ToolStripTextBox1.Visible = ToolStripButton1.Checked
     End Sub
 

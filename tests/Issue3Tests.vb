@@ -90,6 +90,41 @@ Public Class Issue3Tests
         G_Main.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub StartPageComesBackFromTheToolbarOnceClosed()
+        StartAndLogIn("admin", "admin")
+        Dim first As frmStart = G_StartForm
+        first.CloseToolStripMenuItem.PerformClick()
+        Assert.True(first.IsDisposed)
+        Settle(AddressOf G_Main.ToolStripButton3.PerformClick)
+        Assert.NotSame(first, G_StartForm)
+        Assert.Contains(G_StartForm, G_Main.MdiChildren)
+        Assert.Equal(1, G_StartForm.MyNote1.DataGridView1.Rows.Count)
+        ' Open, it is brought to the front rather than opened twice.
+        G_Main.ToolStripButton3.PerformClick()
+        Assert.Single(G_Main.MdiChildren.OfType(Of frmStart))
+        G_Main.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AWordTypedIntoTheNewsSearchNarrowsTheList()
+        StartAndLogIn("admin", "admin")
+        AppDB.AddNew(sysParams, "TCHAT", "CHAT_ID", New String() {"CHAT_CONTENT〓明天停电", "CHAT_TYPE〓mynews", "CHAT_SENDER〓admin", "CHAT_ICON〓1", "CHAT_FONT〓宋体, 9pt", "CHAT_DATE〓2024-01-02 09:00:00"}, True)
+        Dim news As myNote = G_StartForm.MyNote1
+        news.ToolStripButton1.PerformClick()
+        Assert.True(news.ToolStripTextBox1.Width > 0)
+        Dim enter As Action(Of String) = Sub(text)
+                                             news.ToolStripTextBox1.Text = text
+                                             Settle(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(news.ToolStripTextBox1.TextBox, {New KeyEventArgs(Keys.Enter)}))
+                                         End Sub
+        enter("欢迎")
+        Assert.Equal(1, news.DataGridView1.Rows.Count)
+        Assert.StartsWith("欢迎使用", news.DataGridView1.Rows(0).Cells(2).Value.ToString)
+        enter("")
+        Assert.Equal(2, news.DataGridView1.Rows.Count)
+        G_Main.Dispose()
+    End Sub
+
     ''' <summary>Logs in again through a new login window; True when it logs in.</summary>
     Private Function LogsIn(ByVal user As String, ByVal password As String) As Boolean
         Dim lg As New frmLG()

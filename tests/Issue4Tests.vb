@@ -144,6 +144,18 @@ Public Class Issue4Tests
     End Sub
 
     <Fact>
+    Public Sub QueryAfterTheAddPanelNarrowsTheList()
+        Dim frm As frmMainBasicData = OpenScreen("角色管理", "1.1.1.3")
+        frm.TBNew.PerformClick()
+        frm.TBQuery.PerformClick()
+        Dim code As Control = Field(frm, "UITB0")
+        Assert.True(code.Focus())
+        code.Text = "FIN"
+        RaiseClick(frm.LinkLabelNew)
+        Assert.Equal({"FINANCE"}, frm.DVData.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("角色编码").Value.ToString))
+    End Sub
+
+    <Fact>
     Public Sub AddSavesTheRowAndRefusesEmptyOrRepeatedValues()
         Dim frm As frmMainBasicData = OpenScreen("角色管理", "1.1.1.3")
         frm.TBNew.PerformClick()

@@ -138,6 +138,18 @@ Public Class Issue8Tests
         mTicks += 1
     End Sub
 
+    ''' <summary>The saved travel summary, opened from the custom summaries panel.</summary>
+    Private Function OpenTravelSummary() As frmBillExcelDA
+        TwoTemplates()
+        AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", New String() {"UIN_ID〓S1", "UIN_NAME〓差旅费汇总", "UIN_TYPE〓total", "UIN_CLASS〓M", "UIN_ACTIVE〓Y", "UIN_VALUE〓" & TravelSummary}, True)
+        G_Main.UI_NEW_DIY1.get_UI_NEWds()
+        Pump(Function() G_Main.UI_NEW_DIY1.TreeView.Nodes.Count > 0)
+        ClickNode(G_Main.UI_NEW_DIY1, G_Main.UI_NEW_DIY1.TreeView, "差旅费汇总")
+        Dim da As frmBillExcelDA = Docked(Of frmBillExcelDA)()
+        Pump(Function() Not da.PictureBox2.Visible)
+        Return da
+    End Function
+
     ' ---------------------------------------------------------------- the jobs
 
     <Fact>
@@ -254,13 +266,7 @@ Public Class Issue8Tests
 
     <Fact>
     Public Sub CombinedSearchIsSavedOpenedFromThePanelAndDeleted()
-        TwoTemplates()
-        AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", New String() {"UIN_ID〓S1", "UIN_NAME〓差旅费汇总", "UIN_TYPE〓total", "UIN_CLASS〓M", "UIN_ACTIVE〓Y", "UIN_VALUE〓" & TravelSummary}, True)
-        G_Main.UI_NEW_DIY1.get_UI_NEWds()
-        Pump(Function() G_Main.UI_NEW_DIY1.TreeView.Nodes.Count > 0)
-        ClickNode(G_Main.UI_NEW_DIY1, G_Main.UI_NEW_DIY1.TreeView, "差旅费汇总")
-        Dim da As frmBillExcelDA = Docked(Of frmBillExcelDA)()
-        Pump(Function() Not da.PictureBox2.Visible)
+        Dim da As frmBillExcelDA = OpenTravelSummary()
 
         WhenShown(Of frmBillExcelFind)(Sub(find)
                                            Assert.Contains("金额", find.ComboBoxField.Items.Cast(Of String))
@@ -303,6 +309,31 @@ Public Class Issue8Tests
         Pump(Function() reopened)
         Assert.Equal(0, AppDB.getDataSet(sysParams, "select * from TUI_NEW where UIN_TYPE='SAVE_SEARCH'").Tables(0).Rows.Count)
         Pump(Function() FindNode(G_Main.UI_NEW_DIY1.TreeView.Nodes, "超过60") Is Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub ASearchSavedInTheSearchWindowIsDeletedThereAtOnce()
+        Dim da As frmBillExcelDA = OpenTravelSummary()
+        Dim left As Integer = -1
+        WhenShown(Of frmBillExcelFind)(Sub(find)
+                                           find.ComboBoxField.SelectedItem = "部门"
+                                           find.ComboBoxCompare.SelectedItem = "等于"
+                                           find.TextBoxValue.Text = "销售部"
+                                           Handler(find, "LinkLabel7_LinkClicked", Nothing)
+                                           Handler(find, "ToolStripButton1_Click", EventArgs.Empty)
+                                           find.DataGridView2.CurrentCell = find.DataGridView2.Rows(0).Cells(0)
+                                           Handler(find, "TBDel_Click", EventArgs.Empty)
+                                           left = find.DataGridView2.RowCount
+                                           find.Close()
+                                       End Sub)
+        WhenShown(Of frmBillExcelSave)(Sub(f)
+                                           f.TextBox1.Text = "销售部"
+                                           f.OK_Button.PerformClick()
+                                       End Sub)
+        Handler(da, "TBQuery_Click", EventArgs.Empty)
+        Assert.Equal(0, mDialogs.Count)
+        Assert.Equal(0, left)
+        Assert.Equal(0, AppDB.getDataSet(sysParams, "select * from TUI_NEW where UIN_TYPE='SAVE_SEARCH'").Tables(0).Rows.Count)
     End Sub
 
     ' ---------------------------------------------------------------- the rules

@@ -6,7 +6,7 @@
 --     text case-insensitively (form_active='y' must match a stored 'Y').
 --   * tree tables keep '' (not NULL) in the parent column of root rows.
 --   * date columns: DATETIME (read by Mono.Data.Sqlite as System.DateTime) where every writer
---     in the code stores 'yyyy-MM-dd' or 'yyyy-MM-dd hh:mm:ss'; TEXT where the code writes
+--     in the code stores 'yyyy-MM-dd' or 'yyyy-MM-dd HH:mm:ss'; TEXT where the code writes
 --     Now.ToString in the current culture (FORM_LAST_DATETIME, TASK_STARTTIME) or tests
 --     for '' (TASK_LAST_DATETIME), since a DATETIME column holding such text cannot be read.
 
@@ -456,7 +456,7 @@ CREATE TABLE TBILL_CONTENT (
 
 CREATE TABLE TWFE_TASK (
     TASK_ID              TEXT COLLATE NOCASE NOT NULL PRIMARY KEY,
-    TASK_CODE            TEXT COLLATE NOCASE,   -- yyyyMMddhhmmss
+    TASK_CODE            TEXT COLLATE NOCASE,   -- yyyyMMddHHmmss
     TASK_PROCESS_ID      TEXT COLLATE NOCASE,
     TASK_PROCESS_TYPE    TEXT COLLATE NOCASE,
     TASK_CONDTION_G_ID   TEXT COLLATE NOCASE,
