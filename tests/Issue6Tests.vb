@@ -220,11 +220,7 @@ Public Class Issue6Tests
 
     ''' <summary>A click on the "我的应用" entry of the template: a new bill from it, once it is filled.</summary>
     Private Sub OpenEntry(ByVal name As String)
-        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
-            item.Selected = (item.Text = name)
-        Next
-        Settle(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, {EventArgs.Empty}))
-        frm = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.Text = name)
+        frm = ClickEntry(name)
     End Sub
 
     ''' <summary>修改模板配置: the template loads once more, now for design with its mapping.</summary>

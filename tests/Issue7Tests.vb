@@ -373,14 +373,7 @@ Public Class Issue7Tests
 
     ''' <summary>A click on the "我的应用" entry of the published template (UserApply).</summary>
     Private Function OpenNewBill() As frmBillExcell
-        ' The left panel stays hidden without frmMain_Load; a selection counts once the list has
-        ' its window handle.
-        G_Main.UserApply1.ListView1.Handle.ToString()
-        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
-            item.Selected = (item.Text = "费用报销单")
-        Next
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, {EventArgs.Empty})
-        Dim frm As frmBillExcell = G_Main.MdiChildren.OfType(Of frmBillExcell).Single(Function(f) f.mType = "new")
+        Dim frm As frmBillExcell = ClickEntry("费用报销单")
         Pump(Function() frm.mBillNo <> "" AndAlso Cell(frm, "B2") <> "")
         Return frm
     End Function

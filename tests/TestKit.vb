@@ -110,4 +110,19 @@ Public Module TestKit
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A click on the "我的应用" entry of that name (UserApply), once the workers it starts are
+    ''' done; returns the window it opened, titled with the entry's name.
+    ''' </summary>
+    Public Function ClickEntry(ByVal name As String) As Form
+        ' A selection counts once the list has its window handle (the left panel stays hidden
+        ' while frmMain_Load does not run).
+        G_Main.UserApply1.ListView1.Handle.ToString()
+        For Each item As ListViewItem In G_Main.UserApply1.ListView1.Items
+            item.Selected = (item.Text = name)
+        Next
+        Settle(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G_Main.UserApply1.ListView1, {EventArgs.Empty}))
+        Return G_Main.MdiChildren.Single(Function(f) f.Text = name)
+    End Function
+
 End Module
