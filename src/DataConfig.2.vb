@@ -420,18 +420,18 @@ Partial Public Class DataConfig
             ReDim Preserve arr(DVChart.Rows.Count - 2, 7)
             Dim i As Integer = 0
             For i = 0 To DVChart.Rows.Count - 2
-                If DVChart.Rows(i).Cells(1).Value.ToString() Is Nothing Then
+                If DVChart.Rows(i).Cells(1).Value Is Nothing Then
                 Else
                     ' Each entry is "column〓value". The array order differs from the grid order:
                     ' cell 5 goes to BC_DATA_TYPE and cell 4 to BC_DISPLAY.
                     arr(i, 0) = "BC_UIID" & "〓" & mUIID
-                    arr(i, 1) = "BC_NAME" & "〓" & DVChart.Rows(i).Cells(1).Value.ToString()
-                    arr(i, 2) = "BC_TYPE" & "〓" & DVChart.Rows(i).Cells(2).Value.ToString()
-                    arr(i, 3) = "BC_GROUP" & "〓" & DVChart.Rows(i).Cells(3).Value.ToString()
-                    arr(i, 4) = "BC_DATA_TYPE" & "〓" & DVChart.Rows(i).Cells(5).Value.ToString()
-                    arr(i, 5) = "BC_DISPLAY" & "〓" & DVChart.Rows(i).Cells(4).Value.ToString()
-                    arr(i, 6) = "BC_VALUE" & "〓" & DVChart.Rows(i).Cells(6).Value.ToString()
-                    arr(i, 7) = "BC_INDEX" & "〓" & DVChart.Rows(i).Cells(7).Value.ToString()
+                    arr(i, 1) = "BC_NAME" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(1).Value)
+                    arr(i, 2) = "BC_TYPE" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(2).Value)
+                    arr(i, 3) = "BC_GROUP" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(3).Value)
+                    arr(i, 4) = "BC_DATA_TYPE" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(5).Value)
+                    arr(i, 5) = "BC_DISPLAY" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(4).Value)
+                    arr(i, 6) = "BC_VALUE" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(6).Value)
+                    arr(i, 7) = "BC_INDEX" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(7).Value)
                 End If
             Next
             AppDB.AddNew(sysParams, "TB_CHART", "BC_ID", arr, True, G_WS)
@@ -464,9 +464,6 @@ Partial Public Class DataConfig
                 Exit Sub
             End If
             DVChart.Rows(DVChart.CurrentCell.RowIndex).Cells(DVChart.CurrentCell.ColumnIndex).Value = ComboBoxDataType.Text
-            ' The chosen data type is also written into the next column, 值字段, which replaces its
-            ' previous value.
-            DVChart.Rows(DVChart.CurrentCell.RowIndex).Cells(DVChart.CurrentCell.ColumnIndex + 1).Value = ComboBoxDataType.Text
 
             ComboBoxDataType.Visible = False
         Catch ex As Exception
