@@ -408,11 +408,13 @@ Partial Public Class DataConfig
     Private Sub Button31_Click(sender As System.Object, e As System.EventArgs) Handles Button31.Click
         '确定
         Try
-            ' Saving replaces the whole set. Every TB_DEL row for this UIID is deleted first, and
-            ' then the grid rows are inserted again. If the grid holds only its new-row
+            ' Saving replaces the whole set. Once the insert data is built, every TB_DEL row for
+            ' this UIID is deleted and the grid rows are inserted again. If the grid holds only its new-row
             ' placeholder (RowCount = 1), the method exits here, so the saved set is left empty.
-            DBBase.AppDB.DelData(sysParams, "TB_DEL", "", "", False, " and BD_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
-            If DVDel.RowCount = 1 Then Exit Sub
+            If DVDel.RowCount = 1 Then
+                DBBase.AppDB.DelData(sysParams, "TB_DEL", "", "", False, " and BD_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
+                Exit Sub
+            End If
             Me.Button31.Enabled = False
             Dim mPam(,) As String = Nothing
             ' DVDel always has a trailing new row, so the data rows are 0 to Count - 2. For
@@ -423,7 +425,7 @@ Partial Public Class DataConfig
 
             For K = 0 To DVDel.Rows.Count - 2
 
-                If Not DVDel.Rows(K).Cells(1).Value.ToString Is Nothing Then
+                If DVDel.Rows(K).Cells(1).Value IsNot Nothing Then
                     ' Each value is a "column〓value" pair for AddNew.
                     mPam(K, 0) = "BD_UIID〓" & mUIID
                     mPam(K, 1) = "BD_SQL〓" & DVDel.Rows(K).Cells(1).Value.ToString
@@ -434,6 +436,7 @@ Partial Public Class DataConfig
                     mPam(K, 4) = "BD_INDEX〓" & DVDel.Rows(K).Cells(2).Value.ToString
                 End If
             Next
+            DBBase.AppDB.DelData(sysParams, "TB_DEL", "", "", False, " and BD_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
             DBBase.AppDB.AddNew(sysParams, "TB_DEL", "BD_ID", mPam, True, G_WS)
 
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")
