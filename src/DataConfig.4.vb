@@ -95,9 +95,8 @@ Partial Public Class DataConfig
 
             '计算有多少个选定的数值等于
             Dim numCount As Integer = 0
-            ' The count covers rows 1 to Count-2, so the first row and the last row are not
-            ' counted.
-            For i As Integer = 1 To DVMtList.Rows.Count - 2
+            ' The count covers rows 0 to Count-2, so the last row is not counted.
+            For i As Integer = 0 To DVMtList.Rows.Count - 2
                 '判定数值列是否有Y
                 If DVMtList.Rows(i).Cells(3).Value.ToString() = "Y" Then
                     numCount += 1
@@ -194,11 +193,11 @@ Partial Public Class DataConfig
         ' The button stays disabled while saving and is re-enabled on every exit path.
         Button8.Enabled = False
         Try
-            ' This delete runs before anything is checked, so saving with only the new-row
-            ' placeholder clears this UI's saved query rows and shows no message. If building or
-            ' AddNew then throws, the old rows are already gone.
-            DBBase.AppDB.DelData(modBas.sysParams, "TB_QUERY", "", "", False, " and BQ_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
+            ' Saving with only the new-row placeholder clears this UI's saved query rows and
+            ' shows no message. Otherwise the old rows are deleted only after the new ones are
+            ' built, so a failure while building keeps them.
             If DVQuery.RowCount = 1 Then
+                DBBase.AppDB.DelData(modBas.sysParams, "TB_QUERY", "", "", False, " and BQ_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
                 Button8.Enabled = True
                 Exit Sub
             End If
@@ -208,7 +207,7 @@ Partial Public Class DataConfig
             ReDim Preserve tArs(DVQuery.Rows.Count - 2, 13)
 
             For num As Integer = 0 To DVQuery.Rows.Count - 2
-                If DVQuery.Rows(num).Cells(1).Value.ToString() IsNot Nothing Then
+                If DVQuery.Rows(num).Cells(1).Value IsNot Nothing Then
                     tArs(num, 0) = "BQ_UIID〓" & mUIID
                     ' Grid columns 1 to 8 map to field, field type, compare, control type, data
                     ' type, data type ID, index and language. Column 0 is not saved.
@@ -228,6 +227,7 @@ Partial Public Class DataConfig
                     tArs(num, 13) = "BQ_LANG_GB〓" & DVQuery.Rows(num).Cells(8).Value.ToString()
                 End If
             Next
+            DBBase.AppDB.DelData(modBas.sysParams, "TB_QUERY", "", "", False, " and BQ_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
             DBBase.AppDB.AddNew(modBas.sysParams, "TB_QUERY", "BQ_ID", tArs, True, modBas.G_WS)
 
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")
@@ -358,11 +358,11 @@ Partial Public Class DataConfig
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         Button16.Enabled = False
         Try
-            ' This delete runs before anything is checked, so saving with only the new-row
-            ' placeholder clears this UI's saved add/edit rows. If a later step throws, nothing
-            ' replaces them.
-            DBBase.AppDB.DelData(modBas.sysParams, "TB_NEW", "", "", False, " and BN_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
+            ' Saving with only the new-row placeholder clears this UI's saved add/edit rows.
+            ' Otherwise the old rows are deleted only after the new ones are built, so a failure
+            ' while building keeps them.
             If DVNew.RowCount = 1 Then
+                DBBase.AppDB.DelData(modBas.sysParams, "TB_NEW", "", "", False, " and BN_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
                 Button16.Enabled = True
                 Exit Sub
             End If
@@ -372,7 +372,7 @@ Partial Public Class DataConfig
             ReDim Preserve tArs(DVNew.Rows.Count - 2, 20)
             Dim bzc As String
             For num As Integer = 0 To DVNew.Rows.Count - 2
-                If DVNew.Rows(num).Cells(1).Value.ToString() IsNot Nothing Then
+                If DVNew.Rows(num).Cells(1).Value IsNot Nothing Then
                     bzc = ""
                     ' The stored name falls back to the field code when column 2 is blank. For
                     ' example, field "QTY" with no name is saved with name "QTY".
@@ -409,6 +409,7 @@ Partial Public Class DataConfig
                     tArs(num, 20) = "BN_LANG_GB〓" & DVNew.Rows(num).Cells(11).Value.ToString()
                 End If
             Next
+            DBBase.AppDB.DelData(modBas.sysParams, "TB_NEW", "", "", False, " and BN_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
             DBBase.AppDB.AddNew(modBas.sysParams, "TB_NEW", "BN_ID", tArs, True, modBas.G_WS)
 
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")
