@@ -307,6 +307,7 @@ Partial Public Class DataConfig
         r.Inflate(-16, -2)
         e.Graphics.FillRectangle(b, r)
         e.Graphics.DrawRectangle(System.Drawing.Pens.Black, r)
+        b.Dispose()
     End Sub
 
     Private Sub ComboBoxColor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxColor.SelectedIndexChanged
@@ -334,11 +335,13 @@ Partial Public Class DataConfig
         '保存数据
         Button5.Enabled = False
         Try
-            ' Saving replaces the whole set. Every TB_FIELD row for this mUIID is deleted first
-            ' and the grid is inserted again, so an empty grid leaves this UIID with no field
-            ' rows.
-            AppDB.DelData(sysParams, "TB_FIELD", "", "", False, " and BF_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
-            If DVMtList.RowCount = 0 Then Exit Sub
+            ' Saving replaces the whole set. Once the insert data is built, every TB_FIELD row for
+            ' this mUIID is deleted and the grid is inserted again, so an empty grid leaves this
+            ' UIID with no field rows.
+            If DVMtList.RowCount = 0 Then
+                AppDB.DelData(sysParams, "TB_FIELD", "", "", False, " and BF_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
+                Exit Sub
+            End If
             Dim s1(,) As String = Nothing
             ' The grid keeps a blank new-entry row at the bottom because AllowUserToAddRows is on,
             ' so the array and the loop stop at Count - 2. For example, 5 grid rows give indices 0
@@ -346,7 +349,7 @@ Partial Public Class DataConfig
             ReDim Preserve s1(DVMtList.Rows.Count - 2, 11)
             Dim sExt As String
             For i As Integer = 0 To DVMtList.Rows.Count - 2
-                If Not DVMtList.Rows(i).Cells(1).Value.ToString Is Nothing Then
+                If DVMtList.Rows(i).Cells(1).Value IsNot Nothing Then
                     sExt = ""
                     Try
                         ' An empty format cell has no value, so sExt stays "" and BF_FORMAT is
@@ -369,6 +372,7 @@ Partial Public Class DataConfig
                     s1(i, 11) = "BF_LANG_GB〓" & DVMtList.Rows(i).Cells(10).Value.ToString
                 End If
             Next
+            AppDB.DelData(sysParams, "TB_FIELD", "", "", False, " and BF_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
             Call AddNew(sysParams, "TB_FIELD", "BF_ID", s1, True, G_WS)
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")
         Catch ex As Exception

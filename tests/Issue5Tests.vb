@@ -166,6 +166,18 @@ Public Class Issue5Tests
     End Sub
 
     <Fact>
+    Public Sub ARowWithoutAFieldIsLeftOutAndTheOtherColumnsStay()
+        Dim dc As DataConfig = OpenConfig("1.12.1.1")
+        dc.tabControlMain.SelectedTab = dc.TabPage2
+        ' A width typed into the new-entry row commits a row whose field name is empty.
+        dc.DVMtList.Rows.Add()
+        dc.DVMtList(4, dc.DVMtList.RowCount - 2).Value = "5"
+        dc.Button4.PerformClick()
+        Assert.Equal({"应用保存成功!"}, Messages)
+        Assert.Equal(9, Rows("select * from TB_FIELD where BF_UIID='1.12.1.1'").Count)
+    End Sub
+
+    <Fact>
     Public Sub QueryFieldIsSaved()
         Dim dc As DataConfig = OpenConfig("1.2.1.1")
         dc.tabControlMain.SelectedTab = dc.TabPage3
