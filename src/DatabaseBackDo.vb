@@ -65,7 +65,7 @@ Public Class DatabaseBackDo
                     e.Result = FileServer.getFileFromWS(sysParams, "", mTable, mSql, G_WS)
             End Select
         Catch ex As Exception
-
+            ApplicationLog.WriteToFile(sysParams, ex, "DatabaseBackDo." & mType)
         End Try
 
     End Sub
@@ -158,6 +158,8 @@ Public Class DatabaseBackDo
                         Dim frm As frmStart = mForm
                         frm.Bill_Focus1.showData(e.Result)
                     Case "getUIApplyCount"
+                        ' A count that comes back after get_UIds rebuilt the list is dropped.
+                        If CInt(mKeyValue) >= G_Main.UserApply1.ListView1.Items.Count OrElse G_Main.UserApply1.ListView1.Items(CInt(mKeyValue)).Tag.ToString.Split("|")(1) <> mKey Then Exit Select
                         Dim mText As String = G_Main.UserApply1.ListView1.Items(CInt(mKeyValue)).Text
                         If mText.IndexOf(" ") > -1 Then
                             mText = Left(mText, mText.IndexOf(" ")).Trim
@@ -203,6 +205,7 @@ Public Class DatabaseBackDo
                 End Select
             End If
         Catch ex As Exception
+            ShowStandardError(ex, "bwAsyncSearch_RunWorkerCompleted")
         End Try
 
     End Sub
