@@ -51,6 +51,7 @@ Module UI
             FType = ""
             FVisual = ""
             FWidth = ""
+            FFormat = ""
             FBackColor = ""
             FForeColor = ""
             FBold = ""
