@@ -197,6 +197,7 @@ Public Class frmAssData
             getAssList()
         Catch ex As Exception
             DBBase.ApplicationLog.WriteToFile(sysParams, ex, "TB_ASS_DATAAdd New", Nothing)
+            ShowStandardError(ex, "")
         End Try
     End Function
 
@@ -330,7 +331,7 @@ Public Class frmAssData
     Private Sub ComboBoxApp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxApp.SelectedIndexChanged
         If ComboBoxApp.Tag Is Nothing Then Exit Sub
         Label10.Text = "值：" + ComboBoxApp.SelectedValue.ToString
-        Label11.Text = "名称：" + ComboBoxApp.SelectedText
+        Label11.Text = "名称：" + ComboBoxApp.GetItemText(ComboBoxApp.SelectedItem)
     End Sub
 
     Private Sub ComboBoxTreeViewApp_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxTreeViewApp.DropDownClosed
