@@ -137,9 +137,9 @@ Public Class frmBillExcelDA
                 objValue = rowA(sField(0).Split("|")(0).Split(";")(0)).ToString
                 ' Seen values are kept as one "|"-terminated string and checked with IndexOf, so
                 ' groups appear in the order they are first met in the source rows.
-                If StrID.IndexOf(objValue & "|") = -1 Then
+                If ("|" & StrID).IndexOf("|" & objValue & "|") = -1 Then
                     StrID = StrID & objValue & "|"
-                    StrNode = StrNode & StrID & "◆1◆"
+                    StrNode = StrID & "◆1◆"
                     intPPID = intId
                     ' Row layout is ID, NAME, UPID, SX, OTHER. IDs come from one running counter
                     ' shared by all levels. Top-level rows get UPID "", so getTreeView("") picks
@@ -160,10 +160,10 @@ Public Class frmBillExcelDA
 
                         For Each row As DataRow In ds.Tables(0).Select(StrFilter)
                             objValue = row(sField(0).Split("|")(1).Split(";")(0)).ToString
-                            If ID.IndexOf(objValue & "|") = -1 Then
+                            If ("|" & ID).IndexOf("|" & objValue & "|") = -1 Then
                                 ID = ID & objValue & "|"
-                                Node = Node & StrNode & objValue & "|"
-                                StrNode = StrNode & Node & "◆2◆"
+                                Node = StrID & objValue & "|"
+                                StrNode = Node & "◆2◆"
                                 intP = intId
                                 ' A child's UPID is the ID its parent received just before it
                                 ' (intPPID here, then intP, intP_1 and so on deeper down). Its SX
@@ -180,10 +180,10 @@ Public Class frmBillExcelDA
 
                                     For Each row_1 As DataRow In ds.Tables(0).Select(StrFilter_1)
                                         objValue = row_1(sField(0).Split("|")(2).Split(";")(0)).ToString
-                                        If ID_1.IndexOf(objValue & "|") = -1 Then
+                                        If ("|" & ID_1).IndexOf("|" & objValue & "|") = -1 Then
                                             ID_1 = ID_1 & objValue & "|"
-                                            Node_1 = Node_1 & Node & objValue & "|"
-                                            StrNode = StrNode & Node_1 & "◆3◆"
+                                            Node_1 = Node & objValue & "|"
+                                            StrNode = Node_1 & "◆3◆"
                                             intP_1 = intId
                                             dtNewNoSort.Rows.Add(New Object() {intP_1, objValue, intP, StrFilter_1 & " and " & sField(0).Split("|")(2).Split(";")(0) & "='" & objValue.Replace("'", "''") & "'", ""})
                                             intId += 1
@@ -196,10 +196,10 @@ Public Class frmBillExcelDA
 
                                                 For Each row_2 As DataRow In ds.Tables(0).Select(StrFilter_2)
                                                     objValue = row_2(sField(0).Split("|")(3).Split(";")(0)).ToString
-                                                    If ID_2.IndexOf(objValue & "|") = -1 Then
+                                                    If ("|" & ID_2).IndexOf("|" & objValue & "|") = -1 Then
                                                         ID_2 = ID_2 & objValue & "|"
-                                                        Node_2 = Node_2 & Node_1 & objValue & "|"
-                                                        StrNode = StrNode & Node_2 & "◆4◆"
+                                                        Node_2 = Node_1 & objValue & "|"
+                                                        StrNode = Node_2 & "◆4◆"
                                                         intP_2 = intId
                                                         dtNewNoSort.Rows.Add(New Object() {intP_2, objValue, intP_1, StrFilter_2 & " and " & sField(0).Split("|")(3).Split(";")(0) & "='" & objValue.Replace("'", "''") & "'", ""})
                                                         intId += 1
@@ -212,10 +212,10 @@ Public Class frmBillExcelDA
 
                                                             For Each row_3 As DataRow In ds.Tables(0).Select(StrFilter_3)
                                                                 objValue = row_3(sField(0).Split("|")(4).Split(";")(0)).ToString
-                                                                If ID_3.IndexOf(objValue & "|") = -1 Then
+                                                                If ("|" & ID_3).IndexOf("|" & objValue & "|") = -1 Then
                                                                     ID_3 = ID_3 & objValue & "|"
-                                                                    Node_3 = Node_3 & Node_2 & objValue & "|"
-                                                                    StrNode = StrNode & Node_3 & "◆5◆"
+                                                                    Node_3 = Node_2 & objValue & "|"
+                                                                    StrNode = Node_3 & "◆5◆"
                                                                     intP_3 = intId
                                                                     dtNewNoSort.Rows.Add(New Object() {intP_3, objValue, intP_2, StrFilter_3 & " and " & sField(0).Split("|")(4).Split(";")(0) & "='" & objValue.Replace("'", "''") & "'", ""})
                                                                     intId += 1
@@ -228,10 +228,10 @@ Public Class frmBillExcelDA
 
                                                                         For Each row_4 As DataRow In ds.Tables(0).Select(StrFilter_4)
                                                                             objValue = row_4(sField(0).Split("|")(5).Split(";")(0)).ToString
-                                                                            If ID_4.IndexOf(objValue & "|") = -1 Then
+                                                                            If ("|" & ID_4).IndexOf("|" & objValue & "|") = -1 Then
                                                                                 ID_4 = ID_4 & objValue & "|"
-                                                                                Node_4 = Node_4 & Node_3 & objValue & "|"
-                                                                                StrNode = StrNode & Node_4 & "◆6◆"
+                                                                                Node_4 = Node_3 & objValue & "|"
+                                                                                StrNode = Node_4 & "◆6◆"
                                                                                 intP_4 = intId
                                                                                 dtNewNoSort.Rows.Add(New Object() {intP_4, objValue, intP_3, StrFilter_4 & " and " & sField(0).Split("|")(5).Split(";")(0) & "='" & objValue.Replace("'", "''") & "'", ""})
                                                                                 intId += 1
@@ -443,7 +443,7 @@ Public Class frmBillExcelDA
                             Next
                         Else
                             For Each row As DataRow In ds.Tables(0).Select(sQuery)
-                                If strFhField.IndexOf(row(sReField).ToString & "|") = -1 Then
+                                If ("|" & strFhField).IndexOf("|" & row(sReField).ToString & "|") = -1 Then
                                     strFhField = strFhField & row(sReField).ToString & "|"
                                     If IsNumeric(row(sField).ToString) Then
 
@@ -517,13 +517,13 @@ Public Class frmBillExcelDA
                 If G_Main.boo_ShowFormTure("查看明细", Nothing) = False Then
                     Dim StrSelect As String = ""
                     Dim StrOrder As String = ""
-                    ' The order clause is found by a case-sensitive search for lowercase "order"
-                    ' and moved to the end, after the group filter. For example, "select * from T
+                    ' The order clause is found by a case-sensitive search for the last lowercase
+                    ' "order by" and moved to the end, after the group filter. For example, "select * from T
                     ' where a=1 order by d" with Tag Dept='A' becomes "select * from T where a=1
                     ' and Dept='A' order by d". The Tag filter is DataTable syntax reused as SQL,
                     ' so group column names must work in both.
-                    If mSql.IndexOf("order") > -1 Then
-                        StrOrder = Microsoft.VisualBasic.Right(mSql, mSql.Length - mSql.IndexOf("order"))
+                    If mSql.LastIndexOf("order by") > -1 Then
+                        StrOrder = Microsoft.VisualBasic.Right(mSql, mSql.Length - mSql.LastIndexOf("order by"))
                     End If
                     If mSql.ToLower.IndexOf(" where ") > -1 Then
                         StrSelect = Replace(mSql, StrOrder, "") & " and " & bourow.Tag.ToString & StrOrder

@@ -382,4 +382,17 @@ Public Class Issue8Tests
         da.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub AGroupWhoseNameEndsAnEarlierOneHasItsOwnNode()
+        TwoTemplates()
+        AppDB.AddNew(sysParams, "客户化_差旅报销", "ID_系统", New String() {"部门〓销售二部", "类别〓交通", "金额〓100"}, True)
+        AppDB.AddNew(sysParams, "客户化_差旅报销", "ID_系统", New String() {"部门〓二部", "类别〓交通", "金额〓40"}, True)
+        Dim da As New frmBillExcelDA
+        da.mField = "部门;部门|▓金额;金额;合计|"
+        da.TreeData_DeptFeeData(AppDB.getDataSet(sysParams, "select * from 客户化_差旅报销 order by ID_系统"))
+        Assert.Equal({"销售部", "财务部", "销售二部", "二部"}, Enumerable.Range(0, da.TreeGridView1.Nodes.Count).Select(Function(i) CStr(da.TreeGridView1.Nodes(i).Cells(0).Value)).ToArray())
+        Assert.Equal("40", CStr(da.TreeGridView1.Nodes(3).Cells(1).Value))
+        da.Dispose()
+    End Sub
+
 End Class
