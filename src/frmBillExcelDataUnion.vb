@@ -97,7 +97,7 @@ Public Class frmBillExcelDataUnion
                 ComboBox4.Tag = ""
                 ComboBox5.Tag = ""
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
             Finally
                 mySqlConnection.Close()
             End Try
@@ -157,7 +157,7 @@ Public Class frmBillExcelDataUnion
                         ComboBox11.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
                 Dim Sh As String = sysParams(2)
@@ -172,7 +172,7 @@ Public Class frmBillExcelDataUnion
                     Next
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 Finally
                     mySqlConnection.Close()
                 End Try
@@ -199,7 +199,7 @@ Public Class frmBillExcelDataUnion
                         ComboBox12.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
                 Dim Sh As String = sysParams(2)
@@ -212,7 +212,7 @@ Public Class frmBillExcelDataUnion
                     Next
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 Finally
                     mySqlConnection.Close()
                 End Try
@@ -235,7 +235,7 @@ Public Class frmBillExcelDataUnion
                         ComboBox13.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
                 Dim Sh As String = sysParams(2)
@@ -248,7 +248,7 @@ Public Class frmBillExcelDataUnion
                     Next
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 Finally
                     mySqlConnection.Close()
                 End Try
@@ -271,7 +271,7 @@ Public Class frmBillExcelDataUnion
                         ComboBox14.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
                 Dim Sh As String = sysParams(2)
@@ -284,7 +284,7 @@ Public Class frmBillExcelDataUnion
                     Next
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 Finally
                     mySqlConnection.Close()
                 End Try
@@ -307,7 +307,7 @@ Public Class frmBillExcelDataUnion
                         ComboBox15.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
                 Dim Sh As String = sysParams(2)
@@ -320,7 +320,7 @@ Public Class frmBillExcelDataUnion
                     Next
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 Finally
                     mySqlConnection.Close()
                 End Try
@@ -332,6 +332,11 @@ Public Class frmBillExcelDataUnion
         Try
             If TextBox1.Text.Trim = "" Then
                 MsgBox("合并字段不能为空！", MsgBoxStyle.Information, "系统提示")
+                Exit Sub
+            End If
+            If (If(ComboBox21.Text = "值", TextBox11.Text, "") & If(ComboBox22.Text = "值", TextBox12.Text, "") & If(ComboBox23.Text = "值", TextBox13.Text, "") & _
+                If(ComboBox24.Text = "值", TextBox14.Text, "") & If(ComboBox25.Text = "值", TextBox15.Text, "")).IndexOfAny(New Char() {";"c, "|"c}) > -1 Then
+                MsgBox("常量值不能包含 ; 或 | ！", MsgBoxStyle.Information, "系统提示")
                 Exit Sub
             End If
             ' Packs the five table slots into one string of "table;field;mode;constant|" segments,
@@ -391,13 +396,13 @@ Public Class frmBillExcelDataUnion
                 Dim tmp_arry1() As String = tmp.Split("|")
                 For Each tmp1 As String In tmp_arry1
                     Dim v1 As String = ""
-                    If tmp1.IndexOf(";") > -1 Then
+                    If tmp1.IndexOf(";") > -1 AndAlso tmp1.Split(";")(0) <> "" Then
                         Dim tmp_arry As String() = tmp1.Split(";")
                         ' In a "值" entry the constant from field 3 is quoted as a literal. It is
                         ' still grouped under the table in field 0, so it lands in that table's
                         ' select.
                         If tmp_arry(2) = "值" Then
-                            v1 &= "'" & tmp_arry(3) & "' as " & DataGridView2.Rows(i).Cells(2).Value.ToString & ","
+                            v1 &= "'" & tmp_arry(3).Replace("'", "''") & "' as " & DataGridView2.Rows(i).Cells(2).Value.ToString & ","
                         Else
                             v1 &= "客户化_" & tmp_arry(0) & "." & tmp_arry(1) & " as " & DataGridView2.Rows(i).Cells(2).Value.ToString & ","
                         End If
@@ -452,8 +457,8 @@ Public Class frmBillExcelDataUnion
                     End If
                 Next
             Next
-            ' Groups are only emitted when their table name is non-empty. An entry claimed under
-            ' an empty name is left out of the text.
+            ' Groups are only emitted when their table name is non-empty. Entries without a table
+            ' name are skipped above and claim no group.
             If dmval1 <> "" Then
                 ' Drops the trailing comma. For example, "客户化_A.x as k,客户化_A.y as m," becomes
                 ' "客户化_A.x as k,客户化_A.y as m".
