@@ -58,12 +58,12 @@ Partial Public Class frmBillExcell
                 Dim mColName As String
                 Dim mRowTem As Integer
                 Dim mExcelData As String = ""
-                ' This is a substring test, so the address followed by ; anywhere in mSelectValue
-                ' counts. Without a hit, no sheet is created or written.
-                If mSelectValue.IndexOf(TextBoxSingle.Text & ";") > -1 Then
+                ' Only an entry that starts with the address followed by ; counts. Without a hit, no
+                ' sheet is created or written.
+                If ("|" & mSelectValue).IndexOf("|" & TextBoxSingle.Text & ";") > -1 Then
                     For Each mKey As String In mSelectValue.Split("|")
                         ''判断备注相同的值，2008-3-22
-                        If mKey.IndexOf(TextBoxSingle.Text & ";") > -1 Then
+                        If mKey.Split(";")(0) = TextBoxSingle.Text Then
                             ' Each entry of mSelectValue is cell;data, and entries are split by |.
                             ' The address and its ; are removed, so an entry B3;x;y gives x;y.
                             mExcelData = mKey.Replace(mKey.Split(";")(0) & ";", "")
@@ -91,11 +91,11 @@ Partial Public Class frmBillExcell
                     Dim mColName As String
                     Dim mRowTem As Integer
                     Dim mExcelData As String = ""
-                    If mSelectValue.IndexOf(TextBoxSingle.Text & ";") > -1 Then
+                    If ("|" & mSelectValue).IndexOf("|" & TextBoxSingle.Text & ";") > -1 Then
                         For Each mKey As String In mSelectValue.Split("|")
                             ''判断备注相同的值，2008-3-22
 
-                            If mKey.IndexOf(TextBoxSingle.Text & ";") > -1 Then
+                            If mKey.Split(";")(0) = TextBoxSingle.Text Then
                                 mExcelData = mKey.Replace(mKey.Split(";")(0) & ";", "")
                                 Exit For
                             End If
@@ -157,7 +157,7 @@ Partial Public Class frmBillExcell
     ''' <remarks></remarks>
     Public Sub openExcelFile(ByVal sFile As String)
         ' The file is copied to a working folder, then shown and set up for the current mode.
-        ' Every exception is swallowed, so a failure just leaves the view as it was.
+        ' Any exception is reported to the user in a message box.
         Try
             Dim sTy As String
             Dim C_Line As String
@@ -235,7 +235,7 @@ Partial Public Class frmBillExcell
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
         End Try
     End Sub
 
@@ -316,7 +316,7 @@ Partial Public Class frmBillExcell
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
         End Try
     End Sub
 
