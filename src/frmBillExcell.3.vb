@@ -61,7 +61,7 @@ Partial Public Class frmBillExcell
 
             getQYfield = sResult
         Catch ex As Exception
-
+            MsgBox("读取字段出错！" & ex.Message, MsgBoxStyle.Information, "系统提示")
         Finally
             WorkbookView.ReleaseLock()
         End Try
@@ -101,9 +101,10 @@ Partial Public Class frmBillExcell
             Exit Sub
         End If
 
+        Dim bDropOld As Boolean = False
         If booTable("客户化_" & TextBoxTable.Text.Trim) = True Then
             If MsgBox("当前的表名已经存在，请问是否要先删除已存在的数据表然后重建请选择 Yes ,如果要更换数据表名然后再试 请选择 No", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "系统提示") = MsgBoxResult.Yes Then
-                Call getDataSet(sysParams, "drop table 客户化_" & TextBoxTable.Text.Trim, G_WS)
+                bDropOld = True
             Else
                 ErrorProvider1.SetError(TextBoxTable, "当前的表名已经存在，请更换名称再试！")
                 TextBoxTable.ReadOnly = False
@@ -117,6 +118,9 @@ Partial Public Class frmBillExcell
             f.mfrmBillExcell = Me
             f.ShowDialog()
             If f.mField = "" Then Exit Sub
+            If bDropOld Then
+                Call getDataSet(sysParams, "drop table 客户化_" & TextBoxTable.Text.Trim, G_WS)
+            End If
             Dim sTable As String = "客户化_" & TextBoxTable.Text.Trim
             Dim sSQL1 As String = "create table " & sTable
             Dim sFiled As String = ""
@@ -228,7 +232,7 @@ Partial Public Class frmBillExcell
 
             MsgBox(TextBox2.Text, MsgBoxStyle.Information, "系统提示")
         Catch ex As Exception
-
+            MsgBox("导入数据出错！" & ex.Message, MsgBoxStyle.Information, "系统提示")
         End Try
 
     End Sub

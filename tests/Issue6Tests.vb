@@ -291,6 +291,20 @@ Public Class Issue6Tests
     End Sub
 
     <Fact>
+    Public Sub AnExistingTableAndItsDataStayWhenTheNewFieldsAreCancelled()
+        OpenNewTemplate()
+        DBBase.AppDB.ExecuteSql(sysParams, "create table 客户化_费用报销单 (报销人 varchar(255))")
+        DBBase.AppDB.ExecuteSql(sysParams, "insert into 客户化_费用报销单 values ('张三')")
+        OpenFileForDesign(MakeXls())
+        MapFirstSheet()
+        ' Yes to rebuilding the table of that name, then the field dialog is closed.
+        AnswerMessage(DialogResult.Yes)
+        WhenShown("frmBillExcelField", Sub(f) f.Close())
+        Click(frm.LinkLabel1)
+        Assert.Equal("张三", Sql("select 报销人 from 客户化_费用报销单").Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub CellSettingsFromTheRightClickMenu()
         OpenNewTemplate()
         OpenFileForDesign(MakeXls())
