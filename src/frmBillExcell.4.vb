@@ -99,7 +99,11 @@ Partial Public Class frmBillExcell
                 ReDim aValues(1)
                 ' Each UpdateData entry is a column name, "〓", then the new value.
                 aValues(0) = "FORMV_XML〓" & strXmlData
-                aValues(1) = "FORMV_XSL〓" & m_Xsl_Content.Replace(mExcelFile, xlName)
+                If mExcelFile = "" Then
+                    aValues(1) = "FORMV_XSL〓" & xlName & m_Xsl_Content
+                Else
+                    aValues(1) = "FORMV_XSL〓" & m_Xsl_Content.Replace(mExcelFile, xlName)
+                End If
                 AppDB.UpdateData(sysParams, "TFORM_VERSION", "FORMV_ID", mFormVersionID, False, aValues)
             Else
                 ReDim aValues(1)
@@ -160,15 +164,15 @@ Partial Public Class frmBillExcell
                 Try
 
                     ' Clears every cell addressed in column 3 of DVAudit so those cells are saved
-                    ' blank in the template. The first bad address or empty value ends the loop
-                    ' silently. Cells after it keep their values, and the save still runs.
-                    Try
-                        For i = 0 To DVAudit.RowCount - 1
+                    ' blank in the template. A bad address or empty value is skipped silently,
+                    ' and the loop goes on with the next row.
+                    For i = 0 To DVAudit.RowCount - 1
+                        Try
                             WorkbookView.ActiveWorksheet.Cells(DVAudit.Rows(i).Cells(3).Value.ToString).Value = ""
-                        Next i
-                    Catch ex As Exception
+                        Catch ex As Exception
 
-                    End Try
+                        End Try
+                    Next i
                     WorkbookView.ActiveWorksheet.SaveAs(xlPath, SpreadsheetGear.FileFormat.Excel8)
 
                 Finally
@@ -179,10 +183,10 @@ Partial Public Class frmBillExcell
                     uploadFileFromWS(sysParams, "root", xlName, xlPath, G_WS, "")
                     ' Single quotes are doubled inside the SQL literals. Only FORMV_XSL is
                     ' rewritten here.
-                    Dim strSql As String = "update TFORM_VERSION set FORMV_XSL='" & m_Xsl_Content.Replace(mExcelFile, xlName).Replace("'", "''") & "' where FORMV_ID='" & Replace(mFormVersionID, "'", "''") & "'"
+                    Dim strSql As String = "update TFORM_VERSION set FORMV_XSL='" & If(mExcelFile = "", xlName & m_Xsl_Content, m_Xsl_Content.Replace(mExcelFile, xlName)).Replace("'", "''") & "' where FORMV_ID='" & Replace(mFormVersionID, "'", "''") & "'"
                     AppDB.getDataSet(sysParams, strSql)
                 Else
-                    Dim strSql As String = "update TFORM_VERSION set FORMV_XSL='" & m_Xsl_Content.Replace(mExcelFile, xlPath).Replace("'", "''") & "' where FORMV_ID='" & Replace(mFormVersionID, "'", "''") & "'"
+                    Dim strSql As String = "update TFORM_VERSION set FORMV_XSL='" & If(mExcelFile = "", xlPath & m_Xsl_Content, m_Xsl_Content.Replace(mExcelFile, xlPath)).Replace("'", "''") & "' where FORMV_ID='" & Replace(mFormVersionID, "'", "''") & "'"
                     AppDB.getDataSet(sysParams, strSql)
                 End If
 
@@ -460,7 +464,7 @@ Partial Public Class frmBillExcell
         Dim strListID As String = ""
         Try
             Dim strResult As String = ""
-            If ds.Tables("TBill").Rows.Count > 0 Then
+            If ds IsNot Nothing AndAlso ds.Tables("TBill").Rows.Count > 0 Then
                 Dim mfrmSubmitMsg As frmSubmitMsg = New frmSubmitMsg(strResult, sXml, ds)
                 mfrmSubmitMsg.Text &= "单号：" & mBillNo
                 mfrmSubmitMsg.ShowDialog()
@@ -552,6 +556,8 @@ Partial Public Class frmBillExcell
 
             Else
                 MsgBox("单据提交失败！" & strResult)
+                ToolStripButtonModify.Text = " 提 单 "
+                ToolStrip1.Enabled = True
             End If
 
         Catch ex As Exception
