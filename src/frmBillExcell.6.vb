@@ -49,6 +49,7 @@ Partial Public Class frmBillExcell
                     End If
                 Next
                 mulSet.ShowDialog()
+                mulSet.Dispose()
 
             End If
         Finally
