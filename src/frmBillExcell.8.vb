@@ -21,11 +21,11 @@ Partial Public Class frmBillExcell
         Try
 
             ' mSelectValue holds entries of the form "cell;...|". An entry matches when it
-            ' contains the cell address followed by ";". Only the first match is removed, together
+            ' starts with the cell address followed by ";". Only the first match is removed, together
             ' with its "|".
             For Each strvalue As String In mSelectValue.Split("|")
-                If strvalue.IndexOf(Me.TextBoxSingle.Text & ";") > -1 Then
-                    mSelectValue = mSelectValue.Replace(strvalue & "|", "")
+                If strvalue.StartsWith(Me.TextBoxSingle.Text & ";") Then
+                    mSelectValue = ("|" & mSelectValue).Replace("|" & strvalue & "|", "|").Substring(1)
                     ' Every workbook access is wrapped in GetLock. ReleaseLock sits in Finally so
                     ' the lock is freed even when the cell address is invalid.
                     WorkbookView.GetLock()
@@ -295,7 +295,7 @@ Partial Public Class frmBillExcell
             Me.WorkbookView.ActiveWorksheet.Cells(Me.TextBoxSel.Text).Value = "$" & sMenu.Text & "$"
             ' Only the first assignment for a cell is recorded. Choosing again updates the cell
             ' text but keeps the old entry in mIniDataValue.
-            If Me.mIniDataValue.IndexOf(Me.TextBoxSel.Text & ";") = -1 Then
+            If ("|" & Me.mIniDataValue).IndexOf("|" & Me.TextBoxSel.Text & ";") = -1 Then
                 Me.mIniDataValue = Me.mIniDataValue & Me.TextBoxSel.Text & ";" & sMenu.Text & "|"
             End If
         Catch ex As Exception
@@ -312,8 +312,8 @@ Partial Public Class frmBillExcell
             ' This works the same way as removing a select-value cell, but on the default-value
             ' list "cell;name|".
             For Each strvalue As String In mIniDataValue.Split("|")
-                If strvalue.IndexOf(Me.TextBoxSingle.Text & ";") > -1 Then
-                    mIniDataValue = mIniDataValue.Replace(strvalue & "|", "")
+                If strvalue.StartsWith(Me.TextBoxSingle.Text & ";") Then
+                    mIniDataValue = ("|" & mIniDataValue).Replace("|" & strvalue & "|", "|").Substring(1)
                     WorkbookView.GetLock()
                     Try
                         WorkbookView.ActiveWorksheet.Cells(Me.TextBoxSingle.Text).Value = ""
