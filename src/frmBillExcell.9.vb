@@ -138,6 +138,8 @@ Partial Public Class frmBillExcell
                     End If
                 End If
             Catch ex As Exception
+                Dim iKey As Integer = mComboDataConfig.LastIndexOf(sSel & "|" & sDYG & "|")
+                If iKey > -1 Then mComboDataConfig = mComboDataConfig.Remove(iKey, (sSel & "|" & sDYG & "|").Length)
 
             Finally
                 WorkbookView.ReleaseLock()
@@ -212,6 +214,7 @@ Partial Public Class frmBillExcell
             File.Copy(sFile, getFileToLocal, True)
             Application.DoEvents()
         Catch ex As Exception
+            getFileToLocal = ""
 
         End Try
     End Function
