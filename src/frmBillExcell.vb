@@ -474,6 +474,7 @@ Partial Public Class frmBillExcell
                 ' table start at row 7 and leaves row 6 empty.
                 row = refersToRange.Row + refersToRange.RowCount + 1
             Next dataTable
+            templateWorkbook.Close()
 
         Finally
             WorkbookView.ReleaseLock()

@@ -15,6 +15,7 @@ End Interface
 Public Interface IWorkbook
     ReadOnly Property Worksheets As IWorksheets
     ReadOnly Property Names As INames
+    Sub Close()
 End Interface
 
 Public Interface IWorkbookWindowInfo

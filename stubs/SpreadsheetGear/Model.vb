@@ -39,6 +39,10 @@ Friend Class WorkbookSet
         _books.Add(book)
     End Sub
 
+    Friend Sub Remove(book As Workbook)
+        _books.Remove(book)
+    End Sub
+
     Public ReadOnly Property Workbooks As IWorkbooks Implements IWorkbookSet.Workbooks
         Get
             Return Me
@@ -109,6 +113,10 @@ Friend Class Workbook
             Return Me
         End Get
     End Property
+
+    Public Sub Close() Implements IWorkbook.Close
+        Owner.Remove(Me)
+    End Sub
 
     ' ---- IWorksheets ----
 
