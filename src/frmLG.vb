@@ -74,7 +74,7 @@ Public Class frmLG
             Application.DoEvents()
             Dim vtem As Struct.itemEx
             If ComboBoxUserName.Text.Trim <> "" Then
-                If My.Settings.ChangUser.IndexOf(ComboBoxUserName.Text.Trim) = -1 Then
+                If ("|" & My.Settings.ChangUser).IndexOf("|" & ComboBoxUserName.Text.Trim & "|") = -1 Then
                     My.Settings.ChangUser = My.Settings.ChangUser & ComboBoxUserName.Text.Trim & "|"
                 End If
             End If
@@ -101,7 +101,10 @@ Public Class frmLG
 
 
         Catch ex As Exception
-
+            OK.Enabled = True
+            PictureBoxIni.Visible = False
+            PictureBox2.Visible = False
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub getUserResult()
