@@ -344,8 +344,9 @@ Public Class frmMain
                 If temp.IndexOf(" (") > -1 Then
                     temp = Microsoft.VisualBasic.Left(temp, temp.IndexOf(" ("))
                 End If
-                ' The result table is looked up by the item's DS_ID. A missing table throws, and
-                ' the silent Catch stops the update for every later item.
+                ' The result table is looked up by the item's DS_ID. An item with no result table
+                ' is skipped, and the later items are still updated.
+                If Not ds.Tables.Contains(UserApply1.ListView1.Items(i).Tag.ToString.Split("|")(1)) Then Continue For
                 bj_count = ds.Tables(UserApply1.ListView1.Items(i).Tag.ToString.Split("|")(1)).Rows.Count
                 UserApply1.ListView1.Items(i).Text = temp & " (" & bj_count.ToString & ")"
                 If bj_count = 0 Then
