@@ -316,7 +316,7 @@ Partial Public Class frmMainBasicData
 
                         If ds.Tables(0).Rows.Count > 0 Then
                             For rowInt = 0 To DVData.RowCount - 1
-                                If ds.Tables(0).Select("ROLEO_OBJECT='" & DVData.Rows(rowInt).Cells(getNowLangValue("USER_ID")).Value.ToString & "'").Length > 0 Then
+                                If ds.Tables(0).Select("ROLEO_OBJECT='" & DVData.Rows(rowInt).Cells(getNowLangValue("USER_ID")).Value.ToString.Replace("'", "''") & "'").Length > 0 Then
                                     DVData.Rows(rowInt).Cells(0).Value = True
                                     DVData.Rows(rowInt).DefaultCellStyle.BackColor = Color.Yellow
                                 End If
