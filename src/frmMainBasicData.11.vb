@@ -70,6 +70,7 @@ Partial Public Class frmMainBasicData
 				Me.startRunBG()
 			End If
 		Catch ex As Exception
+			ShowStandardError(ex, "ToolStripButton6_Click_1")
 		End Try
 	End Sub
 
