@@ -135,7 +135,7 @@ Partial Public Class frmMainBasicData
 
     ''' <summary>
     ''' mFVisual decides visibility: "Y" shows the column and anything else hides it. The colour,
-    ''' bold and type lists are read at the same column index.
+    ''' bold and type lists are read at the same list position.
     ''' </summary>
     Private Sub set_ColOther()
         Try
@@ -160,15 +160,15 @@ Partial Public Class frmMainBasicData
                     ' Alternating-row style takes precedence over a column's default style.
                     ' Clearing it lets a non-white column colour show on every row. "white" leaves
                     ' the grid's striping alone.
-                    If mFBackColor.Split(",")(i).ToLower <> "white" Then
-                        DVData.Columns(i).DefaultCellStyle.BackColor = Color.FromName(mFBackColor.Split(",")(i))
+                    If mFBackColor.Split(",")(j).ToLower <> "white" Then
+                        DVData.Columns(i).DefaultCellStyle.BackColor = Color.FromName(mFBackColor.Split(",")(j))
                         DVData.AlternatingRowsDefaultCellStyle.BackColor = Nothing
                     End If
-                    DVData.Columns(i).DefaultCellStyle.ForeColor = Color.FromName(mFForeColor.Split(",")(i))
-                    If mFBold.Split(",")(i).ToUpper = "Y" Then
+                    DVData.Columns(i).DefaultCellStyle.ForeColor = Color.FromName(mFForeColor.Split(",")(j))
+                    If mFBold.Split(",")(j).ToUpper = "Y" Then
                         DVData.Columns(i).DefaultCellStyle.Font = New Font("宋体", 9, FontStyle.Bold)
                     End If
-                    Dim strX As String = mFType.Split(",")(i).ToLower
+                    Dim strX As String = mFType.Split(",")(j).ToLower
                     ' "number" columns are right-aligned, and "date" columns show as yyyy-MM-dd.
                     If strX = "number" Then
                         DVData.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -208,7 +208,7 @@ Partial Public Class frmMainBasicData
                             End If
                         End If
                     Next
-                    If DVData.Columns(i).Visible = True Then
+                    If DVData.Columns(If(TBCheck.Checked, i + 1, i)).Visible = True Then
                         If TBCheck.Checked = False Then
                             ' The first pass stores the header text in Tag, and later passes label
                             ' the total from Tag.
@@ -220,8 +220,8 @@ Partial Public Class frmMainBasicData
                             End If
                         Else
                             If DVData.Columns(i + 1).Tag Is Nothing Then
-                                DVData.Columns(i + 1).Tag = DVData.Columns(i).HeaderText
-                                Me.ToolStripStatusLabel2.Text &= DVData.Columns(i).HeaderText & " 合计 : " & Format(ss, "0.00") & " "
+                                DVData.Columns(i + 1).Tag = DVData.Columns(i + 1).HeaderText
+                                Me.ToolStripStatusLabel2.Text &= DVData.Columns(i + 1).HeaderText & " 合计 : " & Format(ss, "0.00") & " "
                             Else
                                 Me.ToolStripStatusLabel2.Text &= DVData.Columns(i + 1).Tag.ToString & " 合计 : " & Format(ss, "0.00") & " "
                             End If
@@ -344,19 +344,19 @@ Partial Public Class frmMainBasicData
         If ds Is Nothing = False Then
             If ds.Tables(0).Rows.Count > 0 Then
                 ' The panel lays out three fields per row, and up to three fields use one row.
-                ' Above that, the row count is count \ 3, plus one when count Mod 3 = 1 or count =
-                ' 5. For example, 4 or 5 fields give 2 rows, 6 gives 2, and 7 gives 3.
+                ' Above that, the row count is count \ 3, plus one when count Mod 3 = 1 or count Mod
+                ' 3 = 2. For example, 4 or 5 fields give 2 rows, 6 gives 2, and 7 gives 3.
                 Dim columnlen As Integer = 1
                 If ds.Tables(0).Rows.Count > 3 Then
                     columnlen = ds.Tables(0).Rows.Count \ 3
                     If ds.Tables(0).Rows.Count Mod 3 = 1 Then
                         columnlen = columnlen + 1
-                    ElseIf ds.Tables(0).Rows.Count = 5 Then
+                    ElseIf ds.Tables(0).Rows.Count Mod 3 = 2 Then
                         columnlen = columnlen + 1
                     End If
                     Me.TableLayoutPanel3.RowStyles.RemoveAt(0)
                     Me.TableLayoutPanel3.RowCount = columnlen
-                    For i As Integer = 0 To columnlen
+                    For i As Integer = 1 To columnlen
                         ' Each row takes an equal percentage, e.g. 3 rows at 33.33 each.
                         Me.TableLayoutPanel3.RowStyles.Add(New RowStyle(SizeType.Percent, CSng(100 / columnlen)))
                     Next
