@@ -31,7 +31,7 @@ Partial Public Class frmMainBasicData
                     If (ds.Tables(0).Rows.Count - M) Mod 3 <> 0 Then y = y + 1
                     TP.RowStyles.RemoveAt(0)
                     TP.RowCount = y
-                    For j = 0 To y
+                    For j = 1 To y
                         TP.RowStyles.Add(New RowStyle(SizeType.Percent, 100 / y))
                     Next
                 End If
@@ -158,10 +158,10 @@ Partial Public Class frmMainBasicData
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                     If dr("BN_CONTROL_TYPE").ToString <> "FixedValue" Then '如果不是固定值
                         ' Only visible fields advance the counter. After every third one a blank
-                        ' label is added, unless the count equals the number of layout rows.
+                        ' label is added, unless the count equals the number of visible fields.
                         Count_1 = Count_1 + 1
                         If Count_1 Mod 3 = 0 Then
-                            If Count_1 <> ds.Tables(0).Rows.Count Then
+                            If Count_1 <> ds.Tables(0).Rows.Count - M Then
                                 make_Label(Count_1, "", "", "N", TP, "")
                             End If
                         End If
