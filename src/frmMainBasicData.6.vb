@@ -268,7 +268,7 @@ Partial Public Class frmMainBasicData
                                             Case "in", "not in"
                                                 str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & " ('" & Format(dtp.Value, "yyyy-MM-dd") & "') "
                                             Case Else
-                                                str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & Format(dtp.Value, "yyyy-MM-dd")
+                                                str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & " '" & Format(dtp.Value, "yyyy-MM-dd") & "' "
                                         End Select
                                     Case "Date"
                                         Select Case ctrlType(2)
@@ -314,7 +314,7 @@ Partial Public Class frmMainBasicData
                                         Case "in", "not in"
                                             str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & " ('" & checkValue & "') "
                                         Case Else
-                                            str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & checkValue
+                                            str_sql &= " and " & ctrlType(0) & " " & ctrlType(2) & " '" & checkValue & "' "
                                     End Select
                                 Case "Date"
                                     Select Case ctrlType(2)
