@@ -280,7 +280,7 @@ Partial Public Class frmMainBasicData
                         End If
                     Else
                         ErrorProvider1.SetError(CurrentControl, "")
-                        If AryTag(1) = "Number" Then
+                        If AryTag(1) = "Number" AndAlso CurrentControl.Text.Trim <> "" Then
                             If Not (IsNumeric(CurrentControl.Text.Trim)) Then
                                 ErrorProvider1.SetError(CurrentControl, "数据必须数字!")
                                 check_Data = False
@@ -289,7 +289,7 @@ Partial Public Class frmMainBasicData
                                 ErrorProvider1.SetError(CurrentControl, "")
                             End If
                         End If
-                        If AryTag(1) = "Date" Then
+                        If AryTag(1) = "Date" AndAlso CurrentControl.Text.Trim <> "" Then
                             If Not (IsDate(CurrentControl.Text.Trim)) Then
                                 ErrorProvider1.SetError(CurrentControl, "数据必须日期格式,如: 2007-09-29!")
                                 check_Data = False
