@@ -96,7 +96,7 @@ Partial Public Class frmMainBasicData
                             getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString & "' and  " & _
                             getNowLangValue("EVECTION_SUBSIDY_SITE") & "='" & sysParams(0) & "'"
             Else
-                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
             End If
             
 
@@ -113,7 +113,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = strFix(13)
                                 mTableName = strFix(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, strFix(0), c.Text.Trim, c, strFix(15)) = False Then Exit Function
@@ -156,7 +156,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = mstrField(13)
                                 mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), c.Text.Trim, c, mstrField(15)) = False Then Exit Function
@@ -169,7 +169,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = mstrField(13)
                                 mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mCombValue, c, mstrField(15)) = False Then Exit Function
@@ -192,7 +192,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = mstrField(13)
                                 mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mTreeValue, c, mstrField(15)) = False Then Exit Function
@@ -208,7 +208,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = mstrField(13)
                                 mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mCheckBoxValue, c, mstrField(15)) = False Then Exit Function
@@ -221,7 +221,7 @@ Partial Public Class frmMainBasicData
                             If mStrKeyValue = "" Then
                                 mStrKeyValue = mstrField(13)
                                 mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & LinkLabelQuery.Tag.ToString & "'"
+                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
                             If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mDateTimeValue, c, mstrField(15)) = False Then Exit Function
@@ -240,9 +240,9 @@ Partial Public Class frmMainBasicData
                             "EVECTION_SUBSIDY_GRADE='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString, "'", "''") & "' and  " & _
                             "EVECTION_SUBSIDY_SITE='" & Replace(sysParams(0), "'", "''") & "'"
                 mDs = DBBase.AppDB.UpdateData(sysParams, mStrKeyValue, mStrWhere, mInsertData, Nothing)
-                mStrWhere = getNowLangValue("EVECTION_SUBSIDY_TYPE") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString & "' and " & _
-                            getNowLangValue("EVECTION_SUBSIDY_AREA") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString & "' and " & _
-                            getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString & "' and  " & _
+                mStrWhere = getNowLangValue("EVECTION_SUBSIDY_TYPE") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString, "'", "''") & "' and " & _
+                            getNowLangValue("EVECTION_SUBSIDY_AREA") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString, "'", "''") & "' and " & _
+                            getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString, "'", "''") & "' and  " & _
                             getNowLangValue("EVECTION_SUBSIDY_SITE") & "='" & sysParams(0) & "'"
                 mRow = mTableDataSet.Tables(0).Select(mStrWhere)(0)
             Else
