@@ -81,7 +81,7 @@ Partial Public Class frmMainBasicData
             Select Case mUIID '1.4.1禁止分页
                 Case "1.4.1"
                 Case Else
-                    ShowDataView(CType(e.Result, System.Data.DataSet))
+                    If Not (e.Result Is Nothing) Then ShowDataView(CType(e.Result, System.Data.DataSet))
             End Select
             If TBModify.Checked Then Exit Sub
             iniValueComon()
@@ -271,15 +271,21 @@ Partial Public Class frmMainBasicData
                     Case "1.12.1.1"
                         If mBascDataType = "myself" Then  '个人简历
                             getSpecial = " and  USER_ID='" & sysParams(1) & "' "
-                            ToolStripButton7.Visible = False
+                            Me.Invoke(New MethodInvoker(AddressOf hideResumeButton))
                         End If
                     Case "1.12.3.2"
                         getSpecial = " and ( BILL_USER='" & sysParams(1) & "' or BILL_SUBMIT_USER='" & sysParams(1) & "') "
-                        TBDel.Visible = True
+                        Me.Invoke(New MethodInvoker(AddressOf showDelButton))
                 End Select
         End Select
 
     End Function
+    Private Sub hideResumeButton()
+        ToolStripButton7.Visible = False
+    End Sub
+    Private Sub showDelButton()
+        TBDel.Visible = True
+    End Sub
     Private Sub ShowDataView(ByVal ds As System.Data.DataSet)
         '获取数据
         Try
