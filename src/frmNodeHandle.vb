@@ -109,14 +109,14 @@ Friend Class NodeHandle
             While htEnum.MoveNext()
                 ' Attributes come out in Hashtable order, not source order. A space always
                 ' follows, so an element with no attributes becomes "<Name >".
-                sAttr.Append(htEnum.Key & "=""" + htEnum.Value & """ ")
+                sAttr.Append(htEnum.Key & "=""" + System.Security.SecurityElement.Escape(CStr(htEnum.Value)) & """ ")
             End While
         End If
 
         If Not value Is Nothing Then
             ' A node with a text value keeps its opening tag, value and closing tag on one line.
             ' Any children are written in between.
-            w.Write("{0}<{1} {2}>{3}", indent, myNode.Text, sAttr.ToString(), value)
+            w.Write("{0}<{1} {2}>{3}", indent, myNode.Text, sAttr.ToString(), System.Security.SecurityElement.Escape(value))
         Else
             w.WriteLine("{0}<{1} {2}>", indent, myNode.Text, sAttr.ToString())
         End If
@@ -334,6 +334,7 @@ Friend Class NodeHandleNew
 
     Public Function alterTreeToXML(ByVal myNode As MyTreeNode, ByVal w As System.IO.StringWriter) As String
         Dim value As String = myNode.getValue()
+        Dim tagName As String = If(TypeOf myNode.Tag Is String, CStr(myNode.Tag), myNode.Text)
         Dim indent As String = New String(Chr(9), myNode.Level)
         Dim sAttr As New System.Text.StringBuilder
 
@@ -343,14 +344,14 @@ Friend Class NodeHandleNew
             Dim htEnum As IDictionaryEnumerator = ht.GetEnumerator()
 
             While htEnum.MoveNext()
-                sAttr.Append(htEnum.Key & "=""" + htEnum.Value & """ ")
+                sAttr.Append(htEnum.Key & "=""" + System.Security.SecurityElement.Escape(CStr(htEnum.Value)) & """ ")
             End While
         End If
 
         If Not value Is Nothing Then
-            w.Write("{0}<{1} {2}>{3}", indent, myNode.Text, sAttr.ToString(), value)
+            w.Write("{0}<{1} {2}>{3}", indent, tagName, sAttr.ToString(), System.Security.SecurityElement.Escape(value))
         Else
-            w.WriteLine("{0}<{1} {2}>", indent, myNode.Text, sAttr.ToString())
+            w.WriteLine("{0}<{1} {2}>", indent, tagName, sAttr.ToString())
         End If
 
         For Each item As System.Windows.Forms.TreeNode In myNode.Nodes
@@ -360,9 +361,9 @@ Friend Class NodeHandleNew
         Next
 
         If Not value Is Nothing Then
-            w.WriteLine("</{0}>", myNode.Text)
+            w.WriteLine("</{0}>", tagName)
         Else
-            w.WriteLine("{0}</{1}>", indent, myNode.Text)
+            w.WriteLine("{0}</{1}>", indent, tagName)
         End If
         Return w.ToString
     End Function
