@@ -1,5 +1,6 @@
 Imports iexcel.modBas
 Imports System.Windows.Forms
+Imports System.Text.RegularExpressions
 Public Class frmSqlConfig
     ''' <summary>
     ''' When mType is "mydata", mfrmMainData must be set before Load. For any other mType, mKey is
@@ -68,12 +69,12 @@ Public Class frmSqlConfig
             ' t" gives "FROM t".
             mlist = "select " & vbCrLf & _
                     mlist & " " & Strings.Right(mSql, mSql.Length - mSql.ToLower.IndexOf("from"))
-            ' The whole text is lowercased, then broken after each comma and before each
+            ' The text keeps its case and is broken after each comma and before each whole-word
             ' from/where. This edited text is what the save link writes back.
-            mlist = mlist.ToLower.Replace(",", "," + vbCrLf).Replace("from", vbCrLf + "from").Replace("where", vbCrLf + "where")
+            mlist = Regex.Replace(mlist.Replace(",", "," + vbCrLf), "\b(from|where)\b", vbCrLf + "$1", RegexOptions.IgnoreCase)
             texteditor1.Text = mlist
         Else
-            texteditor1.Text = mSql.ToLower.Replace(",", "," + vbCrLf).Replace("from", vbCrLf + "from").Replace("where", vbCrLf + "where")
+            texteditor1.Text = Regex.Replace(mSql.Replace(",", "," + vbCrLf), "\b(from|where)\b", vbCrLf + "$1", RegexOptions.IgnoreCase)
         End If
     End Sub
 
