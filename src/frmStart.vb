@@ -107,12 +107,13 @@ Public Class frmStart
 
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         Try
-            Dim mrv As New frmWeb(G_StartPath & "iExcel2013demo\iExcel2013demo.htm")
+            Using mrv As New frmWeb(G_StartPath & "iExcel2013demo\iExcel2013demo.htm")
             mrv.TabText = "操作使用录屏教程"
             mrv.Text = mrv.TabText
             mrv.WindowState = FormWindowState.Maximized
             ' ShowDialog blocks until the tutorial window is closed.
             mrv.ShowDialog()
+            End Using
         Catch ex2 As Exception
 
         End Try
