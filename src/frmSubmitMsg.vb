@@ -306,7 +306,7 @@ Public Class frmSubmitMsg
                         End If
                     End If
                    
-                    sQuery = sQuery.Replace("$" + tagName + "$", tagValue)
+                    sQuery = sQuery.Replace("$" + tagName + "$", tagValue.Replace("'", "''"))
 
                 Else
                     sQuery = sQuery.Replace("$" + tagName + "$", "")
