@@ -441,6 +441,7 @@ Public Class frmTreeviewCheck
         ' fields of the same names. If ds is Nothing, the tree stays empty, but the count and
         ' PictureBox2 are still updated.
         Me.TreeView.Nodes.Clear()
+        mCount = 0
         If Not ds Is Nothing Then
             Select Case mType
                 Case "DEPARTMENT_OBJECT"
@@ -588,7 +589,7 @@ Public Class frmTreeviewCheck
                                 ' mValue must hold "MID|SID"; without a "|", the (1) index throws
                                 ' and the catch below reports it. Marks come from the in-memory
                                 ' G_Main.UIDs table, not from the database.
-                                If dsTREE.Tables(0).Select("UI_RIGHT like '%" & temp_row("ROLE_ID").ToString & "%' and UI_MID='" & mValue.Split("|")(0) & "' and  UI_SID='" & mValue.Split("|")(1) & "'").Length > 0 Then
+                                If dsTREE.Tables(0).Select("UI_RIGHT like '%▓" & temp_row("ROLE_ID").ToString & "▓%' and UI_MID='" & mValue.Split("|")(0) & "' and  UI_SID='" & mValue.Split("|")(1) & "'").Length > 0 Then
                                     temp_tn.ForeColor = Color.Red
                                     temp_tn.Checked = True
                                     mCount += 1
@@ -1253,7 +1254,7 @@ Public Class frmTreeviewCheck
                 For Each sSel In mChooseNode.Split("▓")
                     If sSel <> "" Then
                         ' Each role id is wrapped in "▓" on both sides, so roles R1 and R2 give
-                        ' "▓R1▓▓R2▓". get_Tree finds roles in UI_RIGHT with a LIKE '%id%' match.
+                        ' "▓R1▓▓R2▓". get_Tree finds roles in UI_RIGHT with a LIKE '%▓id▓%' match.
                         sSQL = sSQL & "▓" & sSel & "▓"
                         nInt = nInt + 1
                     End If
