@@ -88,11 +88,12 @@ Public Class myNote
     Private Sub TBNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TBNew.Click
         Try
             If MsgBox("您确定要删除这条数据吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "系统提示") = MsgBoxResult.Yes Then
-                ' Any failure, including having no current cell, is ignored without a message.
+                ' Any failure, including having no current cell, is shown as a standard error.
                 DelData(sysParams, "TCHAT", "CHAT_ID", DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(3).Value.ToString, False, "", Nothing)
                 DataGridView1.Rows.RemoveAt(DataGridView1.CurrentCell.RowIndex)
             End If
         Catch ex As Exception
+            ShowStandardError(ex, "TBNew_Click")
         End Try
     End Sub
 
@@ -123,6 +124,7 @@ Public Class myNote
         frmMailInfo.OK_Button.Enabled = False
         frmMailInfo.Text = ToolStripLabel1.Text
         frmMailInfo.ShowDialog()
+        frmMailInfo.Dispose()
     End Sub
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
