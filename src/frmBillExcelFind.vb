@@ -183,8 +183,8 @@ Public Class frmBillExcelFind
                     Dim mstr As String = ""
                     Dim morderSql As String = ""
                     Dim mAppendOnlySql As String = ""
-                    If mfrmBillExcelDA.mSql.IndexOf("order") > -1 Then
-                        morderSql = Microsoft.VisualBasic.Strings.Right(mfrmBillExcelDA.mSql, mfrmBillExcelDA.mSql.Length - mfrmBillExcelDA.mSql.IndexOf("order"))
+                    If mfrmBillExcelDA.mSql.LastIndexOf("order by") > -1 Then
+                        morderSql = Microsoft.VisualBasic.Strings.Right(mfrmBillExcelDA.mSql, mfrmBillExcelDA.mSql.Length - mfrmBillExcelDA.mSql.LastIndexOf("order by"))
                     End If
                     If mfrmBillExcelDA.mSql.ToLower.IndexOf(" where ") > -1 Then
                         mstr = Replace(mfrmBillExcelDA.mSql, morderSql, "") + mSql + mAppendOnlySql + morderSql

@@ -90,8 +90,8 @@ Public Class frmMainData
         Dim strSql As String = mSql
         If sql <> "" Then
             Dim StrOrder As String = ""
-            If mSql.IndexOf("order") > -1 Then
-                StrOrder = Microsoft.VisualBasic.Right(mSql, mSql.Length - mSql.IndexOf("order"))
+            If mSql.LastIndexOf("order by") > -1 Then
+                StrOrder = Microsoft.VisualBasic.Right(mSql, mSql.Length - mSql.LastIndexOf("order by"))
             End If
             If mSql.ToLower.IndexOf(" where ") > -1 Then
                 strSql = Replace(mSql, StrOrder, "") & sql & " " & StrOrder
