@@ -37,7 +37,7 @@ Public Class KehuData
                     ' tName collects the types already seen, each followed by "|" (for example
                     ' "B|A|"). This gives each FORM_TYPE a single top-level node, keyed by the
                     ' FORMV_ID of its first row.
-                    If tName.IndexOf(R("FORM_TYPE").ToString & "|") = -1 Then
+                    If ("|" & tName).IndexOf("|" & R("FORM_TYPE").ToString & "|") = -1 Then
                         tName += R("FORM_TYPE").ToString & "|"
                         Dim t As TreeNode = Me.TreeView.Nodes.Add(R("FORMV_ID").ToString, R("FORM_TYPE").ToString, 0, 0)
                         t.ForeColor = Color.Teal
