@@ -480,22 +480,22 @@ Partial Public Class frmBillExcell
                                         ' mSelectValue keeps the first "cell;value|" entry per
                                         ' cell. A later setting rewrites the sheet cell but not
                                         ' this entry.
-                                        If mSelectValue.IndexOf(it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & strValue & "|"
+                                        If ("|" & mSelectValue).IndexOf("|" & it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & strValue & "|"
                                         i1 = i1 + 1
                                     Else
                                         WorkbookView.ActiveWorksheet.Cells(it).Value = dia.mValue.Replace("客户化_", "")
-                                        If mSelectValue.IndexOf(it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & dia.mValue & "|"
+                                        If ("|" & mSelectValue).IndexOf("|" & it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & dia.mValue & "|"
                                     End If
                                 Else
                                     WorkbookView.ActiveWorksheet.Cells(it).Value = dia.mValue.Replace("客户化_", "")
-                                    If mSelectValue.IndexOf(it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & dia.mValue & "|"
+                                    If ("|" & mSelectValue).IndexOf("|" & it & ";") = -1 Then mSelectValue = mSelectValue & it & ";" & dia.mValue & "|"
                                 End If
 
                             End If
                         Next
                     Else
                         WorkbookView.ActiveWorksheet.Cells.Item(TextBoxSel.Text).Value = dia.mValue.Replace("客户化_", "")
-                        If mSelectValue.IndexOf(TextBoxSingle.Text & ";") = -1 Then mSelectValue = mSelectValue & TextBoxSingle.Text & ";" & dia.mValue & "|"
+                        If ("|" & mSelectValue).IndexOf("|" & TextBoxSingle.Text & ";") = -1 Then mSelectValue = mSelectValue & TextBoxSingle.Text & ";" & dia.mValue & "|"
 
                     End If
                 Catch ex As Exception
