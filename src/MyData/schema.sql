@@ -609,7 +609,7 @@ INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('adm
 
 -- Entries: UI_MID|UI_SID is the item Tag "x|DS_ID" (frmMain.vb:268). The bill task lists are
 -- "我的应用" entries (UI_APPLY 'Y', counted through TDATA_SQL); the basic-data screens are
--- entries for administrators only (no TDATA_SQL row), listed in "我的应用" too (issue 4).
+-- entries for administrators only (no TDATA_SQL row), listed in "我的应用" too.
 INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
     ('1.12.3', '1.12.3.5', '待办', 'M', 'Y', 'Y', 1, '▓ADMIN▓▓BASEUSER▓'),
     ('1.12.3', '1.12.3.3', '已处理', 'M', 'Y', 'Y', 2, '▓ADMIN▓▓BASEUSER▓'),
@@ -627,7 +627,7 @@ INSERT INTO TDATA_SQL (DS_ID, DS_SQL) VALUES
     ('1.12.3.2', 'select count(*) as DS_COUNT from (select bill_no from VBILL_TASK where (BILL_USER = ''$G_USER'' or BILL_SUBMIT_USER = ''$G_USER'') group by bill_no) T');
 
 -- Base selects (lower-case "from " and "order "; "where 1=1" takes the appended " and ..."
--- filters of frmMainBasicData.9.vb:185-211). The basic-data selects (issue 4) carry the names
+-- filters of frmMainBasicData.9.vb:185-211). The basic-data selects carry the names
 -- their lookups show (PARENT_NAME, HSS_NAME, DEPARTMENT_NAME): the edit panel reads a combo's
 -- shown text from the row (frmMainBasicData.7.vb:150-154).
 INSERT INTO TB_SQL (BS_ID, BS_UID, BS_SQL, BS_ROlE_ACTIVE, BS_ROlE_DEPT, BS_ROlE_PROJ, BS_ROlE_HSS, BS_ROlE_TEMPLATE) VALUES
@@ -652,7 +652,7 @@ INSERT INTO TCHAT (CHAT_ID, CHAT_CONTENT, CHAT_GROUP, CHAT_TIME, CHAT_REMARK, CH
     ('C0001', '欢迎使用 iExcel' || char(13) || char(10) || '这是演示帐套 Demo：管理员 admin（密码 admin），普通用户 zhang（密码 123456）。',
      '', '', '', 'admin', '', '', 1, 'admin', '', '2024-01-01 09:00:00', '宋体, 9pt', 'Black', 'mynews');
 
--- Issue 3 (main window jobs): a bill that zhang submitted, waiting for admin, so that admin's
+-- The main window's jobs: a bill that zhang submitted, waiting for admin, so that admin's
 -- "待办" counts 1 (and pops the task reminder), zhang's "我发布的单据" counts 1 and zhang's start
 -- page lists it among the focused bills.
 INSERT INTO TBILL (BILL_ID, BILL_NO, BILL_SITE, BILL_HS_SYSTEM, BILL_USER, BILL_SUBMIT_USER, BILL_FLAG, BILL_SUBMIT_DATETIME, BILL_CREATE_USER, BILL_CREATE_DATE) VALUES
@@ -661,7 +661,7 @@ INSERT INTO TWFE_TASK (TASK_ID, TASK_FORM_ID, TASK_USER, TASK_HEADSHIP, TASK_SIT
     ('T0001', 'B0001', '▓admin▓', '', 'S0001', 'HS_PUBLIC', 0, '', '');
 
 -- ---------------------------------------------------------------------------
--- Issue 4: the basic-data screens (frmMainBasicData) for departments 1.2.1.1 and posts 1.2.1.6
+-- The basic-data screens (frmMainBasicData) for departments 1.2.1.1 and posts 1.2.1.6
 -- (trees), roles 1.1.1.3 and users 1.12.1.1 (grids), whose entries and selects are above: their
 -- columns, captions, add/edit panels (TB_NEW with their lookups in TB_ASS_DATA), query panels
 -- and delete statements, and sample data.
@@ -797,11 +797,11 @@ INSERT INTO TROLE_USER (ROLEU_USER, ROLEU_ROLE, ROLEU_SITE) VALUES
     ('u003', 'R0001', 'S0001');
 
 INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u003', 'H0005', 'S0001');
--- issue 6: the "我的应用" entry that designs a new bill template. UI_TYPE 'C' opens frmBillExcell
+-- The "我的应用" entry that designs a new bill template. UI_TYPE 'C' opens frmBillExcell
 -- with mType "newdesign" (Tag = UI_SID, Show in the main DockPanel); no count query.
 INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_NO, UI_RIGHT) VALUES
     ('1.4', '1.4.5', '新建模板', 'C', 'Y', 'Y', 4, '▓ADMIN▓');
--- issue 7 (bill life cycle): the second approving user, 李四 (lisi / 123456), in the post 部门经理,
+-- The bill life cycle: the second approving user, 李四 (lisi / 123456), in the post 部门经理,
 -- and the captions of the bill task lists; a double-click on a row opens the bill of its 单号
 -- (frmMainBasicData.4.vb:318).
 INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES

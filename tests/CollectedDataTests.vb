@@ -4,11 +4,11 @@ Imports DBBase
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 8: the collected data (KehuData → frmMainData → frmSqlConfig) and the custom summaries
+''' The collected data (KehuData → frmMainData → frmSqlConfig) and the custom summaries
 ''' (UI_NEW_DIY → frmBillExcelDA / frmBillExcelFind / frmBillExcelDataUnion → frmBillExcelSave), on
 ''' data collected from two templates.
 ''' </summary>
-Public Class Issue8Tests
+Public Class CollectedDataTests
     Implements IDisposable
 
     Private mContext As Threading.SynchronizationContext
@@ -256,11 +256,7 @@ Public Class Issue8Tests
         G_CHECK_RIGHT = ""
         WhenMessage()
         WhenShown(Of frmShiYong)(Sub(f) f.Close())
-        Try
-            Handler(da, "ToolStripButtonExcel_Click", EventArgs.Empty)
-        Catch ex As TargetInvocationException When TypeOf ex.InnerException Is NotImplementedException
-            ' frmShiYong is another issue's dialog; until it lands its constructor throws here.
-        End Try
+        Handler(da, "ToolStripButtonExcel_Click", EventArgs.Empty)
         Assert.Equal({"未激活用户不能导出数据，请购买正版然后在线激活软件！"}, mSeen)
     End Sub
 

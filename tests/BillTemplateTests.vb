@@ -3,13 +3,13 @@ Imports System.Reflection
 Imports SpreadsheetGear
 
 ''' <summary>
-''' Bill templates (issue 6): open an Excel file as a template in frmBillExcell, map its cells,
+''' Bill templates: open an Excel file as a template in frmBillExcell, map its cells,
 ''' create the data table, cell settings, save, publish, open again from the template's entry in
 ''' 我的应用 (修改模板配置), save a copy; then the rules
 ''' they rest on. The template is an .xls with two sheets; frmBillExcell is opened as the "新建模板"
 ''' entry of my applications opens it (mType "newdesign", Show in the main DockPanel).
 ''' </summary>
-Public Class Issue6Tests
+Public Class BillTemplateTests
     Implements IDisposable
 
     Private frm As frmBillExcell
@@ -47,7 +47,7 @@ Public Class Issue6Tests
 
     ''' <summary>A two-sheet expense claim: 报销单 (fields, an item list A8:D8) and 差旅明细.</summary>
     Private Function MakeXls() As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "issue6-" & Guid.NewGuid().ToString() & ".xls")
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "template-" & Guid.NewGuid().ToString() & ".xls")
         Dim wb As IWorkbook = New SpreadsheetGear.Windows.Forms.WorkbookView().ActiveWorkbookSet.Workbooks.Add()
         Dim c As IRange = wb.Worksheets(0).Cells
         wb.Worksheets(0).Name = "报销单"
@@ -423,7 +423,7 @@ Public Class Issue6Tests
         OpenFileForDesign(MakeXls())
         SelectCells("B3")
         frm.TDToolStripMenuItem.PerformClick()
-        Dim copy As String = IO.Path.Combine(IO.Path.GetTempPath(), "issue6-copy-" & Guid.NewGuid().ToString() & ".xls")
+        Dim copy As String = IO.Path.Combine(IO.Path.GetTempPath(), "template-copy-" & Guid.NewGuid().ToString() & ".xls")
         AnswerFileDialog(copy)
         frm.ToolStripButton10.PerformClick()
         Dim saved As IWorkbook = Factory.GetWorkbook(copy, Globalization.CultureInfo.CurrentCulture)

@@ -6,12 +6,12 @@ Imports SpreadsheetGear
 Imports SpreadsheetGear.Windows.Forms
 
 ''' <summary>
-''' Issue 7, the bill life cycle: 张三 fills a bill from a published template and submits it,
+''' The bill life cycle: 张三 fills a bill from a published template and submits it,
 ''' 李四 (部门经理) and admin (管理员) approve or reject it; read-only view with progress,
 ''' revisions, attachments, collected data and print preview. Each test drives frmBillExcell and
 ''' its openers as the program joins them; the modal windows are answered as a user would.
 ''' </summary>
-Public Class Issue7Tests
+Public Class BillLifeCycleTests
     Implements IDisposable
 
     Private ReadOnly mAnswers As New Answerer()
@@ -208,14 +208,9 @@ Public Class Issue7Tests
         Assert.True(frm.ToolStripButton1.Visible)
         frm.ToolStripButton1.PerformClick()
 
-        Dim data As frmMainData = G_Main.MdiChildren.OfType(Of frmMainData).SingleOrDefault()
-        If data IsNot Nothing Then
-            Assert.Equal("我的_报销", data.TabText)
-            Assert.Equal("select * from 客户化_报销 where 提单人_系统='张三' ", data.mSql)
-        Else
-            ' frmMainData is issue 8's: until it is written, the window the button opens throws.
-            Assert.Throws(Of NotImplementedException)(Function() New frmMainData())
-        End If
+        Dim data As frmMainData = G_Main.MdiChildren.OfType(Of frmMainData).Single()
+        Assert.Equal("我的_报销", data.TabText)
+        Assert.Equal("select * from 客户化_报销 where 提单人_系统='张三' ", data.mSql)
     End Sub
 
     <Fact>
@@ -412,7 +407,7 @@ Public Class Issue7Tests
     End Function
 
     ''' <summary>
-    ''' A double-click on a row of a bill list (frmMainBasicData, whose designer is issue 4's):
+    ''' A double-click on a row of a bill list (frmMainBasicData):
     ''' show_billFromNo reads only the list's UIID. The bill is shown once its progress is.
     ''' </summary>
     Private Function OpenFromList(ByVal uiid As String, ByVal billNo As String) As frmBillExcell

@@ -2,10 +2,10 @@ Imports System.Reflection
 Imports DBBase
 
 ''' <summary>
-''' Issue 4: the basic-data screens (frmMainBasicData) as "my applications" opens them: the program
+''' The basic-data screens (frmMainBasicData) as "my applications" opens them: the program
 ''' starts, admin logs in, and G_Main.showfrmMainBasicData opens the screen as a document tab.
 ''' </summary>
-Public Class Issue4Tests
+Public Class BasicDataTests
     Implements IDisposable
 
     Private ReadOnly mMessages As New System.Collections.Generic.List(Of String)
@@ -222,7 +222,7 @@ Public Class Issue4Tests
     <Fact>
     Public Sub ExportWritesTheListToTheChosenFile()
         Dim frm As frmMainBasicData = OpenScreen("角色管理", "1.1.1.3")
-        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "issue4-" & Guid.NewGuid.ToString("N") & ".xls")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "basicdata-" & Guid.NewGuid.ToString("N") & ".xls")
         ' The dialog's file list fills in the background; the dialog is answered once it has settled.
         Dim seen As Date = Date.MaxValue
         WhenShown(Function(f)

@@ -2,10 +2,10 @@ Imports System.IO
 Imports DBBase
 
 ''' <summary>
-''' The main window's jobs after login (issue 3): my applications with their counts, the start
+''' The main window's jobs after login: my applications with their counts, the start
 ''' page's news, my password, the update check and the trial dialog; then the rules they rest on.
 ''' </summary>
-Public Class Issue3Tests
+Public Class MainWindowTests
 
     ''' <summary>The program's My.Settings.</summary>
     Private ReadOnly Settings As iExcel.My.MySettings = iExcel.My.MySettings.Default

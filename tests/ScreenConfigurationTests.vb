@@ -4,7 +4,7 @@ Imports System.Reflection
 ''' Screen configuration: DataConfig (in frmDataConfig, as TBConfig opens it) saving each tab's
 ''' TB_* rows, frmAssData's lookup sources opened from "增加辅数", and the root user's way in.
 ''' </summary>
-Public Class Issue5Tests
+Public Class ScreenConfigurationTests
     Implements IDisposable
 
     Private ReadOnly Messages As New List(Of String)
