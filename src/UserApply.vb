@@ -124,7 +124,7 @@ Public Class UserApply
                         frm.mType = "new"
                         frm.mFormID = strSID
                         frm.mBillType = strName
-                        ' 修改模板配置 (frmBillExcell.8.vb) for those who may change the template: the
+                        ' 修改模板配置 (frmBillExcell.CellMenus.vb) for those who may change the template: the
                         ' root user and its creator, as the "1.4.1" selects have it.
                         frm.ToolStripButton9.Visible = G_USER_TYPE = "root" OrElse (dr.Table.Columns.Contains("FORM_CREATE_USER") AndAlso dr("FORM_CREATE_USER").ToString = sysParams(1))
                         frm.Show(G_Main.DockPanel)

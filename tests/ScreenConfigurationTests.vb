@@ -84,7 +84,7 @@ Public Class ScreenConfigurationTests
         driver.Start()
         G_Main.Show()
         Pump(Function() G_Main.UserApply1.ListView1.Items.Count > 0)
-        ' frmMainBasicData.3.vb shows TBConfig while this button is visible.
+        ' frmMainBasicData.Trees.vb shows TBConfig while this button is visible.
         Assert.True(G_Main.ToolStripButton1.Visible)
     End Sub
 

@@ -153,7 +153,7 @@ CREATE TABLE TTEMPLATE_FEE (
     TEMPLATE_FEE_FEE       TEXT COLLATE NOCASE
 );
 
--- Only deleted by the code (frmMainBasicData.10.vb:51); its other columns cannot be seen.
+-- Only deleted by the code (frmMainBasicData.ToolbarAndFocus.vb:51); its other columns cannot be seen.
 CREATE TABLE TTEMPLATE_AUDIT_TYPE (
     TEMPLATEA_TEMPLATE  TEXT COLLATE NOCASE
 );
@@ -471,7 +471,7 @@ CREATE TABLE TWFE_TASK (
     TASK_USER            TEXT COLLATE NOCASE,   -- "▓uid▓"
     TASK_HEADSHIP        TEXT COLLATE NOCASE,   -- "▓hid▓▓hid▓"
     TASK_USER_HEADSHIP   TEXT COLLATE NOCASE,
-    TASK_STARTTIME       TEXT COLLATE NOCASE,   -- culture text (frmBillExcell.5.vb:72)
+    TASK_STARTTIME       TEXT COLLATE NOCASE,   -- culture text (frmBillExcell.BillRecords.vb:72)
     TASK_USETIME         TEXT COLLATE NOCASE,
     TASK_ACTION          TEXT COLLATE NOCASE,
     TASK_REMARK          TEXT COLLATE NOCASE,
@@ -627,9 +627,9 @@ INSERT INTO TDATA_SQL (DS_ID, DS_SQL) VALUES
     ('1.12.3.2', 'select count(*) as DS_COUNT from (select bill_no from VBILL_TASK where (BILL_USER = ''$G_USER'' or BILL_SUBMIT_USER = ''$G_USER'') group by bill_no) T');
 
 -- Base selects (lower-case "from " and "order "; "where 1=1" takes the appended " and ..."
--- filters of frmMainBasicData.9.vb:185-211). The basic-data selects carry the names
+-- filters of frmMainBasicData.Loading.vb:185-211). The basic-data selects carry the names
 -- their lookups show (PARENT_NAME, HSS_NAME, DEPARTMENT_NAME): the edit panel reads a combo's
--- shown text from the row (frmMainBasicData.7.vb:150-154).
+-- shown text from the row (frmMainBasicData.DataListAndChecks.vb:150-154).
 INSERT INTO TB_SQL (BS_ID, BS_UID, BS_SQL, BS_ROlE_ACTIVE, BS_ROlE_DEPT, BS_ROlE_PROJ, BS_ROlE_HSS, BS_ROlE_TEMPLATE) VALUES
     ('BS0001', '1.2.1.1', 'select * from (select d.*, p.DEPARTMENT_NAME as PARENT_NAME, h.HSS_NAME from TDEPARTMENT d left join TDEPARTMENT p on d.DEPARTMENT_PARENT_DEPT = p.DEPARTMENT_ID left join THS_SYSTEM h on d.DEPARTMENT_HS_SYSTEM = h.HSS_ID) T where 1=1 order by department_code', 'N', '', '', '', ''),
     ('BS0002', '1.2.1.6', 'select * from (select s.*, p.HEADSHIP_NAME as PARENT_NAME, h.HSS_NAME from THEADSHIP s left join THEADSHIP p on s.HEADSHIP_PARENT_HEADSHIP = p.HEADSHIP_ID left join THS_SYSTEM h on s.HEADSHIP_HS_SYSTEM = h.HSS_ID) T where 1=1 order by headship_code', 'N', '', '', '', ''),
@@ -639,7 +639,7 @@ INSERT INTO TB_SQL (BS_ID, BS_UID, BS_SQL, BS_ROlE_ACTIVE, BS_ROlE_DEPT, BS_ROlE
     ('BS0006', '1.12.3.3', 'select * from vbill_task where task_last_user=''$G_USER'' order by bill_no', 'N', '', '', '', ''),
     ('BS0007', '1.12.3.2', 'select * from vbill_task where TASK_LAST=1 and (bill_user=''$G_USER'' or bill_submit_user=''$G_USER'') order by bill_no', 'N', '', '', '', '');
 
--- The users screen: its grid needs a 用户名 column (frmMainBasicData.11.vb:180,198).
+-- The users screen: its grid needs a 用户名 column (frmMainBasicData.LinksAndExport.vb:180,198).
 INSERT INTO TB_FIELD (BF_ID, BF_UIID, BF_NAME, BF_TYPE, BF_VISUAL, BF_WIDTH, BF_BACKCOLOR, BF_FORECOLOR, BF_BOLD, BF_ALIGN, BF_FORMAT, BF_INDEX, BF_LANG_GB) VALUES
     ('BF0001', '1.12.1.1', 'USER_ID', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 1, '用户ID'),
     ('BF0002', '1.12.1.1', 'USER_CODE', 'Text', 'Y', 6, 'White', 'Black', 'N', '', '', 2, '用户编码'),
@@ -758,7 +758,7 @@ INSERT INTO TB_QUERY (BQ_ID, BQ_UIID, BQ_FIELD, BQ_FIELD_TYPE, BQ_COMPARE, BQ_CO
     ('BQ0403', '1.12.1.1', 'USER_DEPARTMENT', 'Text', '=', 'ComboTree', '', 'BD0001', '', '', '', '', '', 3, '部门');
 
 -- Delete statements; $G_DEL_VALUE is the key of the row or node. A tree runs one statement
--- (frmMainBasicData.10.vb:94 joins them without a separator).
+-- (frmMainBasicData.ToolbarAndFocus.vb:94 joins them without a separator).
 INSERT INTO TB_DEL (BD_ID, BD_UIID, BD_SQL, BD_TABLE, BD_FIELD, BD_INDEX) VALUES
     ('BDL101', '1.2.1.1', 'delete from TDEPARTMENT where DEPARTMENT_ID=''$G_DEL_VALUE''', 'TDEPARTMENT', 'DEPARTMENT_ID', 1),
     ('BDL201', '1.2.1.6', 'delete from THEADSHIP where HEADSHIP_ID=''$G_DEL_VALUE''', 'THEADSHIP', 'HEADSHIP_ID', 1),
@@ -803,7 +803,7 @@ INSERT INTO TUI (UI_MID, UI_SID, UI_NAME, UI_TYPE, UI_ACTIVE, UI_APPLY, UI_SEQ_N
     ('1.4', '1.4.5', '新建模板', 'C', 'Y', 'Y', 4, '▓ADMIN▓');
 -- The bill life cycle: the second approving user, 李四 (lisi / 123456), in the post 部门经理,
 -- and the captions of the bill task lists; a double-click on a row opens the bill of its 单号
--- (frmMainBasicData.4.vb:318).
+-- (frmMainBasicData.GridAndQueryPanel.vb:318).
 INSERT INTO THEADSHIP (HEADSHIP_ID, HEADSHIP_CODE, HEADSHIP_NAME, HEADSHIP_PARENT_HEADSHIP, HEADSHIP_HS_SYSTEM, HEADSHIP_ACTIVE) VALUES
     ('H0002', 'H0002', '部门经理', '', 'HS_PUBLIC', 'Y');
 INSERT INTO TUSER_HEADSHIP (USERH_USER, USERH_HEADSHIP, USERH_SITE) VALUES ('u002', 'H0002', 'S0001');
