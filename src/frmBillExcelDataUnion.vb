@@ -33,9 +33,9 @@ Public Class frmBillExcelDataUnion
     ''' </summary>
     Private Sub frmBillExcelDataUnion_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim mFormFilePath As String = My.Application.Info.DirectoryPath + "\res\"
-        Dim xshsPortuguese As New ICSharpCode.TextEditor.Document.FileSyntaxModeProvider(mFormFilePath)
+        Dim syntaxModeProvider As New ICSharpCode.TextEditor.Document.FileSyntaxModeProvider(mFormFilePath)
         Dim hlm As ICSharpCode.TextEditor.Document.HighlightingManager = ICSharpCode.TextEditor.Document.HighlightingManager.Manager
-        hlm.AddSyntaxModeFileProvider(xshsPortuguese)   ' Attach to the text editor.
+        hlm.AddSyntaxModeFileProvider(syntaxModeProvider)   ' Attach to the text editor.
         texteditor1.Document.HighlightingStrategy = hlm.FindHighlighter("ORACLESQL")
         With texteditor1
             .Font = New System.Drawing.Font("宋体", 9, System.Drawing.FontStyle.Regular)
@@ -70,8 +70,7 @@ Public Class frmBillExcelDataUnion
             d.mSql = Sql
             d.startRunBGSearch()
         Else
-            Dim Sh As String = sysParams(2)
-            Dim mySqlConnection As New OleDbConnection(Sh)
+            Dim mySqlConnection As New OleDbConnection(sysParams(2))
             Try
                 mySqlConnection.Open()
                 '		利用GetOleDbSchemaTable方法，获取当前数据库定义的全部表名
@@ -152,16 +151,15 @@ Public Class frmBillExcelDataUnion
                     ' "where 1<>1" returns no rows, only the column layout, which is all that is
                     ' needed to list the field names.
                     Dim Sql As String = "select * from 客户化_" + Me.ComboBox1.Text + " where 1<>1"
-                    Dim aa As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
-                    For Each tmp As DataColumn In aa.Tables(0).Columns
+                    Dim ds As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
+                    For Each tmp As DataColumn In ds.Tables(0).Columns
                         ComboBox11.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
-                Dim Sh As String = sysParams(2)
-                Dim mySqlConnection As New OleDbConnection(Sh)
+                Dim mySqlConnection As New OleDbConnection(sysParams(2))
                 Try
                     mySqlConnection.Open()
                     ' The table restriction is the fourth element, so only columns of "客户化_" plus
@@ -194,16 +192,15 @@ Public Class frmBillExcelDataUnion
             If G_DB_TYPE = 2 Then
                 Try
                     Dim Sql As String = "select * from 客户化_" + Me.ComboBox2.Text + " where 1<>1"
-                    Dim aa As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
-                    For Each tmp As DataColumn In aa.Tables(0).Columns
+                    Dim ds As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
+                    For Each tmp As DataColumn In ds.Tables(0).Columns
                         ComboBox12.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
-                Dim Sh As String = sysParams(2)
-                Dim mySqlConnection As New OleDbConnection(Sh)
+                Dim mySqlConnection As New OleDbConnection(sysParams(2))
                 Try
                     mySqlConnection.Open()
                     Dim myDataTable As DataTable = mySqlConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "客户化_" + Me.ComboBox2.Text, Nothing})
@@ -230,16 +227,15 @@ Public Class frmBillExcelDataUnion
             If G_DB_TYPE = 2 Then
                 Try
                     Dim Sql As String = "select * from 客户化_" + Me.ComboBox3.Text + " where 1<>1"
-                    Dim aa As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
-                    For Each tmp As DataColumn In aa.Tables(0).Columns
+                    Dim ds As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
+                    For Each tmp As DataColumn In ds.Tables(0).Columns
                         ComboBox13.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
-                Dim Sh As String = sysParams(2)
-                Dim mySqlConnection As New OleDbConnection(Sh)
+                Dim mySqlConnection As New OleDbConnection(sysParams(2))
                 Try
                     mySqlConnection.Open()
                     Dim myDataTable As DataTable = mySqlConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "客户化_" + Me.ComboBox3.Text, Nothing})
@@ -266,16 +262,15 @@ Public Class frmBillExcelDataUnion
             If G_DB_TYPE = 2 Then
                 Try
                     Dim Sql As String = "select * from 客户化_" + Me.ComboBox4.Text + " where 1<>1"
-                    Dim aa As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
-                    For Each tmp As DataColumn In aa.Tables(0).Columns
+                    Dim ds As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
+                    For Each tmp As DataColumn In ds.Tables(0).Columns
                         ComboBox14.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
-                Dim Sh As String = sysParams(2)
-                Dim mySqlConnection As New OleDbConnection(Sh)
+                Dim mySqlConnection As New OleDbConnection(sysParams(2))
                 Try
                     mySqlConnection.Open()
                     Dim myDataTable As DataTable = mySqlConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "客户化_" + Me.ComboBox4.Text, Nothing})
@@ -302,16 +297,15 @@ Public Class frmBillExcelDataUnion
             If G_DB_TYPE = 2 Then
                 Try
                     Dim Sql As String = "select * from 客户化_" + Me.ComboBox5.Text + " where 1<>1"
-                    Dim aa As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
-                    For Each tmp As DataColumn In aa.Tables(0).Columns
+                    Dim ds As DataSet = AppDB.getDataSet(sysParams, Sql, Nothing)
+                    For Each tmp As DataColumn In ds.Tables(0).Columns
                         ComboBox15.Items.Add(tmp.ColumnName)
                     Next
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示")
                 End Try
             Else
-                Dim Sh As String = sysParams(2)
-                Dim mySqlConnection As New OleDbConnection(Sh)
+                Dim mySqlConnection As New OleDbConnection(sysParams(2))
                 Try
                     mySqlConnection.Open()
                     Dim myDataTable As DataTable = mySqlConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "客户化_" + Me.ComboBox5.Text, Nothing})

@@ -37,10 +37,8 @@ Partial Public Class frmBillExcell
         ' so a failed read does not leave the view locked.
         WorkbookView.GetLock()
         Try
-            Dim rang As SpreadsheetGear.IRange
-            rang = e.RangeSelection
             ' The $ markers are dropped, so $A$1:$C$1 becomes A1:C1.
-            Me.TextBoxSel.Text = rang.Address.Replace("$", "")
+            Me.TextBoxSel.Text = e.RangeSelection.Address.Replace("$", "")
         Catch ex As Exception
 
         Finally
@@ -55,8 +53,8 @@ Partial Public Class frmBillExcell
         Me.TextBoxResult.Text = TextBoxSingle.Text
         Select Case mType
             Case "new" '录入模式新增数据时
-                Dim mColName As String
-                Dim mRowTem As Integer
+                Dim mCellAddress As String
+                Dim mSheetIndex As Integer
                 Dim mExcelData As String = ""
                 ' Only an entry that starts with the address followed by ; counts. Without a hit, no
                 ' sheet is created or written.
@@ -70,26 +68,25 @@ Partial Public Class frmBillExcell
                             Exit For
                         End If
                     Next
-                    mColName = TextBoxSingle.Text
-                    ' mRowTem holds the index of the active worksheet, not a row. It is passed to
-                    ' SetNewSheetData together with the address.
-                    mRowTem = WorkbookView.ActiveWorksheet.Index
+                    mCellAddress = TextBoxSingle.Text
+                    ' It is passed to SetNewSheetData together with the address.
+                    mSheetIndex = WorkbookView.ActiveWorksheet.Index
                     ' The extra sheet is created once per form. Its name stays in
                     ' mNewDataSheetName, and every later watched edit goes to that same sheet.
                     If mNewDataSheetName = "" Then
                         mNewDataSheetName = SetNewWorksheet(WorkbookView)
                         '用户修改过的数据设置到 新增的SHEET上
-                        SetNewSheetData(mNewDataSheetName, mExcelData, mRowTem, mColName)
+                        SetNewSheetData(mNewDataSheetName, mExcelData, mSheetIndex, mCellAddress)
                     Else
-                        SetNewSheetData(mNewDataSheetName, mExcelData, mRowTem, mColName)
+                        SetNewSheetData(mNewDataSheetName, mExcelData, mSheetIndex, mCellAddress)
                     End If
                 End If
             Case "read", "audit"
                 ' Edits are recorded only while the modify button is visible with the 修改保存
                 ' caption. Otherwise a selection in read or audit mode records nothing.
                 If ToolStripButtonModify.Text = "修改保存" And ToolStripButtonModify.Visible = True Then
-                    Dim mColName As String
-                    Dim mRowTem As Integer
+                    Dim mCellAddress As String
+                    Dim mSheetIndex As Integer
                     Dim mExcelData As String = ""
                     If ("|" & mSelectValue).IndexOf("|" & TextBoxSingle.Text & ";") > -1 Then
                         For Each mKey As String In mSelectValue.Split("|")
@@ -100,14 +97,14 @@ Partial Public Class frmBillExcell
                                 Exit For
                             End If
                         Next
-                        mColName = TextBoxSingle.Text
-                        mRowTem = WorkbookView.ActiveWorksheet.Index
+                        mCellAddress = TextBoxSingle.Text
+                        mSheetIndex = WorkbookView.ActiveWorksheet.Index
                         If mNewDataSheetName = "" Then
                             mNewDataSheetName = SetNewWorksheet(WorkbookView)
                             '用户修改过的数据设置到 新增的SHEET上
-                            SetNewSheetData(mNewDataSheetName, mExcelData, mRowTem, mColName)
+                            SetNewSheetData(mNewDataSheetName, mExcelData, mSheetIndex, mCellAddress)
                         Else
-                            SetNewSheetData(mNewDataSheetName, mExcelData, mRowTem, mColName)
+                            SetNewSheetData(mNewDataSheetName, mExcelData, mSheetIndex, mCellAddress)
                         End If
                     End If
                 End If
@@ -129,14 +126,13 @@ Partial Public Class frmBillExcell
                             ' These are the column letters A to AZ, and the final | adds an empty
                             ' element. A column past AZ is not found, so nothing is read.
                             Dim mCel() As String = "A|B|C|D|E|F|G|H|I|J|K|L|M|N|O|P|Q|R|S|T|U|V|W|X|Y|Z|AA|AB|AC|AD|AE|AF|AG|AH|AI|AJ|AK|AL|AM|AN|AO|AP|AQ|AR|AS|AT|AU|AV|AW|AX|AY|AZ|".Split("|")
-                            Dim mTRow As Integer
-                            mTRow = Array.IndexOf(mCel, txt)
+                            Dim mColIndex As Integer
+                            mColIndex = Array.IndexOf(mCel, txt)
                             ' Index 0 is column A, which has no column to its left. For C5 this
                             ' reads B5 and shows its text with half- and full-width colons
                             ' removed.
-                            If mTRow > 0 Then
-                                Dim mCeString As String = mCel(mTRow - 1)
-                                Dim mColString As String = (mCeString & CInt(Me.TextBoxSingle.Text.Replace(txt, ""))).ToString
+                            If mColIndex > 0 Then
+                                Dim mColString As String = mCel(mColIndex - 1) & CInt(Me.TextBoxSingle.Text.Replace(txt, ""))
 
                                 Me.TextBox1.Text = WorkbookView.ActiveWorksheet.Cells(mColString).Value.ToString.Replace(":", "").Replace("：", "")
                             End If

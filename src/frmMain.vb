@@ -259,7 +259,7 @@ Public Class frmMain
             If ds Is Nothing = False Then
 
 
-                Dim temps, lng, strSql, strTable, strDs_S1, strS1, strX As String
+                Dim temps, strWhere, strSql, strTable, strDs_S1, strS1, strX As String
                 Dim dr As DataRow
                 If UserApply1.ListView1.Items.Count > 0 Then
                     strSql = ""
@@ -276,7 +276,7 @@ Public Class frmMain
                         For Each dr In ds.Tables(0).Select("DS_ID in (" & strSql & ")")
                             strX = ""
                             strS1 = ""
-                            lng = ""
+                            strWhere = ""
                             Select Case dr("DS_ID").ToString
                                 Case "1.12.3.5"
                                     '1.12.3.5  待办：我的待办任务的单据。
@@ -295,12 +295,12 @@ Public Class frmMain
                                     ' With no positions the headship part becomes 1<>1, so only
                                     ' the task_user condition can match.
                                     If temps.Trim = "" Then temps = " 1<>1 "
-                                    lng = " and ( ( " & temps & " )  or task_user like '%▓" & SqlStr(sysParams(1)) & "▓%') "
-                                    strS1 = "select bill_no from VBILL_TASK where 1=1 " & lng & " group by bill_no"
+                                    strWhere = " and ( ( " & temps & " )  or task_user like '%▓" & SqlStr(sysParams(1)) & "▓%') "
+                                    strS1 = "select bill_no from VBILL_TASK where 1=1 " & strWhere & " group by bill_no"
                                 Case "1.12.3.3"
                                     '1.12.3.3  已处理：我处理过任务的单据。
-                                    lng = " and   task_last_user = '" & SqlStr(sysParams(1)) & "'"
-                                    strS1 = "select bill_no from VBILL_TASK where 1=1 " & lng & " group by bill_no"
+                                    strWhere = " and   task_last_user = '" & SqlStr(sysParams(1)) & "'"
+                                    strS1 = "select bill_no from VBILL_TASK where 1=1 " & strWhere & " group by bill_no"
 
                                 Case "1.10.2"
                                     strS1 = "select bill_no from VBILL_TASK group by bill_no"
@@ -315,13 +315,13 @@ Public Class frmMain
                             strTable &= strS1 & "|"
                             strDs_S1 &= dr("DS_ID").ToString & "|"
                         Next
-                        Dim oo As DatabaseBackDo
-                        oo = New DatabaseBackDo
-                        oo.mType = "getApplyCount"
-                        oo.mForm = Me
-                        oo.mSql = strTable
-                        oo.mTable = strDs_S1
-                        oo.startRunBGSearch()
+                        Dim obj As DatabaseBackDo
+                        obj = New DatabaseBackDo
+                        obj.mType = "getApplyCount"
+                        obj.mForm = Me
+                        obj.mSql = strTable
+                        obj.mTable = strDs_S1
+                        obj.startRunBGSearch()
 
                     End If
 

@@ -60,9 +60,9 @@ Partial Public Class frmMainBasicData
         Dim IntStructure As Integer = 0
         Dim IntControlNum As Integer = 0
         Dim mInsertData() As String = Nothing
-        Dim mTableName As String = ""
+        Dim mKeyName As String = ""
         Dim mStrCaption As String = ""
-        Dim mStrKeyValue As String = ""
+        Dim mTableName As String = ""
         Dim mStrWhere As String = ""
         Try
             For Each c As Control In TP.Controls()
@@ -80,15 +80,15 @@ Partial Public Class frmMainBasicData
             ' to IntControlNum adds one more. Example: 4 non-label and 1 FIXV give indices 0 to 5.
             ' UISC controls are counted but never filled, so unused slots stay Nothing.
             ReDim Preserve mInsertData(IntControlNum)
-            mStrKeyValue = ""
-            mTableName = TP.Tag.ToString
+            mTableName = ""
+            mKeyName = TP.Tag.ToString
             '得到数据集
             mTableDataSet = DVData.Tag
             '设置条件字符
             mStrWhere = ""
             '设置条件字符
             If mUIID = "1.2.1.10" Then
-                ' mStrKeyValue starts empty, so the first control with a Tag replaces this filter
+                ' mTableName starts empty, so the first control with a Tag replaces this filter
                 ' with a single-key filter. The compound filter is built again after both loops,
                 ' for the update.
                 mStrWhere = getNowLangValue("EVECTION_SUBSIDY_TYPE") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString & "' and " & _
@@ -96,7 +96,7 @@ Partial Public Class frmMainBasicData
                             getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString & "' and  " & _
                             getNowLangValue("EVECTION_SUBSIDY_SITE") & "='" & sysParams(0) & "'"
             Else
-                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
             End If
             
 
@@ -110,13 +110,13 @@ Partial Public Class frmMainBasicData
                         Case "FIXV"
                             mInsertData(IntStructure) = strFix(0) & "〓" & c.Text.Trim
                             IntStructure = IntStructure + 1
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = strFix(13)
-                                mTableName = strFix(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = strFix(13)
+                                mKeyName = strFix(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, strFix(0), c.Text.Trim, c, strFix(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, strFix(0), c.Text.Trim, c, strFix(15)) = False Then Exit Function
                             '数字字典对应值
                             Dim mZddm As String = ""
                             Select Case strFix(19)
@@ -153,26 +153,26 @@ Partial Public Class frmMainBasicData
                             mInsertData(IntStructure) = mstrField(0) & "〓" & c.Text.Trim
                             IntStructure = IntStructure + 1
 
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = mstrField(13)
-                                mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = mstrField(13)
+                                mKeyName = mstrField(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), c.Text.Trim, c, mstrField(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, mstrField(0), c.Text.Trim, c, mstrField(15)) = False Then Exit Function
                             mTableDataSet.Tables(0).Select(mStrWhere)(0).Item(getNowLangValue(mstrField(0))) = c.Text.Trim
                         Case "UICB"
                             Dim mCombValue As String = getComboSelectValue(c)
                             mInsertData(IntStructure) = mstrField(0) & "〓" & mCombValue
                             IntStructure = IntStructure + 1
 
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = mstrField(13)
-                                mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = mstrField(13)
+                                mKeyName = mstrField(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mCombValue, c, mstrField(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, mstrField(0), mCombValue, c, mstrField(15)) = False Then Exit Function
                             ' When the value column and column 18 are the same, the display text
                             ' goes to column 7 so it does not overwrite the selected value.
                             If mstrField(0) = mstrField(18) Then
@@ -189,13 +189,13 @@ Partial Public Class frmMainBasicData
                             mInsertData(IntStructure) = mstrField(0) & "〓" & mTreeValue
                             IntStructure = IntStructure + 1
 
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = mstrField(13)
-                                mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = mstrField(13)
+                                mKeyName = mstrField(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mTreeValue, c, mstrField(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, mstrField(0), mTreeValue, c, mstrField(15)) = False Then Exit Function
                             mTableDataSet.Tables(0).Select(mStrWhere)(0).Item(getNowLangValue(mstrField(0))) = mTreeValue
 
                             mTableDataSet.Tables(0).Select(mStrWhere)(0).Item(getNowLangValue(mstrField(18))) = c.Text.Trim
@@ -205,26 +205,26 @@ Partial Public Class frmMainBasicData
                             mInsertData(IntStructure) = mstrField(0) & "〓" & mCheckBoxValue
                             IntStructure = IntStructure + 1
 
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = mstrField(13)
-                                mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = mstrField(13)
+                                mKeyName = mstrField(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mCheckBoxValue, c, mstrField(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, mstrField(0), mCheckBoxValue, c, mstrField(15)) = False Then Exit Function
                             mTableDataSet.Tables(0).Select(mStrWhere)(0).Item(getNowLangValue(mstrField(0))) = mCheckBoxValue
                         Case "UIDT"
                             Dim mDateTimeValue As String = getDateTimeValue(c)
                             mInsertData(IntStructure) = mstrField(0) & "〓" & mDateTimeValue
                             IntStructure = IntStructure + 1
 
-                            If mStrKeyValue = "" Then
-                                mStrKeyValue = mstrField(13)
-                                mTableName = mstrField(14)
-                                mStrWhere = getNowLangValue(mTableName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
+                            If mTableName = "" Then
+                                mTableName = mstrField(13)
+                                mKeyName = mstrField(14)
+                                mStrWhere = getNowLangValue(mKeyName) & "='" & Replace(LinkLabelQuery.Tag.ToString, "'", "''") & "'"
                             End If
                             '判断是否需要对该字段数据进行唯一性检查
-                            If getFieldValueBoo(mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, mstrField(0), mDateTimeValue, c, mstrField(15)) = False Then Exit Function
+                            If getFieldValueBoo(mTableName, mKeyName, LinkLabelQuery.Tag.ToString, mstrField(0), mDateTimeValue, c, mstrField(15)) = False Then Exit Function
                             mTableDataSet.Tables(0).Select(mStrWhere)(0).Item(getNowLangValue(mstrField(0))) = mDateTimeValue
                     End Select
                 End If
@@ -239,15 +239,15 @@ Partial Public Class frmMainBasicData
                             "EVECTION_SUBSIDY_AREA='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString, "'", "''") & "' and " & _
                             "EVECTION_SUBSIDY_GRADE='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString, "'", "''") & "' and  " & _
                             "EVECTION_SUBSIDY_SITE='" & Replace(sysParams(0), "'", "''") & "'"
-                mDs = DBBase.AppDB.UpdateData(sysParams, mStrKeyValue, mStrWhere, mInsertData, Nothing)
+                mDs = DBBase.AppDB.UpdateData(sysParams, mTableName, mStrWhere, mInsertData, Nothing)
                 mStrWhere = getNowLangValue("EVECTION_SUBSIDY_TYPE") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString, "'", "''") & "' and " & _
                             getNowLangValue("EVECTION_SUBSIDY_AREA") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString, "'", "''") & "' and " & _
                             getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & Replace(DVData.Rows(iRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString, "'", "''") & "' and  " & _
                             getNowLangValue("EVECTION_SUBSIDY_SITE") & "='" & sysParams(0) & "'"
                 mRow = mTableDataSet.Tables(0).Select(mStrWhere)(0)
             Else
-                ' Updates the record whose mTableName column equals LinkLabelQuery.Tag.
-                mDs = DBBase.AppDB.UpdateData(sysParams, mStrKeyValue, mTableName, LinkLabelQuery.Tag.ToString, False, mInsertData, Nothing)
+                ' Updates the record whose mKeyName column equals LinkLabelQuery.Tag.
+                mDs = DBBase.AppDB.UpdateData(sysParams, mTableName, mKeyName, LinkLabelQuery.Tag.ToString, False, mInsertData, Nothing)
                 mRow = mTableDataSet.Tables(0).Select(mStrWhere)(0)
             End If
             ' On tree screens, a saved active flag of "N" removes the node. Otherwise the node

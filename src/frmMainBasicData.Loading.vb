@@ -184,9 +184,9 @@ Partial Public Class frmMainBasicData
             ds = Nothing
             mSql = getTSQL(mUIID, ds)
             '获取SQL的头部
-            Dim zNose As String
-            zNose = "" '获取Sql的行数量
-            If My.Settings.DataShowCount > 0 Then zNose = " top (" & My.Settings.DataShowCount.ToString & ") "
+            Dim sTopClause As String
+            sTopClause = "" '获取Sql的行数量
+            If My.Settings.DataShowCount > 0 Then sTopClause = " top (" & My.Settings.DataShowCount.ToString & ") "
             getGdimValue(mSql, "", "")
             mRole = ""
 
@@ -206,7 +206,7 @@ Partial Public Class frmMainBasicData
             Else
                 mSqlUnion = mSqlUnions(0) & mRole & getSpecial() & " order " & mSqlUnions(1)
             End If
-            mSql = "select " & zNose & mFLang & " " & mSqlUnion
+            mSql = "select " & sTopClause & mFLang & " " & mSqlUnion
             mSqlValue = mSql
             getBackData = AppDB.getDataSet(sysParams, mSqlValue, G_WS)
         Catch ex As Exception

@@ -16,7 +16,7 @@ Partial Public Class frmMainBasicData
         Dim drLoop As DataRow
         Dim strCKValue As String
         Dim _mStr As String
-        Dim _mColIndex As Integer
+        Dim _mRowIndex As Integer
         If DVData.RowCount = 0 Then Exit Sub
         Try
 
@@ -82,7 +82,7 @@ Partial Public Class frmMainBasicData
                 Next
             End If
 
-            _mColIndex = DVData.CurrentCell.RowIndex
+            _mRowIndex = DVData.CurrentCell.RowIndex
             If DVData.Rows.Count > 0 Then
                 If MsgBox("您确定要删除所选的数据吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "系统提示") = MsgBoxResult.Yes Then
                     If Panel1.Visible Then
@@ -104,10 +104,10 @@ Partial Public Class frmMainBasicData
                         If Not TBCheck.Checked Then
                             Select Case mUIID
                                 Case "1.2.1.10"
-                                    Dim deleteSQL As String = "delete from TEVECTION_SUBSIDY where EVECTION_SUBSIDY_TYPE='" & DVData.Rows(_mColIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString.Replace("'", "''") & "' and EVECTION_SUBSIDY_AREA='" & DVData.Rows(_mColIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString.Replace("'", "''") & "' and EVECTION_SUBSIDY_GRADE='" & DVData.Rows(_mColIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString.Replace("'", "''") & "' and  EVECTION_SUBSIDY_SITE='" & sysParams(0) & "'"
+                                    Dim deleteSQL As String = "delete from TEVECTION_SUBSIDY where EVECTION_SUBSIDY_TYPE='" & DVData.Rows(_mRowIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_TYPE")).Value.ToString.Replace("'", "''") & "' and EVECTION_SUBSIDY_AREA='" & DVData.Rows(_mRowIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_AREA")).Value.ToString.Replace("'", "''") & "' and EVECTION_SUBSIDY_GRADE='" & DVData.Rows(_mRowIndex).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString.Replace("'", "''") & "' and  EVECTION_SUBSIDY_SITE='" & sysParams(0) & "'"
                                     AppDB.ExecuteSql(sysParams, deleteSQL)
                                 Case Else
-                                    _mStr = DVData.Rows(_mColIndex).Cells(getNowLangValue(GET_DEL_TABLE_FIELD)).Value.ToString
+                                    _mStr = DVData.Rows(_mRowIndex).Cells(getNowLangValue(GET_DEL_TABLE_FIELD)).Value.ToString
                                     For Each _str As String In GET_DEL_TABLE_BOO.Split("|")
                                         If _str.Trim <> "" Then
                                             getGdimValue(_str, "", _mStr)
@@ -115,17 +115,17 @@ Partial Public Class frmMainBasicData
                                         End If
                                     Next
                             End Select
-                            DVData.Rows.RemoveAt(_mColIndex)
+                            DVData.Rows.RemoveAt(_mRowIndex)
                             Try
                                 If DVData.RowCount > 0 Then
-                                    Dim _mColCount As Integer = 0
+                                    Dim _mFirstVisibleCol As Integer = 0
                                     For iCol As Integer = 0 To (DVData.ColumnCount - 1)
                                         If DVData.Rows(0).Cells(iCol).Visible Then
-                                            _mColCount = iCol
+                                            _mFirstVisibleCol = iCol
                                             Exit For
                                         End If
                                     Next
-                                    If _mColCount > 0 Then DVData.CurrentCell = DVData.Rows((_mColIndex - 1)).Cells(_mColCount)
+                                    If _mFirstVisibleCol > 0 Then DVData.CurrentCell = DVData.Rows((_mRowIndex - 1)).Cells(_mFirstVisibleCol)
                                 End If
                             Catch ex As Exception
 
@@ -148,19 +148,19 @@ Partial Public Class frmMainBasicData
                                             Next
                                     End Select
                                     DVData.Rows.RemoveAt(i)
-                                    _mColIndex = i
+                                    _mRowIndex = i
                                 End If
                             Next
                             Try
                                 If DVData.RowCount > 0 Then
-                                    Dim _mColCount As Integer = 0
+                                    Dim _mFirstVisibleCol As Integer = 0
                                     For iCol As Integer = 0 To (DVData.ColumnCount - 1)
                                         If DVData.Rows(0).Cells(iCol).Visible Then
-                                            _mColCount = iCol
+                                            _mFirstVisibleCol = iCol
                                             Exit For
                                         End If
                                     Next
-                                    If _mColCount > 0 Then DVData.CurrentCell = DVData.Rows((_mColIndex - 1)).Cells(_mColCount)
+                                    If _mFirstVisibleCol > 0 Then DVData.CurrentCell = DVData.Rows((_mRowIndex - 1)).Cells(_mFirstVisibleCol)
                                 End If
                             Catch ex As Exception
 

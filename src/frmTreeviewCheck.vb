@@ -342,12 +342,12 @@ Public Class frmTreeviewCheck
     End Sub
     Private Sub ToolStripButton13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton13.Click
         ' Setting Checked raises AfterCheck, so each node is also recoloured.
-        SelectAllOrInverse(TreeView.Nodes, True)
+        SetSubtreeChecked(TreeView.Nodes, True)
     End Sub
 
     Private Sub ToolStripButton14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton14.Click
         ' Clears every node; it does not flip each node's state.
-        SelectAllOrInverse(TreeView.Nodes, False)
+        SetSubtreeChecked(TreeView.Nodes, False)
     End Sub
 
     ''' <summary>
@@ -938,7 +938,7 @@ Public Class frmTreeviewCheck
         ' are never touched, so clearing one child leaves its parent checked, and the parent's own
         ' id is still saved.
         If mChoose Then
-            SelectAllOrInverse(e.Node.Nodes, e.Node.Checked)
+            SetSubtreeChecked(e.Node.Nodes, e.Node.Checked)
         End If
     End Sub
 
@@ -1318,13 +1318,13 @@ Public Class frmTreeviewCheck
     End Sub
 
     ''' <summary>
-    ''' Sets b on the whole subtree. Each assignment raises AfterCheck, which cascades again when
-    ''' mChoose is on; the end state is the same.
+    ''' Sets isChecked on the whole subtree. Each assignment raises AfterCheck, which cascades
+    ''' again when mChoose is on; the end state is the same.
     ''' </summary>
-    Protected Sub SelectAllOrInverse(ByVal tnc As TreeNodeCollection, ByVal b As Boolean)
+    Protected Sub SetSubtreeChecked(ByVal tnc As TreeNodeCollection, ByVal isChecked As Boolean)
         For Each tn As TreeNode In tnc
-            tn.Checked = b
-            SelectAllOrInverse(tn.Nodes, b)
+            tn.Checked = isChecked
+            SetSubtreeChecked(tn.Nodes, isChecked)
         Next
     End Sub
 
