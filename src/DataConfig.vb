@@ -23,7 +23,6 @@ Partial Public Class DataConfig
     Friend WithEvents ComboBoxChartField As System.Windows.Forms.ComboBox
 
     Private Sub getTableFieldTrip(ByVal Table As String, ByVal ComBox As System.Windows.Forms.ToolStripComboBox, Optional ByVal booLang As Boolean = False)
-        Dim SQL As String = Table
         Try
             conn.Open()
             ComBox.Items.Clear()
@@ -31,7 +30,7 @@ Partial Public Class DataConfig
             ComBox.Items.Add("")
             ' The OLE DB column-schema restrictions are catalog, schema and table. Only the table
             ' name is given, so the other two are not filtered.
-            Dim dt As DataTable = conn.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, SQL})
+            Dim dt As DataTable = conn.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Table})
             Dim row As DataRow
             For Each row In dt.Rows
                 If Not booLang Then '不包含语言 
@@ -149,7 +148,7 @@ Partial Public Class DataConfig
             Try
                 Dim s1(,) As String = Nothing
                 Dim iIndex As Integer = 0
-                Dim icsd As Integer = 0
+                Dim iPos As Integer = 0
                 For jj As Integer = 0 To ComboBoxField.Items.Count - 1
                     ' Selecting each item in turn is how its text is read. Split("|")(0) drops the
                     ' caption part of a "name|caption" item.
@@ -166,8 +165,8 @@ Partial Public Class DataConfig
                     ' appearance in the SQL. In "select b, a from t", b gets 7 and a gets 10. This
                     ' is a plain substring match, so a name found inside other text also counts. A
                     ' name that is not found gets -1.
-                    icsd = texteditor1.Text.ToLower.IndexOf(ComboBoxField.Text.Trim.Split("|")(0).ToLower)
-                    If icsd > -1 Then  '如果在sql中找到字段，则可见
+                    iPos = texteditor1.Text.ToLower.IndexOf(ComboBoxField.Text.Trim.Split("|")(0).ToLower)
+                    If iPos > -1 Then  '如果在sql中找到字段，则可见
                         s1(jj, 3) = "BF_VISUAL〓Y"
                         iIndex += 1
                     Else
@@ -181,7 +180,7 @@ Partial Public Class DataConfig
                     s1(jj, 6) = "BF_FORECOLOR〓black"
                     s1(jj, 7) = "BF_BOLD〓N"
                     s1(jj, 8) = "BF_ALIGN〓normal"
-                    s1(jj, 9) = "BF_INDEX〓" & icsd
+                    s1(jj, 9) = "BF_INDEX〓" & iPos
                 Next
                 Call AddNew(sysParams, "TB_FIELD", "BF_ID", s1, True, G_WS)
                 ' This reloads the rows just made. With no field to make them from, nothing was
@@ -190,8 +189,7 @@ Partial Public Class DataConfig
                 ' The inner call has already set mBooSize and the widths, so this call stops here.
                 Exit Sub
             Catch ex As Exception
-                Dim sErr As String = "TB_FIELDAdd New"
-                ApplicationLog.WriteToFile(sysParams, ex, sErr, Nothing)
+                ApplicationLog.WriteToFile(sysParams, ex, "TB_FIELDAdd New", Nothing)
             End Try
         End If
         mBooSize = True
@@ -447,10 +445,10 @@ Partial Public Class DataConfig
         If ds.Tables(0).Rows.Count > 0 Then
             dr = ds.Tables(0).Rows(0)
             For Each dr In ds.Tables(0).Rows
-                Dim aa As String = dr("BQ_LANG_GB").ToString
+                Dim sLang As String = dr("BQ_LANG_GB").ToString
                 ' When BQ_LANG_GB is empty, the caption is taken from get_Lang.
-                If aa = "" Then aa = get_Lang(dr("BQ_FIELD").ToString, mUIID, "TB_QUERY")
-                DVQuery.Rows.Add(dr("BQ_ID").ToString, dr("BQ_FIELD").ToString, dr("BQ_FIELD_TYPE").ToString, dr("BQ_COMPARE").ToString, dr("BQ_CONTROL_TYPE").ToString, dr("BQ_DATA_TYPE").ToString, dr("BQ_DATA_TYPEID").ToString, dr("BQ_INDEX").ToString, aa)
+                If sLang = "" Then sLang = get_Lang(dr("BQ_FIELD").ToString, mUIID, "TB_QUERY")
+                DVQuery.Rows.Add(dr("BQ_ID").ToString, dr("BQ_FIELD").ToString, dr("BQ_FIELD_TYPE").ToString, dr("BQ_COMPARE").ToString, dr("BQ_CONTROL_TYPE").ToString, dr("BQ_DATA_TYPE").ToString, dr("BQ_DATA_TYPEID").ToString, dr("BQ_INDEX").ToString, sLang)
                 irow = irow + 1
             Next
         End If

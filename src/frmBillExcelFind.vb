@@ -20,8 +20,8 @@ Public Class frmBillExcelFind
         If mValue <> "" Then
             For Each str As String In mValue.Split("|"c)
                 If str.Trim <> "" Then
-                    Dim mvt() As String = str.Split(";"c)
-                    DataGridView1.Rows.Add(New Object() {mvt(0), mvt(1), mvt(2), mvt(3)})
+                    Dim parts() As String = str.Split(";"c)
+                    DataGridView1.Rows.Add(New Object() {parts(0), parts(1), parts(2), parts(3)})
                 End If
             Next
         End If
@@ -242,13 +242,12 @@ Public Class frmBillExcelFind
     Private Sub DataGridView2_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellClick
         Try
             DataGridView1.Rows.Clear()
-            Dim mt As String = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Tag.ToString
-            Dim mttArray() As String = mt.Split("|"c)
-            For i As Integer = 0 To mttArray.Length - 1
-                Dim str As String = mttArray(i)
+            Dim conditions() As String = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Tag.ToString.Split("|"c)
+            For i As Integer = 0 To conditions.Length - 1
+                Dim str As String = conditions(i)
                 If str.Trim <> "" Then
-                    Dim mvt() As String = str.Split(";"c)
-                    DataGridView1.Rows.Add(New Object() {mvt(0), mvt(1), mvt(2), mvt(3)})
+                    Dim parts() As String = str.Split(";"c)
+                    DataGridView1.Rows.Add(New Object() {parts(0), parts(1), parts(2), parts(3)})
                 End If
             Next
         Catch ex As Exception

@@ -132,8 +132,7 @@ Partial Public Class frmBillExcell
                 ComboBoxSheeet.SelectedIndex = WorkbookView.ActiveSheet.Index
             End If
 
-            Dim TempWldo As String()
-            Dim selectedItem As String
+            Dim addressAndKey As String()
 
             Try
                 ' If an entry is short or a field lacks the colon, the index throws. The empty
@@ -162,21 +161,20 @@ Partial Public Class frmBillExcell
                         ' ignored, and unknown keys write nothing.
                         For Each i As String In mIniDataValue.Split("|")
                             If i.IndexOf(";") > -1 Then
-                                TempWldo = i.Split(";")
-                                selectedItem = TempWldo(1)
-                                Select Case selectedItem
+                                addressAndKey = i.Split(";")
+                                Select Case addressAndKey(1)
                                     Case "提单人"
-                                        WorkbookView.ActiveWorksheet.Cells(TempWldo(0)).Value = G_USER_NAME
+                                        WorkbookView.ActiveWorksheet.Cells(addressAndKey(0)).Value = G_USER_NAME
                                     Case "提单日期"
                                         ' Written as yyyy-MM-dd text from the local clock, not as
                                         ' a date serial.
-                                        WorkbookView.ActiveWorksheet.Cells(TempWldo(0)).Value = Format(Now, "yyyy-MM-dd")
+                                        WorkbookView.ActiveWorksheet.Cells(addressAndKey(0)).Value = Format(Now, "yyyy-MM-dd")
                                     Case "提单人部门"
-                                        WorkbookView.ActiveWorksheet.Cells(TempWldo(0)).Value = G_DEPT_NAME
+                                        WorkbookView.ActiveWorksheet.Cells(addressAndKey(0)).Value = G_DEPT_NAME
                                     Case "单据号"
                                         ' Only the cell address of the bill number is stored here.
                                         ' No value is written to the sheet.
-                                        Me.mBillNoQY = TempWldo(0)
+                                        Me.mBillNoQY = addressAndKey(0)
                                 End Select
                             End If
                         Next
@@ -351,7 +349,7 @@ Partial Public Class frmBillExcell
                 worksheet.ProtectContents = True  ' Protect the worksheet
             End If
 
-            CType(WorkbookView, System.Windows.Forms.Control).Focus()
+            WorkbookView.Focus()
 
         Finally
             WorkbookView.ReleaseLock()
@@ -380,7 +378,7 @@ Partial Public Class frmBillExcell
 
             range.Value = values
             range.Columns.AutoFit()
-            CType(WorkbookView, System.Windows.Forms.Control).Focus()
+            WorkbookView.Focus()
         Finally
             WorkbookView.ReleaseLock()
         End Try

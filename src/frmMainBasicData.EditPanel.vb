@@ -20,15 +20,15 @@ Partial Public Class frmMainBasicData
                 TP.Tag = ds.Tables(0).Rows(0)("BN_OBJECT_KEY").ToString
                 Dim y As Integer
                 ' FixedValue rows get no grid cell, so they are left out of the row count.
-                Dim M As Integer = ds.Tables(0).Select("BN_CONTROL_TYPE='FixedValue'").Length
+                Dim fixedValueCount As Integer = ds.Tables(0).Select("BN_CONTROL_TYPE='FixedValue'").Length
 
                 y = 1
-                If ds.Tables(0).Rows.Count - M > 3 Then
+                If ds.Tables(0).Rows.Count - fixedValueCount > 3 Then
                     ' Rows needed is the visible field count divided by three, rounded up. For
                     ' example, 7 visible fields gives 7 \ 3 = 2, plus 1 for the remainder, so 3
                     ' rows at 33.3 percent each.
-                    y = (ds.Tables(0).Rows.Count - M) \ 3
-                    If (ds.Tables(0).Rows.Count - M) Mod 3 <> 0 Then y = y + 1
+                    y = (ds.Tables(0).Rows.Count - fixedValueCount) \ 3
+                    If (ds.Tables(0).Rows.Count - fixedValueCount) Mod 3 <> 0 Then y = y + 1
                     TP.RowStyles.RemoveAt(0)
                     TP.RowCount = y
                     For j = 1 To y
@@ -161,7 +161,7 @@ Partial Public Class frmMainBasicData
                         ' label is added, unless the count equals the number of visible fields.
                         Count_1 = Count_1 + 1
                         If Count_1 Mod 3 = 0 Then
-                            If Count_1 <> ds.Tables(0).Rows.Count - M Then
+                            If Count_1 <> ds.Tables(0).Rows.Count - fixedValueCount Then
                                 make_Label(Count_1, "", "", "N", TP, "")
                             End If
                         End If
@@ -244,11 +244,11 @@ Partial Public Class frmMainBasicData
         getGdimValue(strSql)
         Dim ds As DataSet = AppDB.getDataSet(sysParams, strSql, G_WS)
         ComboTree.TreeView.Nodes.Clear()
-        Dim nodes As System.Windows.Forms.TreeNode
+        Dim noneNode As System.Windows.Forms.TreeNode
         ' The "None" node with an empty Tag is added before the loaded nodes, so an empty value
         ' can be chosen.
-        nodes = ComboTree.TreeView.Nodes.Add("None")
-        nodes.Tag = ""
+        noneNode = ComboTree.TreeView.Nodes.Add("None")
+        noneNode.Tag = ""
         If Not (ds Is Nothing) Then getTreeView("", Nothing, mItems(10), mItems(7), mItems(6), ds, ComboTree.TreeView)
         ComboTree.Anchor = AnchorStyles.Left Or AnchorStyles.Right
         ComboTree.DropDownHeight = 300
@@ -308,11 +308,11 @@ Partial Public Class frmMainBasicData
     End Sub
     ''' <summary>   创建控件标签信息 </summary>
 
-    Private Sub make_Label(ByVal i As Integer, ByVal Name As String, ByVal Apply As String, ByVal Type As String, ByVal TP As TableLayoutPanel, Optional ByVal booBold As String = "Y", Optional ByVal strColor As String = "")
+    Private Sub make_Label(ByVal i As Integer, ByVal Name As String, ByVal Apply As String, ByVal Type As String, ByVal TP As TableLayoutPanel, Optional ByVal allowEmpty As String = "Y", Optional ByVal strColor As String = "")
         Dim lab As New Label
         lab.Name = "UILB" & Type & i.ToString
         lab.Tag = Apply
-        If booBold.ToUpper = "N" Then
+        If allowEmpty.ToUpper = "N" Then
             lab.Text = Name & "*"
         Else
             lab.Text = Name

@@ -22,17 +22,17 @@ Partial Public Class frmMainBasicData
             ' Adding this column shifts every data column up by one index. set_ColWidth,
             ' set_ColOther and getDataSum detect or allow for this offset when mapping the
             ' configuration lists.
-            Dim text1 As New DataGridViewCheckBoxColumn
-            text1.Width = 25
-            text1.Name = "√"
-            text1.HeaderText = "全选"
-            text1.ToolTipText = "点击全选或全不选"
-            text1.DefaultCellStyle.BackColor = Color.WhiteSmoke
-            DVData.Columns.Insert(0, text1)
+            Dim checkColumn As New DataGridViewCheckBoxColumn
+            checkColumn.Width = 25
+            checkColumn.Name = "√"
+            checkColumn.HeaderText = "全选"
+            checkColumn.ToolTipText = "点击全选或全不选"
+            checkColumn.DefaultCellStyle.BackColor = Color.WhiteSmoke
+            DVData.Columns.Insert(0, checkColumn)
             For i As Integer = 0 To DVData.Rows.Count - 1
                 ' Cells start as False rather than empty, so the click handler's Not has a Boolean
                 ' to invert.
-                DVData.Rows(i).Cells(0).Value = CBool("false")
+                DVData.Rows(i).Cells(0).Value = False
             Next
         Else
             TBCheck.Checked = False
@@ -460,9 +460,9 @@ Partial Public Class frmMainBasicData
                 ' Panel height is 29 px per row for two rows (138) and 22 px otherwise, plus 80.
                 ' For example, 1 row gives 102 and 3 rows give 146.
                 If columnlen = 2 Then
-                    Panel3.Height = CInt(columnlen * 29 + 80)
+                    Panel3.Height = columnlen * 29 + 80
                 Else
-                    Panel3.Height = CInt(columnlen * 22 + 80)
+                    Panel3.Height = columnlen * 22 + 80
                 End If
 
                 setControlsStyle(Me.TableLayoutPanel3)

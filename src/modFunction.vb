@@ -35,12 +35,12 @@ Module modFunction
         Return info
     End Function
 
-    Public Function getGdimValue(ByRef sql As String, Optional ByVal billId As String = "", Optional ByVal x As String = "") As String
+    Public Function getGdimValue(ByRef sql As String, Optional ByVal billId As String = "", Optional ByVal delValue As String = "") As String
         ' The $G_ variables of the configured SQL (DataConfig offers them): the site, the accounting
         ' system, the user, the year, and the bill and delete keys given by the caller, whose quotes
         ' are doubled because they stand inside quoted literals.
         sql = If(sql, "").Replace("$G_SITE", sysParams(0)).Replace("$G_HS", sysParams(5)).Replace("$G_USER", sysParams(1)) _
-            .Replace("$G_BILL_ID", If(billId, "").Replace("'", "''")).Replace("$G_DEL_VALUE", If(x, "").Replace("'", "''")) _
+            .Replace("$G_BILL_ID", If(billId, "").Replace("'", "''")).Replace("$G_DEL_VALUE", If(delValue, "").Replace("'", "''")) _
             .Replace("$G_YEAR", Now.Year.ToString)
         Return sql
     End Function
@@ -78,15 +78,15 @@ Module modFunction
         If extra <> "" Then combo.Text = extra
     End Sub
 
-    Public Sub getTreeView(ByVal parentId As String, ByVal parentNode As TreeNode, ByVal parentField As String, ByVal nameField As String, ByVal valueField As String, ByVal ds As DataSet, ByVal tv As TreeView, Optional ByVal a As String = "", Optional ByVal b As String = "", Optional ByVal c As String = "")
+    Public Sub getTreeView(ByVal parentId As String, ByVal parentNode As TreeNode, ByVal parentField As String, ByVal nameField As String, ByVal valueField As String, ByVal ds As DataSet, ByVal tv As TreeView, Optional ByVal tag As String = "", Optional ByVal orderField As String = "", Optional ByVal desc As String = "")
         ' Adds the rows of ds.Tables(0) whose parentField is parentId under parentNode (the tree's
         ' root when Nothing), then their children; roots have '' as parent. A node shows nameField
-        ' and its Tag is a & valueField; b and c sort each level (column, "desc").
+        ' and its Tag is tag & valueField; orderField and desc sort each level (column, "desc").
         Dim nodes As TreeNodeCollection = If(parentNode Is Nothing, tv.Nodes, parentNode.Nodes)
-        For Each dr As DataRow In ds.Tables(0).Select(parentField & " = '" & Replace(parentId, "'", "''") & "'", (b & " " & c).Trim)
+        For Each dr As DataRow In ds.Tables(0).Select(parentField & " = '" & Replace(parentId, "'", "''") & "'", (orderField & " " & desc).Trim)
             Dim tn As TreeNode = nodes.Add(dr(valueField).ToString, dr(nameField).ToString, 1, 0)
-            tn.Tag = a & dr(valueField).ToString
-            getTreeView(dr(valueField).ToString, tn, parentField, nameField, valueField, ds, tv, a, b, c)
+            tn.Tag = tag & dr(valueField).ToString
+            getTreeView(dr(valueField).ToString, tn, parentField, nameField, valueField, ds, tv, tag, orderField, desc)
         Next
     End Sub
 
