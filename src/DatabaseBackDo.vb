@@ -26,14 +26,12 @@ Public Class DatabaseBackDo
     Private Sub iniBackGroundSearch()
         m_AsyncWorkerSearch.WorkerReportsProgress = True
         m_AsyncWorkerSearch.WorkerSupportsCancellation = True
-        'finished.
         AddHandler m_AsyncWorkerSearch.RunWorkerCompleted, AddressOf bwAsyncSearch_RunWorkerCompleted
         AddHandler m_AsyncWorkerSearch.DoWork, AddressOf bwAsyncSearch_DoWork
     End Sub
 
-    '7.正式执行任务的函数 
+    '正式执行任务的函数
     Private Sub bwAsyncSearch_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-        Dim worker As BackgroundWorker = TryCast(sender, BackgroundWorker)
         Try
 
             Select Case mType
@@ -71,7 +69,7 @@ Public Class DatabaseBackDo
     End Sub
 
     Public Sub startRunBGSearch()
-        '4.使用线程执行任务
+        '使用线程执行任务
         Try
             If m_AsyncWorkerSearch.IsBusy Then
                 m_AsyncWorkerSearch.CancelAsync()
@@ -83,7 +81,6 @@ Public Class DatabaseBackDo
         End Try
 
     End Sub
-    '10. finished.
 
     Private Sub bwAsyncSearch_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         Try

@@ -285,7 +285,6 @@ Public Class frmBillExcelDA
     ''' </summary>
     Private Function getnewNextValue(ByRef sSelect As String, ByVal ds As DataSet, ByVal sField As String, ByVal sUpValue As String) As String
         Dim sValue As String = ""
-        sSelect = sSelect
         Dim StrID As String = ""
         For Each row As DataRow In ds.Tables(0).Select(sSelect)
             Dim objValue As String = row(sField).ToString

@@ -222,8 +222,7 @@ Partial Public Class frmBillExcell
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
         WorkbookView.GetLock()
         Try
-            Dim [of] As SpreadsheetGear.Drawing.Printing.PrintWhat = SpreadsheetGear.Drawing.Printing.PrintWhat.Workbook
-            WorkbookView.Print([of], True)
+            WorkbookView.Print(SpreadsheetGear.Drawing.Printing.PrintWhat.Workbook, True)
         Finally
             WorkbookView.ReleaseLock()
         End Try
@@ -233,8 +232,7 @@ Partial Public Class frmBillExcell
     Private Sub YulanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YulanToolStripMenuItem.Click
         WorkbookView.GetLock()
         Try
-            Dim [of] As SpreadsheetGear.Drawing.Printing.PrintWhat = SpreadsheetGear.Drawing.Printing.PrintWhat.Workbook
-            WorkbookView.PrintPreview([of])
+            WorkbookView.PrintPreview(SpreadsheetGear.Drawing.Printing.PrintWhat.Workbook)
         Finally
             WorkbookView.ReleaseLock()
         End Try

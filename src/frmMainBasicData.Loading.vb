@@ -231,9 +231,7 @@ Partial Public Class frmMainBasicData
                 getSpecial = getSpecial & " or (FORM_CREATE_USER='" & sysParams(1) & "' and form_active='y') "
             Case "1.12.3.5", "1.9.11.1", "1.9.11.3", "1.9.13.1", "1.9.13.2"
                 '1.9.11.1登帐 1.9.11.3未付款 1.12.3.5 1.9.13.1 1.9.13.2
-                Dim roleName As String
-                roleName = G_USER_TYPE
-                If roleName = "root" Then
+                If G_USER_TYPE = "root" Then
                 Else
                     Dim mStrs As String, mStrsArr() As String
                     mStrs = ""

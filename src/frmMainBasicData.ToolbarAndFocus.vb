@@ -305,8 +305,7 @@ Partial Public Class frmMainBasicData
 
 
             If booType Then
-                Dim mStr As String = mUIID
-                If mStr = "1.12.1.1" Then
+                If mUIID = "1.12.1.1" Then
                     If mSpecial = "RESUBMIT" Then
                         Call TBCheck_Click(Nothing, Nothing)
                         If TBCheck.Checked Then DVData.Columns(0).Width = 36

@@ -287,7 +287,6 @@ Public Class frmSubmitMsg
     '获取标签内容
     Private Function getQueryDetail(ByVal dr As DataRow, ByVal drBill As DataRow, ByVal sQuery As String) As String
 
-        Dim returnText As String = ""
         Try
             '检查SQL语句中是否存在节点
             Dim n As Integer = 0
@@ -321,8 +320,7 @@ Public Class frmSubmitMsg
         Catch ex As Exception
 
         End Try
-        returnText = sQuery
-        Return returnText
+        Return sQuery
     End Function
 
 #Region "获取值"

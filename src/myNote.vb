@@ -116,10 +116,10 @@ Public Class myNote
         If DataGridView1.CurrentCell Is Nothing Then Exit Sub
 
         Dim frmMailInfo As frmNote = New frmNote
-        CType(frmMailInfo.RichTextBoxContent, RichTextBox).Text = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Tag.ToString
-        CType(frmMailInfo.RichTextBoxContent, RichTextBox).ForeColor = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Style.ForeColor
+        frmMailInfo.RichTextBoxContent.Text = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Tag.ToString
+        frmMailInfo.RichTextBoxContent.ForeColor = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Style.ForeColor
         ' Column 4 must hold a string the Font converter can parse.
-        CType(frmMailInfo.RichTextBoxContent, RichTextBox).Font = CType(System.ComponentModel.TypeDescriptor.GetConverter(GetType(System.Drawing.Font)).ConvertFromString(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(4).Value.ToString), System.Drawing.Font)
+        frmMailInfo.RichTextBoxContent.Font = CType(System.ComponentModel.TypeDescriptor.GetConverter(GetType(System.Drawing.Font)).ConvertFromString(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(4).Value.ToString), System.Drawing.Font)
         ' With OK disabled, the dialog only displays the entry.
         frmMailInfo.OK_Button.Enabled = False
         frmMailInfo.Text = ToolStripLabel1.Text
