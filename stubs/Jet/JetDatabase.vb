@@ -170,13 +170,13 @@ Public NotInheritable Class JetDatabase
     ''' <summary>The OleDbType code for an SQLite declared column type.</summary>
     Private Shared Function OleDbTypeCode(ByVal declared As String) As Integer
         Dim t As String = declared.ToUpperInvariant()
-        If t.Contains("INT") OrElse t.Contains("COUNTER") Then Return 3        ' Integer
-        If t.Contains("CHAR") OrElse t.Contains("TEXT") OrElse t.Contains("MEMO") OrElse t.Contains("CLOB") Then Return 130 ' WChar
-        If t.Contains("DATE") OrElse t.Contains("TIME") Then Return 7          ' Date
-        If t.Contains("REAL") OrElse t.Contains("FLOA") OrElse t.Contains("DOUB") Then Return 5 ' Double
-        If t.Contains("DEC") OrElse t.Contains("NUM") OrElse t.Contains("MONEY") Then Return 131 ' Numeric
-        If t.Contains("BIT") OrElse t.Contains("BOOL") OrElse t.Contains("YESNO") Then Return 11 ' Boolean
-        If t.Contains("BLOB") OrElse t.Contains("BINARY") OrElse t.Contains("IMAGE") Then Return 128 ' Binary
-        Return 130
+        If t.Contains("INT") OrElse t.Contains("COUNTER") Then Return OleDb.OleDbType.Integer
+        If t.Contains("CHAR") OrElse t.Contains("TEXT") OrElse t.Contains("MEMO") OrElse t.Contains("CLOB") Then Return OleDb.OleDbType.WChar
+        If t.Contains("DATE") OrElse t.Contains("TIME") Then Return OleDb.OleDbType.Date
+        If t.Contains("REAL") OrElse t.Contains("FLOA") OrElse t.Contains("DOUB") Then Return OleDb.OleDbType.Double
+        If t.Contains("DEC") OrElse t.Contains("NUM") OrElse t.Contains("MONEY") Then Return OleDb.OleDbType.Numeric
+        If t.Contains("BIT") OrElse t.Contains("BOOL") OrElse t.Contains("YESNO") Then Return OleDb.OleDbType.Boolean
+        If t.Contains("BLOB") OrElse t.Contains("BINARY") OrElse t.Contains("IMAGE") Then Return OleDb.OleDbType.Binary
+        Return OleDb.OleDbType.WChar
     End Function
 End Class

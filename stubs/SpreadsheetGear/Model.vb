@@ -372,7 +372,7 @@ Friend Class Workbook
 
     ' Color.Empty for the automatic colour.
     Friend Function ToColor(index As Short) As Color
-        If index = 64 OrElse index = NPOI.HSSF.Util.HSSFColor.COLOR_NORMAL Then Return Color.Empty
+        If index = NPOI.HSSF.Util.HSSFColor.Automatic.Index OrElse index = NPOI.HSSF.Util.HSSFColor.COLOR_NORMAL Then Return Color.Empty
         Dim c = Book.GetCustomPalette().GetColor(index)
         If c Is Nothing Then Return Color.Empty
         Dim t = c.GetTriplet()

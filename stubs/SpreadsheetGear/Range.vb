@@ -218,7 +218,7 @@ Friend Class Range
         Dim cell = Ws.CellAt(R1, C1, True)
         If cell.CellComment IsNot Nothing Then cell.RemoveCellComment()
         Dim drawing = If(Ws.Sheet.DrawingPatriarch, Ws.Sheet.CreateDrawingPatriarch())
-        Dim c = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(C1 + 1, 252), R1, Math.Min(C1 + 4, 255), Math.Min(R1 + 4, Addresses.MaxRow)))
+        Dim c = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(C1 + 1, 252), R1, Math.Min(C1 + 4, Addresses.MaxColumn), Math.Min(R1 + 4, Addresses.MaxRow)))
         c.String = New HSSFRichTextString(text)
         cell.CellComment = c
         Return New Comment(Book, c)
@@ -238,7 +238,7 @@ Friend Class Range
         Dim f = If(formula1, "")
         Dim constraint = If(f.StartsWith("="), helper.CreateFormulaListConstraint(f.Substring(1)), helper.CreateExplicitListConstraint(f.Split(","c)))
         Dim dv = helper.CreateValidation(constraint, New CellRangeAddressList(R1, R2, C1, C2))
-        dv.ErrorStyle = If(alertStyle = ValidationAlertStyle.Warning, 1, 2)
+        dv.ErrorStyle = If(alertStyle = ValidationAlertStyle.Warning, NP.ERRORSTYLE.WARNING, NP.ERRORSTYLE.INFO)
         dv.ShowErrorBox = True
         dv.EmptyCellAllowed = True
         Ws.Sheet.AddValidationData(dv)

@@ -32,16 +32,16 @@ Friend Module XlsxToXls
                           s.BorderLeft = x.BorderLeft : s.BorderRight = x.BorderRight
                           Dim xs = TryCast(x, XSSFCellStyle)
                           If xs IsNot Nothing Then
-                              s.TopBorderColor = colors(xs.TopBorderXSSFColor, 8)
-                              s.BottomBorderColor = colors(xs.BottomBorderXSSFColor, 8)
-                              s.LeftBorderColor = colors(xs.LeftBorderXSSFColor, 8)
-                              s.RightBorderColor = colors(xs.RightBorderXSSFColor, 8)
+                              s.TopBorderColor = colors(xs.TopBorderXSSFColor, NPOI.HSSF.Util.HSSFColor.Black.Index)
+                              s.BottomBorderColor = colors(xs.BottomBorderXSSFColor, NPOI.HSSF.Util.HSSFColor.Black.Index)
+                              s.LeftBorderColor = colors(xs.LeftBorderXSSFColor, NPOI.HSSF.Util.HSSFColor.Black.Index)
+                              s.RightBorderColor = colors(xs.RightBorderXSSFColor, NPOI.HSSF.Util.HSSFColor.Black.Index)
                           End If
                           s.DataFormat = dst.CreateDataFormat().GetFormat(x.GetDataFormatString())
                           s.FillPattern = x.FillPattern
                           If x.FillPattern <> NP.FillPattern.NoFill Then
-                              s.FillForegroundColor = colors(x.FillForegroundColorColor, 64)
-                              s.FillBackgroundColor = colors(x.FillBackgroundColorColor, 64)
+                              s.FillForegroundColor = colors(x.FillForegroundColorColor, NPOI.HSSF.Util.HSSFColor.Automatic.Index)
+                              s.FillBackgroundColor = colors(x.FillBackgroundColorColor, NPOI.HSSF.Util.HSSFColor.Automatic.Index)
                           End If
                           Dim xf = x.GetFont(src)
                           Dim f As NP.IFont = Nothing
@@ -87,18 +87,18 @@ Friend Module XlsxToXls
             Dim s = src.GetSheetAt(i), d = dst.GetSheetAt(i)
             d.DisplayGridlines = s.DisplayGridlines
             d.DefaultRowHeight = s.DefaultRowHeight
-            For c = 0 To 255
+            For c = 0 To Addresses.MaxColumn
                 d.SetColumnWidth(c, Math.Min(s.GetColumnWidth(c), 255 * 256))
                 d.SetColumnHidden(c, s.IsColumnHidden(c))
             Next
             Dim drawing As NP.IDrawing = Nothing
             For Each r As NP.IRow In s
-                If r.RowNum > 65535 Then Exit For
+                If r.RowNum > Addresses.MaxRow Then Exit For
                 Dim dr = d.CreateRow(r.RowNum)
                 If r.Height <> s.DefaultRowHeight Then dr.Height = r.Height
                 dr.ZeroHeight = r.ZeroHeight
                 For Each c In r.Cells
-                    If c.ColumnIndex > 255 Then Continue For
+                    If c.ColumnIndex > Addresses.MaxColumn Then Continue For
                     Dim dc = dr.CreateCell(c.ColumnIndex)
                     dc.CellStyle = styleOf(c.CellStyle)
                     Dim type = c.CellType
@@ -117,7 +117,7 @@ Friend Module XlsxToXls
                     End Select
                     If c.CellComment IsNot Nothing Then
                         If drawing Is Nothing Then drawing = d.CreateDrawingPatriarch()
-                        Dim cm = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(c.ColumnIndex + 1, 252), r.RowNum, Math.Min(c.ColumnIndex + 4, 255), Math.Min(r.RowNum + 4, 65535)))
+                        Dim cm = drawing.CreateCellComment(drawing.CreateAnchor(0, 0, 0, 0, Math.Min(c.ColumnIndex + 1, 252), r.RowNum, Math.Min(c.ColumnIndex + 4, Addresses.MaxColumn), Math.Min(r.RowNum + 4, Addresses.MaxRow)))
                         cm.String = New HSSFRichTextString(c.CellComment.String.String)
                         cm.Author = c.CellComment.Author
                         cm.Visible = c.CellComment.Visible
