@@ -370,21 +370,21 @@ Partial Public Class DataConfig
             ' There is one array row per grid row except the placeholder, with 21 slots. For
             ' example, 5 grid rows give tArs(3, 20).
             ReDim Preserve tArs(DVNew.Rows.Count - 2, 20)
-            Dim bzc As String
+            Dim sFieldName As String
             For num As Integer = 0 To DVNew.Rows.Count - 2
                 If DVNew.Rows(num).Cells(1).Value IsNot Nothing Then
-                    bzc = ""
+                    sFieldName = ""
                     ' The stored name falls back to the field code when column 2 is blank. For
                     ' example, field "QTY" with no name is saved with name "QTY".
                     If DVNew.Rows(num).Cells(2).Value.ToString() = "" Then
-                        bzc = DVNew.Rows(num).Cells(1).Value.ToString()
+                        sFieldName = DVNew.Rows(num).Cells(1).Value.ToString()
                     Else
-                        bzc = DVNew.Rows(num).Cells(2).Value.ToString()
+                        sFieldName = DVNew.Rows(num).Cells(2).Value.ToString()
                     End If
 
                     tArs(num, 0) = "BN_UIID〓" & mUIID
                     tArs(num, 1) = "BN_FIELD〓" & DVNew.Rows(num).Cells(1).Value.ToString()
-                    tArs(num, 2) = "BN_FIELD_NAME〓" & bzc
+                    tArs(num, 2) = "BN_FIELD_NAME〓" & sFieldName
                     tArs(num, 3) = "BN_FIELD_TYPE〓" & DVNew.Rows(num).Cells(3).Value.ToString()
                     tArs(num, 4) = "BN_CONTROL_TYPE〓" & DVNew.Rows(num).Cells(4).Value.ToString()
                     tArs(num, 5) = "BN_DATA_TYPE〓" & DVNew.Rows(num).Cells(5).Value.ToString()
@@ -402,9 +402,9 @@ Partial Public Class DataConfig
                     tArs(num, 15) = "BN_INDEX〓" & DVNew.Rows(num).Cells(10).Value.ToString()
                     ' Object table, key and modify key come from the toolbar combos, so every row
                     ' gets the same three values.
-                    tArs(num, 16) = "BN_OBJECT_TABLE〓" & ComboBoxNewTable.Text.ToString()
-                    tArs(num, 17) = "BN_OBJECT_KEY〓" & ComboBoxNewKey.Text.ToString()
-                    tArs(num, 18) = "BN_MODIFY_KEY〓" & ComboBoxModfield.Text.ToString()
+                    tArs(num, 16) = "BN_OBJECT_TABLE〓" & ComboBoxNewTable.Text
+                    tArs(num, 17) = "BN_OBJECT_KEY〓" & ComboBoxNewKey.Text
+                    tArs(num, 18) = "BN_MODIFY_KEY〓" & ComboBoxModfield.Text
                     tArs(num, 19) = "BN_MODIFY〓" & DVNew.Rows(num).Cells(12).Value.ToString()
                     tArs(num, 20) = "BN_LANG_GB〓" & DVNew.Rows(num).Cells(11).Value.ToString()
                 End If

@@ -745,11 +745,8 @@ Partial Public Class UCnCalendar
     Private Function leapMonth(ByVal y As Integer) As Integer
 
 
-        Dim iLunarInfo As Integer
         ' The low four bits give the leap month, 1 to 12, or 0 when the year has none.
-        iLunarInfo = LunarInfo(y - 1900) And &HF
-
-        leapMonth = iLunarInfo
+        leapMonth = LunarInfo(y - 1900) And &HF
 
     End Function '====== 传回农历y年闰哪个月 1-12 , 没闰传回 0
     Private Function SolarDays(ByVal y As Integer, ByVal m As Integer) As Integer

@@ -7,7 +7,7 @@ Imports iExcel.modFunction
 
 Public Class frmAssData
     Public booOK As Boolean = False
-    Dim conn As New System.Data.OleDb.OleDbConnection("Provider=SQLOLEDB.1;" & sysParams(2).ToString())
+    Dim conn As New System.Data.OleDb.OleDbConnection("Provider=SQLOLEDB.1;" & sysParams(2))
     Private Sub getTableAndView()
         Dim Table As DataTable
         Try

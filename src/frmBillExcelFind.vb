@@ -182,14 +182,13 @@ Public Class frmBillExcelFind
                 Else
                     Dim mstr As String = ""
                     Dim morderSql As String = ""
-                    Dim mAppendOnlySql As String = ""
                     If mfrmBillExcelDA.mSql.LastIndexOf("order by") > -1 Then
                         morderSql = Microsoft.VisualBasic.Strings.Right(mfrmBillExcelDA.mSql, mfrmBillExcelDA.mSql.Length - mfrmBillExcelDA.mSql.LastIndexOf("order by"))
                     End If
                     If mfrmBillExcelDA.mSql.ToLower.IndexOf(" where ") > -1 Then
-                        mstr = Replace(mfrmBillExcelDA.mSql, morderSql, "") + mSql + mAppendOnlySql + morderSql
+                        mstr = Replace(mfrmBillExcelDA.mSql, morderSql, "") + mSql + morderSql
                     Else
-                        mstr = Replace(mfrmBillExcelDA.mSql, morderSql, "") + " where 1=1 " + mSql + mAppendOnlySql + morderSql
+                        mstr = Replace(mfrmBillExcelDA.mSql, morderSql, "") + " where 1=1 " + mSql + morderSql
                     End If
                     mfrmBillExcelDA.getData(mstr)
                 End If

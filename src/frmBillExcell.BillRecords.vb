@@ -27,19 +27,19 @@ Partial Public Class frmBillExcell
                 If tbxOne.LocalName.ToUpper = "TFREE_TASK" Then
                     '遍历FREE_TASK 子节点
                     '先只能找到第一个进行中的任务，然后置状态为完成
-                    Dim sf1 As String = ""
+                    Dim sStatus As String = ""
                     ' Every task node visited before the first one with an empty status also has
-                    ' its status overwritten with "進行中...". sf1 keeps the old text, so a task is
+                    ' its status overwritten with "進行中...". sStatus keeps the old text, so a task is
                     ' created only from a node whose status was empty or which had no status
                     ' child.
                     For Each chOne As XmlNode In tbxOne.ChildNodes
                         If chOne.LocalName.ToUpper = "FREET_STATUS" Then
-                            sf1 = chOne.InnerText
+                            sStatus = chOne.InnerText
                             chOne.InnerText = "进行中..."
                             Exit For
                         End If
                     Next
-                    If sf1 = "" Then
+                    If sStatus = "" Then
                         Dim sHID, sHName, sType, sTaskType, sCon As String
                         sHID = "" : sHName = "" : sType = "" : sTaskType = "" : sCon = ""
                         For Each chOne As XmlNode In tbxOne.ChildNodes
@@ -133,21 +133,21 @@ Partial Public Class frmBillExcell
                 If tbxOne.LocalName.ToUpper = "TFREE_TASK" Then
                     '遍历FREE_TASK 子节点
                     '先只能找到第一个进行中的任务，然后置状态为完成
-                    Dim sf1 As String = ""
+                    Dim sStatus As String = ""
                     For Each chOne As XmlNode In tbxOne.ChildNodes
                         If chOne.LocalName.ToUpper = "FREET_STATUS" Then
-                            sf1 = chOne.InnerText
+                            sStatus = chOne.InnerText
                             ' How the status changes depends on m_type. An empty status becomes
                             ' "中止" when rejecting (0) and "进行中..." otherwise. "进行中..." becomes
                             ' "已驳回" or "已处理" and gets its audit fields filled. Any other status
-                            ' only sets sf1 locally, so no task starts from that node.
-                            If sf1.Trim = "" Then
+                            ' only sets sStatus locally, so no task starts from that node.
+                            If sStatus.Trim = "" Then
                                 If m_type = 0 Then
                                     chOne.InnerText = "中止"
                                 Else
                                     chOne.InnerText = "进行中..."
                                 End If
-                            ElseIf sf1.Trim = "进行中..." Then
+                            ElseIf sStatus.Trim = "进行中..." Then
                                 If m_type = 0 Then
                                     chOne.InnerText = "已驳回"
                                 Else
@@ -167,10 +167,10 @@ Partial Public Class frmBillExcell
                                             otherXML.InnerText = G_USER_NAME
                                     End Select
                                 Next
-                            ElseIf sf1.Trim = "已驳回" Then
+                            ElseIf sStatus.Trim = "已驳回" Then
                                 Exit For
                             Else
-                                sf1 = "已完成"
+                                sStatus = "已完成"
                             End If
                             Exit For
                         End If
@@ -178,7 +178,7 @@ Partial Public Class frmBillExcell
 
                     ' A next task is created only when submitting (m_type 1). When rejecting, the
                     ' loop runs over every task node and sFlag stays False.
-                    If sf1 = "" And m_type = 1 Then
+                    If sStatus = "" And m_type = 1 Then
 
                         Dim sHID, sHName, sType, sTaskType, sCon As String
                         sHID = "" : sHName = "" : sType = "" : sTaskType = "" : sCon = ""

@@ -40,7 +40,6 @@ Partial Public Class frmBillExcell
 
         '修改状态：'
         If ToolStripButton2.Text = "保存修改" Then
-            Dim xsl_content As String = ""
             Dim sheet_config As String = ""
             ' Nothing and blank entries are dropped. A config's position in the saved string
             ' therefore matches its sheet index only when no earlier entry is blank.
@@ -54,8 +53,7 @@ Partial Public Class frmBillExcell
             ' FORMV_XSL is stored as the file path, then "●", then each non-blank sheet config
             ' followed by "◆". For example, "a.xls" with configs c1 and c2 gives "a.xls●c1◆c2◆".
             ' getTemplateContent splits it back on the same two characters.
-            xsl_content = mExcelFile & "●" & sheet_config
-            m_Xsl_Content = xsl_content
+            m_Xsl_Content = mExcelFile & "●" & sheet_config
 
             Dim xlPath As String = "", xlName As String = ""
             If G_DB_TYPE = 2 Then
@@ -301,9 +299,6 @@ Partial Public Class frmBillExcell
                         ' With both flags set this gives "(可修改单据,可增删附件)".
                         strInfo = "(" & strInfo & ")"
                     End If
-
-                    Dim strAuditInfo As String = strInfo
-                    Dim strType As String = mFrm.ChooseType
                 End If
 
             End If

@@ -182,8 +182,7 @@ Public Class frmFormExcel
             str(15) = "FORM_UNION_ACTIVE" & "〓" & "N"
             dsDB = AppDB.AddNew(sysParams, "TFORM", "FORM_ID", str, True, G_WS)
         Catch ex As Exception
-            Dim sFun As String = "TForm_Add"
-            ApplicationLog.WriteToFile(sysParams, ex, sFun, Nothing)
+            ApplicationLog.WriteToFile(sysParams, ex, "TForm_Add", Nothing)
         End Try
         Return dsDB
     End Function
@@ -206,8 +205,7 @@ Public Class frmFormExcel
             str(10) = "FORMV_DATA_TYPE" & "〓" & mFORMV_DATA_TYPE
             dsDB = AppDB.AddNew(sysParams, "TFORM_VERSION", "FORMV_ID", str, True, G_WS)
         Catch ex As Exception
-            Dim sFun As String = "TFormVersion_Add"
-            ApplicationLog.WriteToFile(sysParams, ex, sFun, Nothing)
+            ApplicationLog.WriteToFile(sysParams, ex, "TFormVersion_Add", Nothing)
         End Try
         Return dsDB
     End Function

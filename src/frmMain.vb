@@ -259,7 +259,7 @@ Public Class frmMain
             If ds Is Nothing = False Then
 
 
-                Dim temps, strWhere, strSql, strTable, strDs_S1, strS1, strX As String
+                Dim temps, strWhere, strSql, strTable, strDs_S1, strS1 As String
                 Dim dr As DataRow
                 If UserApply1.ListView1.Items.Count > 0 Then
                     strSql = ""
@@ -274,7 +274,6 @@ Public Class frmMain
                         strDs_S1 = ""
 
                         For Each dr In ds.Tables(0).Select("DS_ID in (" & strSql & ")")
-                            strX = ""
                             strS1 = ""
                             strWhere = ""
                             Select Case dr("DS_ID").ToString

@@ -150,8 +150,8 @@ Partial Public Class frmMainBasicData
         Try
             If DVData.Rows.Count > 0 Then
                 Dim ds As DataSet = DVData.Tag
-                Dim Tag As String = TP.Tag.ToString
-                If Tag = "" Then Exit Sub
+                Dim strKeyField As String = TP.Tag.ToString
+                If strKeyField = "" Then Exit Sub
                 LinkLabelQuery.Tag = strValue
                 ErrorProvider1.Clear()
                 Dim strWhere As String = ""
@@ -164,7 +164,7 @@ Partial Public Class frmMainBasicData
                                     getNowLangValue("EVECTION_SUBSIDY_GRADE") & "='" & DVData.Rows(nowRow).Cells(getNowLangValue("EVECTION_SUBSIDY_GRADE")).Value.ToString.Replace("'", "''") & "' and  " & _
                                     getNowLangValue("EVECTION_SUBSIDY_SITE") & "='" & Replace(sysParams(0), "'", "''") & "'"
                     Case Else
-                        strWhere = getNowLangValue(Tag) & "='" & Replace(strValue, "'", "''") & "'"
+                        strWhere = getNowLangValue(strKeyField) & "='" & Replace(strValue, "'", "''") & "'"
                 End Select
 
                 Dim aryTagChid() As String
