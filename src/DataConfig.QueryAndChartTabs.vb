@@ -404,13 +404,12 @@ Partial Public Class DataConfig
         ' insert. Every path that leaves the method re-enables it.
         Button26.Enabled = False
         Try
-            ' All saved charts for this screen are deleted first, and the grid is then inserted as
-            ' the full replacement.
-            AppDB.DelData(sysParams, "TB_CHART", "", "", False, " and BC_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
-
-            ' With only the placeholder row left, the delete above stands and nothing is inserted,
-            ' so every chart for the screen is removed.
+            ' Once the rows are built, all saved charts for this screen are deleted, and the grid is
+            ' then inserted as the full replacement.
+            ' With only the placeholder row left, the delete stands and nothing is inserted, so
+            ' every chart for the screen is removed.
             If DVChart.RowCount = 1 Then
+                AppDB.DelData(sysParams, "TB_CHART", "", "", False, " and BC_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
                 Button26.Enabled = True
                 Exit Sub
             End If
@@ -434,6 +433,7 @@ Partial Public Class DataConfig
                     arr(i, 7) = "BC_INDEX" & "〓" & Convert.ToString(DVChart.Rows(i).Cells(7).Value)
                 End If
             Next
+            AppDB.DelData(sysParams, "TB_CHART", "", "", False, " and BC_UIID='" & Replace(mUIID, "'", "''") & "'", Nothing)
             AppDB.AddNew(sysParams, "TB_CHART", "BC_ID", arr, True, G_WS)
             MsgBox("应用保存成功!", MsgBoxStyle.Information, "系统提示")
         Catch ex As Exception

@@ -65,10 +65,9 @@ Public Class ListFile
                     ' ReDim Preserve can only grow the last dimension, so the eight fields are the
                     ' first index and the attachment number is the second.
                     ReDim Preserve BILLATT(7, mnum)
-                    ' The stored extension is the last four characters of the path, e.g.
-                    ' "C:\x\report.pdf" gives ".pdf", so the new name is the bill folder plus a
-                    ' GUID plus ".pdf".
-                    mNewName = My.Settings.SiteNo & "\BillAtt\" & billNo & "\" & modFunction.GetNewGUID() & Microsoft.VisualBasic.Right(ListView1.Items(i).Text, 4)
+                    ' The stored extension is the path's own, dot included, e.g. "C:\x\report.docx"
+                    ' gives ".docx", so the new name is the bill folder plus a GUID plus ".docx".
+                    mNewName = My.Settings.SiteNo & "\BillAtt\" & billNo & "\" & modFunction.GetNewGUID() & IO.Path.GetExtension(ListView1.Items(i).Text)
                     ' This is the file name after the last backslash (or slash, in the paths Mono's
                     ' dialog gives), e.g. 15 - 4 - 1 = 10 characters of "C:\x\report.pdf" gives
                     ' "report.pdf".

@@ -168,7 +168,7 @@ Partial Public Class UCnCalendar
                     4, 0, "清海上师圆寂日", 3, 16, 0, "准提菩萨圣诞", 4, 4, 0, "文殊菩萨圣诞 海空上师出家",
                     4, 8, 0, "释迦牟尼佛圣诞", 4, 15, 0, "佛吉祥日", 5, 5, 0, "端午节", 5,
                     13, 0, "伽蓝菩萨圣诞", 6, 3, 0, "护法韦驮尊天菩萨圣诞", 6, 19, 0, "观世音菩萨成道", 7,
-                    7, 0, "七夕情人节", 7, 13, 0, "大势至菩萨圣诞", 7, 15, 0, "中秋节 盂兰盆节", 8,
+                    7, 0, "七夕情人节", 7, 13, 0, "大势至菩萨圣诞", 7, 15, 0, "中元节 盂兰盆节", 8,
                     22, 0, "燃灯佛圣诞", 7, 24, 0, "龙树菩萨圣诞", 7, 30, 0, "地藏菩萨圣诞", 8,
                     15, 0, "中秋节", 9, 9, 0, "重阳节", 9, 19, 0, "观世音菩萨出家纪念日",
                     9, 30, 0, "药师琉璃光如来圣诞", 10, 5, 0, "达摩祖师圣诞", 11, 7, 0, "阿弥陀佛圣诞",
@@ -246,9 +246,10 @@ Partial Public Class UCnCalendar
 
                             TheDate = CDate(mvarSolarMonth & "/" & 1 & "/" & mvarSolarYear)
 
-                            ' "ww" counts week boundaries (Sundays by default) from the first of
-                            ' the month up to this day. WeekAtMonth is compared with that count.
-                            If DateDiff("ww", TheDate, mvarDate) = WeekHolidayInfo(i).WeekAtMonth Then
+                            ' The days since the first of the month, in whole weeks plus one, give
+                            ' which occurrence of its weekday this day is. WeekAtMonth is compared
+                            ' with that number.
+                            If DateDiff("d", TheDate, mvarDate) \ 7 + 1 = WeekHolidayInfo(i).WeekAtMonth Then
                                 WeekHoliday = WeekHolidayInfo(i).HolidayName
 
                             End If
@@ -409,9 +410,9 @@ Partial Public Class UCnCalendar
             If y = 1874 Then
                 CNEra = CNEra & "元年"
             Else
-                CNEra = CNEra & CNNumber(y - 1874) & "年"
+                CNEra = CNEra & CNNumber(y - 1874 + 1) & "年"
             End If
-        ElseIf y <= 1910 Then
+        ElseIf y <= 1911 Then
             CNEra = "清朝宣统"
             If y = 1909 Then
                 CNEra = CNEra & "元年"
@@ -546,11 +547,11 @@ Partial Public Class UCnCalendar
                     End If
             End Select
             strN_Size_f = Left(Trim(strB), 1)
-            ' A zero is prefixed only when the text so far does not already start with 零, 万 or 亿.
-            ' This collapses runs of zeros into one 零.
+            ' A zero is prefixed only when the text so far is not empty and does not already start
+            ' with 零, 万 or 亿. This collapses runs of zeros into one 零 and leaves none at the end.
             If (strN_Size = "零") Then
                 Select Case strN_Size_f
-                    Case "零"
+                    Case "零", ""
                         strB = strB
                     Case "万"
                         strB = strB

@@ -29,7 +29,8 @@ Module busFunction
       DBmySQLProXY.mTable = "1|2|3|4|"
       DBmySQLProXY.mType = "deleteBillAllData"
       DBmySQLProXY.mForm = myFrm
-      DBmySQLProXY.startRunBGSearch()
+      ' Run here, not in the background, so the caller's insert comes after the delete.
+      AppDB.getMulDataSet(sysParams, DBmySQLProXY.mSql, DBmySQLProXY.mTable, Nothing)
     Catch ex As Exception
       ' Errors are only shown to the user and never rethrown, so the caller cannot tell that the
       ' delete failed.
@@ -65,8 +66,9 @@ Module busFunction
       Dim nodeSaveTable As System.Xml.XmlNode = doc.SelectSingleNode("//XmlData/SaveTable")
       '根据提供的BILL_ID将原数据存储一下
       If sBill_ID <> "" Then
-        ' The old row must be read before delBillData runs, because that call also removes the
-        ' bill's attachments, contents and tasks. Its values are reused below.
+        ' The old row must be read before delBillData runs (just before the insert below),
+        ' because that call also removes the bill's attachments, contents and tasks. Its values
+        ' are reused below.
         Dim strGetOldDataSQL As String = "SELECT BILL_NO, BILL_HEADSHIP,BILL_ID, BILL_SITE, BILL_HS_SYSTEM, BILL_BARCODE, BILL_AUDIT_TYPE," & _
         "BILL_KD_ITEM, BILL_TEMPLATE, BILL_TEMPLATE_TYPE, BILL_USER, BILL_SUBMIT_USER, BILL_AMOUNT, BILL_STRICK_AMOUNT, " & _
         "BILL_ACC_AMOUNT, BILL_CONTRACT, BILL_AC_TEMPLATE_XSL_PATH, BILL_AC_TEMPLATE_XML_PATH, BILL_TEMPLATE_PATH, BILL_OVER_BUDGET, " & _
@@ -76,7 +78,6 @@ Module busFunction
         "BILL_IF_INCOME_CONFIRM, BILL_JF_FLAG " & _
         "FROM TBILL where BILL_ID='" & Replace(sBill_ID, "'", "''") & "'"
         dsOldData = DBBase.AppDB.getDataSet(SysParams, strGetOldDataSQL)
-        delBillData(sBill_ID, Nothing, "")
       End If
 
       Dim sXmlData As String = ""
@@ -103,7 +104,7 @@ Module busFunction
               Next
             Next
           Catch ex As Exception
-
+            Throw
           End Try
           ' A new bill starts as "DFT", owned by the current user from SysParams(1), at site
           ' SysParams(0).
@@ -174,6 +175,7 @@ Module busFunction
         drBillDefine("BILL_ID") = sBill_ID
       End If
 
+      If sBill_ID <> "" Then delBillData(sBill_ID, Nothing, "")
       dsd = DBBase.AppDB.AddNew(SysParams, dsBillDefine, G_WS)
       dsReturn = dsd
 

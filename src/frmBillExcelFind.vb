@@ -165,7 +165,7 @@ Public Class frmBillExcelFind
         End If
         If mAppendOnlySql <> "" Then
             mAppendOnlySql = Strings.Left(mAppendOnlySql, mAppendOnlySql.Length - 4)
-            mSql = " and " + mAppendOnlySql
+            mSql = " and (" + mAppendOnlySql + ")"
         End If
         Return mSql
     End Function

@@ -61,7 +61,7 @@ Partial Public Class frmBillExcell
                                         Case "会计记账"
                                             sTaskType = "JZ"
                                         Case Else
-                                            sTaskType = "'NULL'"
+                                            sTaskType = "NULL"
                                     End Select
                                 Case "FREET_CONDITION"
                                     sCon = chOne.InnerText
@@ -201,7 +201,7 @@ Partial Public Class frmBillExcell
                                         Case "会计记账"
                                             sTaskType = "JZ"
                                         Case Else
-                                            sTaskType = "'NULL'"
+                                            sTaskType = "NULL"
                                     End Select
                                 Case "FREET_CONDITION"
                                     sCon = chOne.InnerText
@@ -220,7 +220,8 @@ Partial Public Class frmBillExcell
                         Dim ds1 As DataSet
                         Dim sSql As String
                         '更新单据表
-                        sSql = "select BILLD_ID from TBILL_DATA where BILLD_BILL_ID='" & Replace(sBill_ID, "'", "''") & "' order by  BILLD_ORDER"
+                        ' The XML goes to the latest revision; earlier ones keep theirs.
+                        sSql = "select BILLD_ID from TBILL_DATA where BILLD_BILL_ID='" & Replace(sBill_ID, "'", "''") & "' order by  BILLD_ORDER desc"
                         ds1 = getDataSet(sysParams, sSql, G_WS)
                         If ds1.Tables(0).Rows.Count > 0 Then
                             Dim vData1(0) As String
@@ -256,8 +257,7 @@ Partial Public Class frmBillExcell
             '更新表单
             Dim ds As DataSet
             Dim sSqll As String
-            ' This writes to the highest BILLD_ORDER row, while the loop above wrote to the
-            ' lowest. With one row, both writes hit the same record.
+            ' This writes to the highest BILLD_ORDER row, the one the loop above wrote to.
             sSqll = "select top 1 BILLD_ID from TBILL_DATA where BILLD_BILL_ID='" & Replace(sBill_ID, "'", "''") & "' order by  BILLD_ORDER desc"
             ds = getDataSet(sysParams, sSqll, G_WS)
             If ds.Tables(0).Rows.Count > 0 Then
@@ -364,33 +364,37 @@ Partial Public Class frmBillExcell
 
     '修改单据
     Public Sub modifyBill()
-        ' Any exception ends the method silently, without the success message.
+        ' Any exception ends the method with its message, without the success message.
         Try
             '1.先清楚记录
             '2.插入数据
             '3.修改单据信息
             Dim s1, sReturn, sBillFileServerFile As String
             ' The old rows are deleted before submitExcelData writes the sheets again, so repeated
-            ' edits don't leave duplicate rows. Submit errors are swallowed, so the deletion
-            ' stands even if nothing is written back.
+            ' edits don't leave duplicate rows. The deletion stands even if nothing is written
+            ' back.
             s1 = "delete * from " & m_Table & " where BILL_ID_系统='" & Replace(mBillID, "'", "''") & "'"
             ExecuteSql(sysParams, s1)
 
             sReturn = submitExcelData(mBillID, mBillNo)
+            ' Each sheet stored adds a line "工作表:i 增加 n | ". A sheet that failed (its error shown)
+            ' adds an empty line, and none is added when no sheet was picked; then no revision is
+            ' saved.
+            If sReturn = "" OrElse (vbCrLf & sReturn).Contains(vbCrLf & vbCrLf) Then Exit Sub
 
             sBillFileServerFile = ""
             If G_DB_TYPE = 2 Then
-                ' The extension is taken from the end of mExcelFile: five characters when ".xlsx"
-                ' appears anywhere in the name, else four. So "a.xlsx" gives ".xlsx" and "a.xls"
-                ' gives ".xls". The stored name is a new GUID under a yyyyMMdd folder.
+                ' The file is written as FileFormat.Excel8, so a name with ".xlsx" anywhere in it gets
+                ' ".xls", and any other keeps its last four characters, as "a.xls" gives ".xls". The
+                ' stored name is a new GUID under a yyyyMMdd folder.
                 If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                    sBillFileServerFile = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Microsoft.VisualBasic.Right(mExcelFile, 5)
+                    sBillFileServerFile = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
                 Else
                     sBillFileServerFile = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Microsoft.VisualBasic.Right(mExcelFile, 4)
                 End If
             Else
                 If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                    sBillFileServerFile = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Microsoft.VisualBasic.Right(mExcelFile, 5)
+                    sBillFileServerFile = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
                 Else
                     sBillFileServerFile = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Microsoft.VisualBasic.Right(mExcelFile, 4)
                 End If
@@ -408,8 +412,7 @@ Partial Public Class frmBillExcell
                     If Not Directory.Exists(sPath) Then
                         Directory.CreateDirectory(sPath)
                     End If
-                    ' The file is always written as FileFormat.Excel8, whatever extension the name
-                    ' got above.
+                    ' The file is always written as FileFormat.Excel8, as its name above says.
                     WorkbookView.ActiveWorksheet.SaveAs(G_StartPath & sBillFileServerFile, FileFormat.Excel8)
                 Else
 
@@ -437,7 +440,7 @@ Partial Public Class frmBillExcell
 
             MsgBox("修改成功！", MsgBoxStyle.Information, "系统提示")
         Catch ex As Exception
-
+            ShowStandardError(ex, "modifyBill")
         End Try
     End Sub
 

@@ -60,13 +60,13 @@ Partial Public Class frmBillExcell
                 If Not Directory.Exists(G_StartPath & "Bill_EXCEL\") Then
                     Directory.CreateDirectory(G_StartPath & "Bill_EXCEL\")
                 End If
-                ' Keeps the source extension: the last 5 characters when ".xlsx" appears anywhere
-                ' in the name (any case), else the last 4, as in ".xls".
+                ' The workbook is written as Excel8, so a name with ".xlsx" anywhere in it (any case)
+                ' gets ".xls", and any other keeps its last 4 characters, as in ".xls".
                 If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
                     ' xlName is the relative name that is uploaded and written into FORMV_XSL.
                     ' xlPath is the local file saved below. Each calls GetNewGUID on its own.
-                    xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
-                    xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                    xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
+                    xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & ".xls"
                 Else
                     xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
                     xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
@@ -76,7 +76,7 @@ Partial Public Class frmBillExcell
                     Directory.CreateDirectory(sysParams(3) & "Excels\")
                 End If
                 If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                    xlPath = sysParams(3) & "Excels\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                    xlPath = sysParams(3) & "Excels\" & GetNewGUID() & ".xls"
                 Else
                     xlPath = sysParams(3) & "Excels\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
                 End If
@@ -141,8 +141,8 @@ Partial Public Class frmBillExcell
                         Directory.CreateDirectory(G_StartPath & "Bill_EXCEL\")
                     End If
                     If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                        xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
-                        xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                        xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
+                        xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & ".xls"
                     Else
                         xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
                         xlPath = G_StartPath & "Bill_EXCEL\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
@@ -153,7 +153,7 @@ Partial Public Class frmBillExcell
                         Directory.CreateDirectory(sysParams(3) & "Excels\")
                     End If
                     If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                        xlPath = sysParams(3) & "Excels\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                        xlPath = sysParams(3) & "Excels\" & GetNewGUID() & ".xls"
                     Else
                         xlPath = sysParams(3) & "Excels\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
                     End If
@@ -474,12 +474,12 @@ Partial Public Class frmBillExcell
                 End If
                 '向附件目录下储存附件
                 strResult += submitExcelData(mBillID, mBillNo)
-                ' The archive copy goes to a per-day folder with a GUID name and the template's
-                ' extension, 5 or 4 characters as for the template save.
+                ' The archive copy goes to a per-day folder with a GUID name and the extension of the
+                ' format written (Excel8), as for the template save.
                 Dim xlName As String = ""
                 If G_DB_TYPE = 2 Then
                     If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                        xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                        xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
 
                     Else
                         xlName = "Bill_EXCEL\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
@@ -487,7 +487,7 @@ Partial Public Class frmBillExcell
                 Else
 
                     If mExcelFile.ToLower.IndexOf(".xlsx") > -1 Then
-                        xlName = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 5)
+                        xlName = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & ".xls"
                     Else
                         xlName = "Excels\" & Format(Now, "yyyyMMdd") & "\" & GetNewGUID() & Strings.Right(mExcelFile, 4)
                     End If

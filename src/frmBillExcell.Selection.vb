@@ -326,14 +326,14 @@ Partial Public Class frmBillExcell
 
         Try
             Dim mSheetDesign() As String = mSheetConfig(0).Split("▓")
-            ' Any exception, such as a short config or an empty cell, leaves the result "" and so
-            ' counts as a match.
+            ' An empty marker cell reads as "". Any exception, such as a short config or a
+            ' template with no marker cell, leaves the result "" and so counts as a match.
             Try
                 ' Field 7 of the first sheet config holds text：cell:value, with a full-width colon
                 ' first and a half-width one second. For x：B2:abc, cell B2 must read abc.
                 Dim StrDownCel As String = mSheetDesign(7).Split("：")(1)
                 Dim StrValue As String = StrDownCel.Split(":")(1)
-                If StrValue = WorkbookView.ActiveWorksheet.Cells(StrDownCel.Split(":")(0)).Value.ToString Then
+                If StrValue = Convert.ToString(WorkbookView.ActiveWorksheet.Cells(StrDownCel.Split(":")(0)).Value) Then
                     mReturnString = ""
                 Else
                     mReturnString = "当前打开的文件和模板标识不匹配！请打开 " & mSheetDesign(7).Split("：")(1).Split(":")(0) & " 单元格值为：" & mSheetDesign(7).Split("：")(1).Split(":")(1)

@@ -190,16 +190,16 @@ Partial Public Class frmBillExcell
 
                     Loop
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
-                ' An error while reading ends the loop, but the rows added so far are still saved
-                ' here. Each sheet appends an entry such as "工作表:2 增加 5 | ". On an earlier failure
-                ' the result stays "".
+                ' An error while reading ends the sheet with its message below, and no row of it is
+                ' saved. Each sheet appends an entry such as "工作表:2 增加 5 | ". On a failure the
+                ' result stays "".
                 Dim dsTmp As DataSet = AppDB.AddNew(sysParams, ds, G_WS)
                 ret &= "工作表:" & iSheet.ToString & " 增加 " & dsTmp.Tables(0).Rows.Count.ToString & " | "
             Catch ex As Exception
-
+                ShowStandardError(ex, "ExcelData2DB")
             Finally
                 WorkbookView.ReleaseLock()
             End Try
@@ -270,8 +270,10 @@ Partial Public Class frmBillExcell
                     TextBoxQY.Text = Split(arrTemp(2), "：")(1)
                     TextBox4.Text = Split(arrTemp(3), "：")(1)  '起始行
 
-                    ComboBox1.SelectedIndex = ComboBox1.FindString(Split(arrTemp(4), "：")(1))
-                    ComboBox2.Text = Split(arrTemp(4), "：")(1) '结束行
+                    ' The end row is stored as "结束行：<ComboBox1>:<ComboBox2>", and ComboBox1's text may
+                    ' hold a "：" of its own (指定行：), so the pair is split after the label.
+                    ComboBox1.SelectedIndex = ComboBox1.FindString(Split(Mid(arrTemp(4), Len("结束行：") + 1), ":")(0))
+                    ComboBox2.Text = Split(Mid(arrTemp(4), Len("结束行：") + 1), ":")(1) '结束行
                     TextBoxTable.Text = Split(arrTemp(5), "：")(1).Replace("客户化_", "")
                     Me.LinkLabel1.Tag = Split(arrTemp(6), "：")(1)
                     TextBox6.Text = Split(Split(arrTemp(7), "：")(1), ":")(0)

@@ -91,7 +91,6 @@ Public Class frmFormExcel
                 "FORM_NAME='" & SafeSql(Me.TextBoxFormName.Text.Trim) & "'," & _
                 "FORM_REMARK='" & SafeSql(Me.TextBoxFormRemark.Text) & "', " & _
                 "FORM_DATA_TYPE='N'," & _
-                "FORM_TYPE='T-OA'," & _
                 "FORM_EXPENSE_TYPE='N'," & _
                 "FORM_LAST_DATETIME='" & Now().ToString & "'," & _
                 "FORM_LAST_USER='" & SafeSql(sysParams(1)) & "'," & _

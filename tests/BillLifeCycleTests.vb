@@ -155,7 +155,10 @@ Public Class BillLifeCycleTests
         frm.ToolStripButtonModify.PerformClick()
         Assert.Contains("修改成功！", mAnswers.Said)
         Assert.Equal(2, Rows("select * from TBILL_DATA").Count)
-        frm.Close()
+        ' Approving then writes the task progress to the new revision; the first one stays as filled.
+        Dim firstXml As Object = Rows("select * from TBILL_DATA order by BILLD_ORDER")(0)("BILLD_XML")
+        Audit(frm, agree:=True, opinion:="")
+        Assert.Equal(firstXml, Rows("select * from TBILL_DATA order by BILLD_ORDER")(0)("BILLD_XML"))
 
         LoginAs("u001")
         frm = OpenFromList("1.12.3.2", billNo)
@@ -178,7 +181,7 @@ Public Class BillLifeCycleTests
         Assert.True(frm.PanelDown.Visible)
         Dim list As ListFile = frm.PanelDown.Controls.OfType(Of ListFile).Single()
 
-        Dim source As String = Path.Combine(Path.GetTempPath(), "发票" & GetNewGUID() & ".txt")
+        Dim source As String = Path.Combine(Path.GetTempPath(), "发票" & GetNewGUID() & ".docx")
         File.WriteAllText(source, "invoice 1200")
         mAnswers.FileName = source
         list.ToolStripButton5.PerformClick()
@@ -186,6 +189,7 @@ Public Class BillLifeCycleTests
         Dim item As ListViewItem = list.ListView1.Items(0)
         Assert.Equal(Path.GetFileName(source), item.Text)
         Assert.Equal(item.Tag, Rows("select * from TBILL_ATTACHMENT").Single()("BILLATT_DIR"))
+        Assert.EndsWith(".docx", item.Tag.ToString())
 
         item.Selected = True
         list.ToolStripButton1.PerformClick()
@@ -228,6 +232,65 @@ Public Class BillLifeCycleTests
             AppDB.AddNew(sysParams, "TBILL", "BILL_ID", {"BILL_NO〓" & no}, True)
         Next
         Assert.Equal(mToday & "0005", BillNoGenerator.GenerateBillNo(sysParams, sysParams(5), Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub ARevisionWhoseDataCannotBeStoredIsNotReportedAsSaved()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        LoginAs("u002")
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.5", billNo)
+        AppDB.getDataSet(sysParams, "alter table 客户化_报销 rename column 事由 to 说明")
+        frm.ToolStripButtonModify.PerformClick()
+        Assert.Contains(mAnswers.Said, Function(s) s.Contains("事由"))
+        Assert.DoesNotContain("修改成功！", mAnswers.Said)
+        Assert.Equal(1, Rows("select * from TBILL_DATA").Count)
+    End Sub
+
+    <Fact>
+    Public Sub AFileWithoutTheTemplatesMarkIsRefusedForANewBill()
+        Dim frm As frmBillExcell = OpenNewBill()
+        Dim view As New WorkbookView()
+        view.ActiveWorksheet.Cells("B4").Value = "1200"
+        mAnswers.FileName = Path.Combine(Path.GetTempPath(), GetNewGUID() & ".xls")
+        view.ActiveWorksheet.SaveAs(mAnswers.FileName, FileFormat.Excel8)
+        view.Dispose()
+        frm.ToolStripButtonExcel.PerformClick()
+        Assert.Contains("当前打开的文件和模板标识不匹配！请打开 A1 单元格值为：费用报销单", mAnswers.Said)
+        File.Delete(mAnswers.FileName)
+    End Sub
+
+    <Fact>
+    Public Sub ABillOfAnXlsxTemplateIsStoredUnderTheNameOfTheFormatWritten()
+        Dim xsl As String = Rows("select FORMV_XSL from TFORM_VERSION")(0)(0).ToString()
+        Dim file As String = xsl.Split("●"c)(0)
+        IO.File.Copy(file.Replace("\", "/"), (file & "x").Replace("\", "/"))
+        AppDB.UpdateData(sysParams, "TFORM_VERSION", "FORMV_FORM_ID", mFormId, False, {"FORMV_XSL〓" & xsl.Replace(file, file & "x")})
+        SubmitBill("1200", "出差")
+        Assert.EndsWith(".xls", Rows("select * from TBILL_DATA").Single()("BILLD_FILE").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub StepsOfAnUnknownTaskTypeStillMoveTheBillOn()
+        AppDB.getDataSet(sysParams, "update TFORM_VERSION set FORMV_XML=replace(FORMV_XML, '>业务审批<', '>其他<')")
+        Dim billNo As String = SubmitBill("1200", "出差")
+        Assert.Equal("部门经理,", BillOf(billNo)("BILL_CURRENT_HEADSHIP"))
+        LoginAs("u002")
+        Audit(OpenFromList("1.12.3.5", billNo), agree:=True, opinion:="")
+        Assert.Equal("管理员,", BillOf(billNo)("BILL_CURRENT_HEADSHIP"))
+    End Sub
+
+    <Fact>
+    Public Sub ABillSavedAgainKeepsItsRow_AndAValueItsColumnCannotHoldFailsTheSave()
+        Dim billNo As String = SubmitBill("1200", "出差")
+        Dim billId As String = BillOf(billNo)("BILL_ID").ToString()
+        Dim xml As String = "<XmlData><SaveTable><TBILL><BILL_NO /><BILL_AMOUNT>1300</BILL_AMOUNT></TBILL></SaveTable></XmlData>"
+        Dim saved As String = ""
+        Settle(Sub() BillAdd(sysParams, "", xml, "", "", "", billId, saved, "", "", "", ""))
+        Assert.Equal(1300.0, CDbl(BillOf(billNo)("BILL_AMOUNT")))
+
+        Dim bills As Integer = Rows("select * from TBILL").Count
+        Assert.ThrowsAny(Of Exception)(Sub() BillAdd(sysParams, "", xml.Replace("1300", "一千"), "", "", "", "", saved, "", "", "", ""))
+        Assert.Equal(bills, Rows("select * from TBILL").Count)
     End Sub
 
     <Fact>

@@ -453,6 +453,7 @@ Public Class BillTemplateTests
         frm.ComboBoxSheeet.SelectedIndex = 0
         Assert.Equal(2, frm.DataGridView1.RowCount)
         Assert.Equal("A8:C8", frm.TextBoxQY.Text)
+        Assert.Equal({"报销人|B3", "为空"}, {frm.ComboBox1.Text, frm.ComboBox2.Text})
         Assert.Equal("B3;提单人|", frm.mIniDataValue)
         ' The template keeps its marker when the tabs switch.
         Assert.Equal("$提单人$", Cell("B3"))

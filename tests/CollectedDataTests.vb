@@ -139,9 +139,9 @@ Public Class CollectedDataTests
     End Sub
 
     ''' <summary>The saved travel summary, opened from the custom summaries panel.</summary>
-    Private Function OpenTravelSummary() As frmBillExcelDA
+    Private Function OpenTravelSummary(Optional ByVal summary As String = TravelSummary) As frmBillExcelDA
         TwoTemplates()
-        AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", New String() {"UIN_ID〓S1", "UIN_NAME〓差旅费汇总", "UIN_TYPE〓total", "UIN_CLASS〓M", "UIN_ACTIVE〓Y", "UIN_VALUE〓" & TravelSummary}, True)
+        AppDB.AddNew(sysParams, "TUI_NEW", "UIN_ID", New String() {"UIN_ID〓S1", "UIN_NAME〓差旅费汇总", "UIN_TYPE〓total", "UIN_CLASS〓M", "UIN_ACTIVE〓Y", "UIN_VALUE〓" & summary}, True)
         G_Main.UI_NEW_DIY1.get_UI_NEWds()
         Pump(Function() G_Main.UI_NEW_DIY1.TreeView.Nodes.Count > 0)
         ClickNode(G_Main.UI_NEW_DIY1, G_Main.UI_NEW_DIY1.TreeView, "差旅费汇总")
@@ -333,6 +333,26 @@ Public Class CollectedDataTests
     End Sub
 
     ' ---------------------------------------------------------------- the rules
+
+    <Fact>
+    Public Sub ConditionsJoinedByOrStayWithinTheSummarysOwnFilter()
+        Dim da As frmBillExcelDA = OpenTravelSummary(TravelSummary.Replace("●", " where 部门='销售部'●"))
+        WhenShown(Of frmBillExcelFind)(Sub(find)
+                                           find.ComboBoxLogi.SelectedItem = "或(OR)"
+                                           For Each kind As String In {"交通", "餐饮"}
+                                               find.ComboBoxField.SelectedItem = "类别"
+                                               find.ComboBoxCompare.SelectedItem = "等于"
+                                               find.TextBoxValue.Text = kind
+                                               Handler(find, "LinkLabel7_LinkClicked", Nothing)
+                                           Next
+                                           find.Button1.PerformClick()
+                                           find.Close()
+                                       End Sub)
+        Handler(da, "TBQuery_Click", EventArgs.Empty)
+        Pump(Function() mDialogs.Count = 0)
+        Pump(Function() da.TreeGridView1.RowCount > 0 AndAlso Not da.PictureBox2.Visible)
+        Assert.Equal({"销售部"}, da.TreeGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value).ToArray())
+    End Sub
 
     <Fact>
     Public Sub UnionSqlSelectsEachTablesMappedFieldsUnderTheMergedNames()

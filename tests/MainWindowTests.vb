@@ -285,4 +285,15 @@ Public Class MainWindowTests
         G_Main.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub TheStartPagesDateLineNamesTheDaysFestivals()
+        ' The fourth Thursday of a November that begins on a Sunday.
+        Assert.Contains("感恩节", getTodayInfo("2026-11-26"))
+        ' The fifteenth of the seventh lunar month.
+        Dim ghostFestival As String = getTodayInfo("2026-08-27")
+        Assert.Contains("七月十五", ghostFestival)
+        Assert.Contains("盂兰盆节", ghostFestival)
+        Assert.DoesNotContain("中秋节", ghostFestival)
+    End Sub
+
 End Class
