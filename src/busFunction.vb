@@ -173,9 +173,9 @@ Module busFunction
       Else
         ' A resave keeps the same BILL_ID, so anything keyed to it stays matched.
         drBillDefine("BILL_ID") = sBill_ID
+        delBillData(sBill_ID, Nothing, "")
       End If
 
-      If sBill_ID <> "" Then delBillData(sBill_ID, Nothing, "")
       dsd = DBBase.AppDB.AddNew(SysParams, dsBillDefine, G_WS)
       dsReturn = dsd
 
