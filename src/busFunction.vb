@@ -219,7 +219,7 @@ Module busFunction
 
   ''' <summary>
   ''' Inserts one TWFE_TASK row from "COLUMN〓value" pairs and returns its TASK_ID. It returns ""
-  ''' when no row comes back or an error is logged.
+  ''' when no row comes back; an error is logged and thrown on.
   ''' </summary>
   Public Function Add_TASK(ByVal sysParams() As String, ByVal TASK_PROCESS_ID As String, ByVal TASK_PROCESS_TYPE As String, ByVal TASK_CONDTION_G_ID As String, _
   ByVal TASK_CONDTION_R_ID As String, ByVal TASK_FORM_ID As String, ByVal TASK_TYPE As String, ByVal TASK_KIND As String, ByVal TASK_STATUS As String, _
@@ -264,6 +264,7 @@ ByVal TASK_REMARK As String, ByVal TASK_DOWITH As String, ByVal TASK_USER_NAME A
     Catch ex As Exception
       Dim strMehod As String = "Public Function Add_TASK(ByVal sysParams As String()"
       ApplicationLog.WriteToFile(sysParams, ex, strMehod)
+      Throw
     End Try
     Return strReturn
   End Function

@@ -94,16 +94,17 @@ Partial Public Class frmBillExcell
             Next
 
             ' Reached only on success. An empty return means the XML failed to load, SaveTable was
-            ' missing, a headship lacked its "desc" attribute, or a call threw.
+            ' missing, a headship lacked its "desc" attribute, or a call threw; the error is shown.
             sMsg = doc.InnerXml
         Catch ex As Exception
-
+            ShowStandardError(ex, "makeFreeTask")
         End Try
         Return sMsg
     End Function
 
     ''' <summary>
-    ''' Creates one "无需审批" task and closes the bill at once, with no headship. Always returns "".
+    ''' Creates one "无需审批" task and closes the bill at once, with no headship. Always returns "";
+    ''' an error is shown.
     ''' </summary>
     Public Function makeSpaceTask(ByVal sXml As String, ByVal sBill_ID As String) As String
         Dim sMsg As String = ""
@@ -114,6 +115,7 @@ Partial Public Class frmBillExcell
             Dim sUpdateSql As String = "update TBILL set BILL_CURRENT_HEADSHIP='',BILL_FLAG='CLOSE' where BILL_ID='" & Replace(sBill_ID, "'", "''") & "'"
             getDataSet(sysParams, sUpdateSql)
         Catch ex As Exception
+            ShowStandardError(ex, "makeSpaceTask")
         End Try
         Return sMsg
     End Function
@@ -266,11 +268,11 @@ Partial Public Class frmBillExcell
                 UpdateData(sysParams, "TBILL_DATA", "BILLD_ID", ds.Tables(0).Rows(0)("BILLD_ID").ToString, False, vData)
             End If
 
-            ' Returns an empty string on success and on failure alike. The updated XML is only
-            ' stored.
+            ' Returns an empty string on success; an error goes to the caller. The updated XML is
+            ' only stored.
             sMsg = ""
         Catch ex As Exception
-
+            Throw
         End Try
         Return sMsg
     End Function

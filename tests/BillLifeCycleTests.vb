@@ -247,6 +247,29 @@ Public Class BillLifeCycleTests
     End Sub
 
     <Fact>
+    Public Sub AnApprovalWhoseStepCannotBeStoredIsShownAsAnError()
+        Dim billNo As String = SubmitBill("800", "培训")
+        LoginAs("u002")
+        Dim frm As frmBillExcell = OpenFromList("1.12.3.5", billNo)
+        AppDB.getDataSet(sysParams, "alter table 客户化_报销 rename column 单据状态_系统 to 状态")
+        frm.ToolStripButtonNo.PerformClick()
+        Pump(Function() frm.ToolStrip1.Enabled OrElse frm.IsDisposed)
+        Assert.Contains(mAnswers.Said, Function(s) s.StartsWith("审批出错！") AndAlso s.Contains("单据状态_系统"))
+        Assert.False(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub AFirstTaskThatCannotBeStoredIsShown_WithOrWithoutAFlow()
+        AppDB.getDataSet(sysParams, "alter table TWFE_TASK rename column TASK_HEADSHIP_NAME to TASK_POST")
+        SubmitBill("1200", "出差")
+        Assert.Contains(mAnswers.Said, Function(s) s.Contains("TASK_HEADSHIP_NAME") AndAlso s.EndsWith("makeFreeTask"))
+
+        AppDB.getDataSet(sysParams, "update TFORM_VERSION set FORMV_XML=replace(FORMV_XML, 'TFREE_TASK', 'TFREE_STEP')")
+        SubmitBill("800", "培训")
+        Assert.Contains(mAnswers.Said, Function(s) s.Contains("TASK_HEADSHIP_NAME") AndAlso s.EndsWith("makeSpaceTask"))
+    End Sub
+
+    <Fact>
     Public Sub AFileWithoutTheTemplatesMarkIsRefusedForANewBill()
         Dim frm As frmBillExcell = OpenNewBill()
         Dim view As New WorkbookView()
